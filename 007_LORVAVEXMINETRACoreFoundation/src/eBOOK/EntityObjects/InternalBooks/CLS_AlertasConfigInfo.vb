@@ -1,0 +1,27 @@
+Namespace eBook.EntityObjects.InternalBooks
+''' <summary>
+''' Alert setting for one process. Activo is an Integer flag rather than a Boolean, and the key
+''' column is Num_Doc.
+''' </summary>
+Public Class CLS_AlertasConfigInfo
+
+#Region "Propiedades"
+    Property Id As Integer
+    Property IdProceso As Integer
+    Property Activo As Integer
+    Property Instrucciones As String
+    Property Valor As String
+    Property Titulo As String
+#End Region
+
+
+    Public Class DataBaseFieldNames
+        Public Const Id As String = "Num_Doc"
+        Public Const Titulo As String = "Titulo"
+        Public Const Valor As String = "Valor"
+        Public Const Instrucciones As String = "Instrucciones"
+        Public Const Activo As String = "Activo"
+        Public Const IdProceso As String = "IdProceso"
+    End Class
+End Class
+End Namespace
