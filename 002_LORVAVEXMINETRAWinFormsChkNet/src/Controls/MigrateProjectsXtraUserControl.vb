@@ -11,7 +11,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.DORVOVIK.BusinessLayer
-Imports LORVAVEX.MINETRA.CoreFoundation.DbMinetraWS
+Imports Service = LORVAVEX.MINETRA.CoreFoundation.DbMinetraWS.Service
 Imports System.Threading
 
 

@@ -47,7 +47,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://www.vendor.example/licenseservice/service.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/LicenseService.asmx")>  _
         Public ReadOnly Property CHK_NETWinForms_LicenseService_Service() As String
             Get
                 Return CType(Me("CHK_NETWinForms_LicenseService_Service"),String)
@@ -57,7 +57,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://www.vendor.example/WS/vendor/ProductsService/Service.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/ProductsService.asmx")>  _
         Public ReadOnly Property CHK_NETWinForms_v5_1_ProductsService_Service() As String
             Get
                 Return CType(Me("CHK_NETWinForms_v5_1_ProductsService_Service"),String)
@@ -67,10 +67,20 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://www.vendor.example/WS/vendor/LicenseService/Service.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/MinetraLicenseService.asmx")>  _
         Public ReadOnly Property CHK_NETWinForms_v5_1_0_9_LicenseService2012_Service() As String
             Get
                 Return CType(Me("CHK_NETWinForms_v5_1_0_9_LicenseService2012_Service"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/GuardataService.svc")>  _
+        Public ReadOnly Property CHK_NETWinForms_GuardataService_Service() As String
+            Get
+                Return CType(Me("CHK_NETWinForms_GuardataService_Service"),String)
             End Get
         End Property
     End Class
