@@ -21,6 +21,7 @@ Friend Class SqlEngine
 
     Shared Sub New()
         SqliteFunction.RegisterFunction(GetType(ParseNameFunction))
+        SqliteFunction.RegisterFunction(GetType(QuoteNameFunction))
     End Sub
 
     Public Sub New(ByVal dataFolder As String)
@@ -570,6 +571,8 @@ Friend Class SqlEngine
         Next
         Dim index = 0
         Dim status = 0
+        ' SET options made in a procedure last until it returns.
+        Dim noCount = _noCount
         While index < statements.Count
             Dim node = Parse(statements, index)
             If node.Kind = "statement" AndAlso node.Statement.First().Is("RETURN") AndAlso node.Statement.Tokens.Count > 1 Then
@@ -578,6 +581,7 @@ Friend Class SqlEngine
             End If
             If Run(node, scope, results) = Signal.Return Then Exit While
         End While
+        _noCount = noCount
         outputValues = scope.Variables.ToDictionary(Function(v) v.Key, Function(v) v.Value.Value, StringComparer.OrdinalIgnoreCase)
         Return status
     End Function
@@ -761,5 +765,19 @@ Friend Class ParseNameFunction
         If parts.Length > 4 OrElse part < 1 OrElse part > parts.Length Then Return DBNull.Value
         Dim value = parts(parts.Length - part).Trim("["c, "]"c)
         Return If(value = "", CObj(DBNull.Value), value)
+    End Function
+End Class
+
+''' <summary>QUOTENAME(name[, quote]): the name in brackets (or the quote given), its closing quote doubled.</summary>
+<SqliteFunction(Name:="quotename", Arguments:=-1, FuncType:=FunctionType.Scalar)>
+Friend Class QuoteNameFunction
+    Inherits SqliteFunction
+
+    Public Overrides Function Invoke(ByVal args As Object()) As Object
+        If args.Length = 0 OrElse args(0) Is Nothing OrElse TypeOf args(0) Is DBNull Then Return DBNull.Value
+        Dim name = Convert.ToString(args(0), CultureInfo.InvariantCulture)
+        Dim quote = If(args.Length > 1, Convert.ToString(args(1), CultureInfo.InvariantCulture), "[")
+        If quote = "[" OrElse quote = "]" Then Return "[" & name.Replace("]", "]]") & "]"
+        Return quote & name.Replace(quote, quote & quote) & quote
     End Function
 End Class

@@ -237,9 +237,9 @@ Friend Module TSqlText
                 If {"UNION", "ALL", "EXCEPT", "INTERSECT"}.Contains(previous) Then Return False
                 If first = "INSERT" AndAlso Not insertHasBody Then Return False
             Case "INSERT", "UPDATE", "DELETE"
-                If previous = "ON" OrElse first = "CREATE" OrElse first = "ALTER" Then Return False
+                If first = "CREATE" OrElse first = "ALTER" Then Return False
             Case "SET"
-                If first = "UPDATE" OrElse first = "CREATE" OrElse first = "ALTER" OrElse previous = "DELETE" OrElse previous = "UPDATE" Then Return False
+                If first = "UPDATE" OrElse first = "CREATE" OrElse first = "ALTER" Then Return False
             Case "IF"
                 If {"TABLE", "VIEW", "INDEX", "PROCEDURE", "PROC", "DATABASE", "FUNCTION", "TRIGGER"}.Contains(previous) Then Return False
             Case "END", "ELSE"

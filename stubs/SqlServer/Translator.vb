@@ -1,8 +1,8 @@
 ' Stand-in for Microsoft SQL Server: turns the T-SQL forms of one statement into SQLite's:
 ' [bracketed] and dbo.-qualified names, N'' strings, TOP n, GETDATE(), ISNULL, LEN, CONVERT and
-' CAST types, SCOPE_IDENTITY() and @@IDENTITY, @@ROWCOUNT, table hints, COLLATE, DB_ID, DB_NAME,
-' OBJECT_ID, SERVERPROPERTY, the system views sysfiles, sysobjects, sys.databases and
-' INFORMATION_SCHEMA.TABLES/COLUMNS, calls of the database's scalar functions (inlined), IDENTITY
+' CAST types, SCOPE_IDENTITY() and @@IDENTITY, @@ROWCOUNT, table hints, COLLATE, + between
+' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY, the system views sysfiles, sysobjects,
+' sys.databases, msdb's backupset and INFORMATION_SCHEMA.TABLES/COLUMNS, calls of the database's scalar functions (inlined), IDENTITY
 ' columns and the other table options of CREATE TABLE, CREATE INDEX and ALTER TABLE ADD.
 ' Variables become SQLite parameters.
 Imports System.Globalization
@@ -226,7 +226,13 @@ Friend Module Translator
                 Case TokenKind.Word, TokenKind.Quoted
                     Dim replacement = Replace(tokens, i, context, afterFrom)
                     If replacement IsNot Nothing Then
-                        output.Add(replacement)
+                        output.AddRange(replacement)
+                        Continue While
+                    End If
+                Case TokenKind.Sym
+                    If t.Text = "+" AndAlso i > 0 AndAlso i + 1 < tokens.Count AndAlso (IsText(tokens(i - 1), context) OrElse IsText(tokens(i + 1), context)) Then
+                        output.Add(RawToken("||"))
+                        i += 1
                         Continue While
                     End If
             End Select
@@ -237,8 +243,46 @@ Friend Module Translator
         Return output
     End Function
 
+    ''' <summary>
+    ''' Whether an operand of + is text, so that + joins strings: a string literal, a variable
+    ''' holding text, or a call of a function that gives text.
+    ''' </summary>
+    Private Function IsText(ByVal operand As Token, ByVal context As Context) As Boolean
+        Select Case operand.Kind
+            Case TokenKind.Str
+                Return True
+            Case TokenKind.Var
+                If operand.Text.StartsWith("@@") Then Return False
+                Return TypeOf context.Variables(operand.Text) Is String
+            Case TokenKind.Word
+                Return {"QUOTENAME", "LTRIM", "RTRIM", "UPPER", "LOWER", "REPLACE", "SUBSTRING", "DB_NAME"}.Contains(operand.Upper)
+        End Select
+        Return False
+    End Function
+
     ''' <summary>T-SQL functions, keywords and system views with no SQLite twin; i moves past what was replaced.</summary>
-    Private Function Replace(ByVal tokens As List(Of Token), ByRef i As Integer, ByVal context As Context, ByVal afterFrom As Boolean) As Token
+    Private Function Replace(ByVal tokens As List(Of Token), ByRef i As Integer, ByVal context As Context, ByVal afterFrom As Boolean) As List(Of Token)
+        Dim one = Replacement(tokens, i, context, afterFrom)
+        If one IsNot Nothing Then Return New List(Of Token) From {one}
+        If tokens(i).Is("DB_ID") AndAlso i + 1 < tokens.Count AndAlso tokens(i + 1).IsSym("(") Then
+            ' DB_ID(name): the database's id in sys.databases, NULL when there is none.
+            Dim close = Closing(tokens, i + 1)
+            Dim result As New List(Of Token)()
+            If close = i + 2 Then
+                result.Add(RawToken("1"))
+            Else
+                Dim at = 0
+                result.Add(RawToken("(SELECT database_id FROM " & SystemView(New List(Of Token) From {New Token(TokenKind.Word, "sys"), New Token(TokenKind.Sym, "."), New Token(TokenKind.Word, "databases")}, at, context.Engine) & " WHERE name = ("))
+                result.AddRange(Pass(tokens.Skip(i + 2).Take(close - i - 2).ToList(), context))
+                result.Add(RawToken(") COLLATE NOCASE)"))
+            End If
+            i = close + 1
+            Return result
+        End If
+        Return Nothing
+    End Function
+
+    Private Function Replacement(ByVal tokens As List(Of Token), ByRef i As Integer, ByVal context As Context, ByVal afterFrom As Boolean) As Token
         Dim t = tokens(i)
         Dim isCall = t.Kind = TokenKind.Word AndAlso i + 1 < tokens.Count AndAlso tokens(i + 1).IsSym("(")
         Dim engine = context.Engine
@@ -263,8 +307,6 @@ Friend Module Translator
                 Case "LEN", "DATALENGTH"
                     i += 1
                     Return New Token(TokenKind.Word, "LENGTH")
-                Case "DB_ID"
-                    text = If(close = i + 2 OrElse (argument IsNot Nothing AndAlso engine.DatabaseExists(argument)), "1", "NULL")
                 Case "DB_NAME"
                     text = QuoteString(engine.Database)
                 Case "OBJECT_ID"
@@ -299,7 +341,10 @@ Friend Module Translator
         Dim userTables = "type IN ('table','view') AND name NOT LIKE 'sqlite%' AND name NOT LIKE '\_\_%' ESCAPE '\'"
         Dim view As String = Nothing
         Dim width = 1
-        If upper = "SYSFILES" Then
+        If upper = "BACKUPSET" Then
+            ' msdb's backup history: the stand-in makes no backups.
+            view = "(SELECT NULL AS database_name, NULL AS backup_finish_date, NULL AS type WHERE 0)"
+        ElseIf upper = "SYSFILES" Then
             Dim file = engine.DatabaseFile(engine.Database)
             view = String.Format("(SELECT {0} AS name, 1 AS fileid, {1} AS filename, 0 AS size UNION ALL SELECT {2}, 2, {3}, 0)",
                                  QuoteString(engine.Database), QuoteString(file), QuoteString(engine.Database & "_log"), QuoteString(file & "-wal"))
@@ -307,14 +352,14 @@ Friend Module Translator
             view = "(SELECT name, rowid AS id, CASE type WHEN 'view' THEN 'V' ELSE 'U' END AS xtype, CASE type WHEN 'view' THEN 'V' ELSE 'U' END AS type FROM sqlite_master WHERE " & userTables & ")"
         ElseIf upper = "SYS" AndAlso second = "DATABASES" Then
             Dim names = engine.DatabaseNames()
-            view = "(" & String.Join(" UNION ALL ", names.Select(Function(n, k) String.Format("SELECT {0} AS name, {1} AS database_id", QuoteString(n), k + 1))) & ")"
+            view = "(" & String.Join(" UNION ALL ", names.Select(Function(n, k) String.Format("SELECT {0} COLLATE NOCASE AS name, {1} AS database_id", QuoteString(n), k + 1))) & ")"
             width = 3
         ElseIf upper = "INFORMATION_SCHEMA" AndAlso second = "TABLES" Then
-            view = String.Format("(SELECT {0} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE {1})",
+            view = String.Format("(SELECT {0} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name COLLATE NOCASE AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE {1})",
                                  QuoteString(engine.Database), userTables)
             width = 3
         ElseIf upper = "INFORMATION_SCHEMA" AndAlso second = "COLUMNS" Then
-            view = String.Format("(SELECT {0} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name AS TABLE_NAME, p.name AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, " &
+            view = String.Format("(SELECT {0} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE NOCASE AS TABLE_NAME, p.name COLLATE NOCASE AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, " &
                                  "lower(rtrim(substr(p.type, 1, instr(p.type || '(', '(') - 1))) AS DATA_TYPE, CASE p.""notnull"" WHEN 1 THEN 'NO' ELSE 'YES' END AS IS_NULLABLE " &
                                  "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite%' AND m.name NOT LIKE '\_\_%' ESCAPE '\')",
                                  QuoteString(engine.Database))
