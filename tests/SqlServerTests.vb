@@ -1,0 +1,65 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+<Collection("SQL Server")>
+Public Class SqlServerTests
+
+    Private ReadOnly _sql As SqlServerFixture
+
+    Public Sub New(ByVal sql As SqlServerFixture)
+        _sql = sql
+    End Sub
+
+    <Fact>
+    Public Sub CodeTalksToSqlServerThroughSqlClient()
+        Using connection As New SqlConnection(_sql.CreateDatabase("Talk"))
+            connection.Open()
+            Using create As New SqlCommand("CREATE TABLE [dbo].[Persona] ([Id] INT IDENTITY(1,1) NOT NULL, [Nombre] NVARCHAR(50) NOT NULL, " &
+                                           "[Alta] DATETIME NOT NULL DEFAULT GETDATE(), [Saldo] DECIMAL(18,2) NULL, [Activo] BIT NOT NULL, " &
+                                           "CONSTRAINT [PK_Persona] PRIMARY KEY CLUSTERED ([Id] ASC)) ON [PRIMARY]", connection)
+                create.ExecuteNonQuery()
+            End Using
+
+            Dim ids As New List(Of Integer)()
+            For Each person In {New Object() {"Ana", 10.5D, True}, New Object() {"Luis", DBNull.Value, False}}
+                Using insert As New SqlCommand("INSERT INTO Persona (Nombre, Saldo, Activo) VALUES (@Nombre, @Saldo, @Activo) SELECT SCOPE_IDENTITY()", connection)
+                    insert.Parameters.Add("@Nombre", SqlDbType.NVarChar, 50).Value = person(0)
+                    insert.Parameters.Add("@Saldo", SqlDbType.Decimal).Value = person(1)
+                    insert.Parameters.Add("@Activo", SqlDbType.Bit).Value = person(2)
+                    ids.Add(CInt(insert.ExecuteScalar()))
+                End Using
+            Next
+            Assert.Equal({1, 2}, ids.ToArray())
+
+            ' T-SQL names compare without case, as under SQL Server's default collation.
+            Using read As New SqlCommand("SELECT TOP 1 Id, Nombre, Alta, Saldo, Activo FROM Persona WHERE Nombre = @Nombre", connection)
+                read.Parameters.AddWithValue("@Nombre", "ANA")
+                Using reader = read.ExecuteReader()
+                    Assert.True(reader.Read())
+                    Assert.Equal(1, reader.GetInt32(0))
+                    Assert.Equal("Ana", reader.GetString(1))
+                    Assert.Equal(Date.Today, reader.GetDateTime(2).Date)
+                    Assert.Equal(10.5D, reader.GetDecimal(3))
+                    Assert.True(reader.GetBoolean(4))
+                    Assert.False(reader.Read())
+                End Using
+            End Using
+
+            Dim table As New DataTable()
+            Using adapter As New SqlDataAdapter("SELECT * FROM Persona ORDER BY Id", connection)
+                adapter.Fill(table)
+            End Using
+            Assert.Equal(2, table.Rows.Count)
+            Assert.Equal(GetType(Integer), table.Columns("Id").DataType)
+            Assert.Equal("Luis", table.Rows(1)("Nombre"))
+            Assert.Equal(DBNull.Value, table.Rows(1)("Saldo"))
+
+            ' A NOT NULL column refuses NULL with SQL Server's error number.
+            Using insert As New SqlCommand("INSERT INTO Persona (Nombre, Activo) VALUES (@Nombre, 1)", connection)
+                insert.Parameters.AddWithValue("@Nombre", DBNull.Value)
+                Assert.Equal(515, Assert.Throws(Of SqlException)(Sub() insert.ExecuteNonQuery()).Number)
+            End Using
+        End Using
+    End Sub
+
+End Class
