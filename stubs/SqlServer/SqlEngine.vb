@@ -10,6 +10,7 @@ Imports Mono.Data.Sqlite
 Friend Class SqlEngine
     Implements IDisposable
 
+    ''' <summary>The stored procedures and functions of a database: SQLite has none.</summary>
     Private Const ProcedureTable As String = "__procedures"
 
     Private ReadOnly _dataFolder As String
@@ -78,6 +79,7 @@ Friend Class SqlEngine
         _connection = New SqliteConnection("Data Source=" & DatabaseFile(database) & ";Version=3;BinaryGUID=False;Journal Mode=WAL")
         _connection.Open()
         RunSqlite("PRAGMA busy_timeout=30000")
+        RunSqlite("CREATE TABLE IF NOT EXISTS " & ProcedureTable & " (name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, source TEXT)")
         _database = database
         _tranCount = 0
         Return True
@@ -398,7 +400,6 @@ Friend Class SqlEngine
             Dim kind = If(what = "FUNCTION", "F", "P")
             Dim name = Translator.ObjectName(t, 2)
             If kind = "F" Then Translator.FunctionBody(TSqlText.Tokenize(s.Text()))
-            RunSqlite("CREATE TABLE IF NOT EXISTS " & ProcedureTable & " (name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, source TEXT)")
             If t(0).Is("CREATE") AndAlso Convert.ToInt64(ScalarSqlite("SELECT COUNT(*) FROM " & ProcedureTable & " WHERE name = @p0", name)) > 0 Then
                 Throw New TSqlException(2714, String.Format("There is already an object named '{0}' in the database.", name))
             End If
@@ -467,7 +468,6 @@ Friend Class SqlEngine
 
     ''' <summary>The CREATE text of a stored procedure ("P") or function ("F"), Nothing when there is none.</summary>
     Public Function ProcedureSource(ByVal name As String, ByVal kind As String) As String
-        If Convert.ToInt64(ScalarSqlite("SELECT COUNT(*) FROM sqlite_master WHERE name = '" & ProcedureTable & "'")) = 0 Then Return Nothing
         Dim source = ScalarSqlite("SELECT source FROM " & ProcedureTable & " WHERE name = @p0" & If(kind Is Nothing, "", " AND kind = '" & kind & "'"), name)
         Return If(TypeOf source Is String, CStr(source), Nothing)
     End Function

@@ -311,7 +311,9 @@ Friend Module Translator
                     text = QuoteString(engine.Database)
                 Case "OBJECT_ID"
                     If argument Is Nothing Then Return Nothing
-                    text = String.Format("(SELECT rowid FROM sqlite_master WHERE type IN ('table','view') AND name = {0} COLLATE NOCASE)", QuoteString(argument.Split("."c).Last().Trim("["c, "]"c)))
+                    ' Tables and views, and the procedures and functions the stand-in keeps.
+                    Dim name = QuoteString(argument.Split("."c).Last().Trim("["c, "]"c))
+                    text = String.Format("(SELECT rowid FROM sqlite_master WHERE type IN ('table','view') AND name = {0} COLLATE NOCASE UNION ALL SELECT -rowid FROM __procedures WHERE name = {0})", name)
                 Case "SERVERPROPERTY"
                     text = QuoteString(If(String.Equals(argument, "ProductVersion", StringComparison.OrdinalIgnoreCase), "14.0.1000.169", Environment.MachineName))
             End Select
@@ -512,6 +514,13 @@ Friend Module Translator
     ''' compare without case, as under SQL Server's default collation.
     ''' </summary>
     Private Function ColumnDefinition(ByVal engine As SqlEngine, ByVal definition As List(Of Token), ByVal added As Boolean) As String
+        If definition.Count > 2 AndAlso definition(1).Is("AS") Then
+            ' A computed column: name AS (expression).
+            Dim computed As New List(Of Token) From {definition(0), RawToken("GENERATED ALWAYS AS (")}
+            computed.AddRange(definition.Skip(2).Where(Function(x) Not x.Is("PERSISTED")))
+            computed.Add(RawToken(") VIRTUAL"))
+            Return Translate(engine, computed, Function(n) DBNull.Value, New List(Of SqliteParameter)())
+        End If
         Dim output As New List(Of Token) From {definition(0)}
         Dim i = 1
         Dim typeName = If(definition.Count > 1, definition(1).Upper, "")

@@ -1,0 +1,189 @@
+-- Welravia database (menus, options, ribbon, client configuration, messages, bitácora,
+-- satellites): CONFIG.WelraviaConnectionString, CONN_STRING_SIST. One batch, safe to run again:
+-- each object is created only when missing.
+
+-- Menus (CLS_MenuInfo) and their options (CLS_MenuOptionInfo) and option types (CLS_OptionTypeInfo).
+IF OBJECT_ID(N'NIVMEN00') IS NULL
+CREATE TABLE NIVMEN00 (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    IdPadre00 INT NULL,
+    Claves00 NVARCHAR(50) NULL,
+    Opcion00 NVARCHAR(100) NULL,
+    Descri00 NVARCHAR(255) NULL,
+    Activa00 BIT NULL,
+    ProgramCode00 NVARCHAR(50) NULL,
+    UniqueName00 NVARCHAR(100) NULL
+)
+
+IF OBJECT_ID(N'FILE01') IS NULL
+CREATE TABLE FILE01 (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    IdPadre01 INT NULL,
+    Tipo01 INT NULL,
+    DescCt01 NVARCHAR(100) NULL,
+    DescLg01 NVARCHAR(255) NULL,
+    Param01 NVARCHAR(MAX) NULL,
+    UrlDocumentation NVARCHAR(255) NULL,
+    archivo01 NVARCHAR(255) NULL,
+    ProgramCode NVARCHAR(50) NULL,
+    Clave01 NVARCHAR(50) NULL,
+    Icono01 NVARCHAR(255) NULL,
+    FecCre01 DATETIME NULL,
+    FecMod01 DATETIME NULL,
+    UsrCre01 NVARCHAR(50) NULL,
+    UsrMod01 NVARCHAR(50) NULL,
+    FecArc01 DATETIME NULL,
+    TamArc01 INT NULL,
+    DatArc01 VARBINARY(MAX) NULL
+)
+
+IF OBJECT_ID(N'EXEC02') IS NULL
+CREATE TABLE EXEC02 (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    tipo02 NVARCHAR(50) NULL,
+    ruta02 NVARCHAR(255) NULL,
+    icon02 NVARCHAR(255) NULL
+)
+
+IF OBJECT_ID(N'RIBBON_CONFIGURATION') IS NULL
+CREATE TABLE RIBBON_CONFIGURATION (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    ParentId INT NULL,
+    Description NVARCHAR(255) NULL,
+    MenuOptionId INT NULL,
+    [Order] INT NULL,
+    ItemType INT NULL,
+    ProgramCode NVARCHAR(50) NULL
+)
+
+-- 010 CLS_MenuPermitions: menu items, the permission each holder (user initials, position or
+-- group code) has on them, and the commands assigned to a system.
+IF OBJECT_ID(N'EST_MENUS') IS NULL
+CREATE TABLE EST_MENUS (
+    SCR_ID INT NOT NULL PRIMARY KEY,
+    ITEM_ID INT NOT NULL
+)
+
+IF OBJECT_ID(N'EST_MENUS_VISTA_HIJOS') IS NULL
+CREATE TABLE EST_MENUS_VISTA_HIJOS (
+    SCR_ID INT NOT NULL,
+    SCRCON_PADRE NVARCHAR(50) NOT NULL,
+    TIENE_PERMISOS INT NOT NULL,
+    PADRE_ID INT NULL
+)
+
+IF OBJECT_ID(N'EST_CMD_SISTEMA') IS NULL
+CREATE TABLE EST_CMD_SISTEMA (
+    CMD_ID INT NOT NULL,
+    SCR_ID INT NOT NULL
+)
+
+IF OBJECT_ID(N'EST_CMDS_ASIGNACION') IS NULL
+CREATE TABLE EST_CMDS_ASIGNACION (
+    CMD_ID INT NOT NULL
+)
+
+-- Client configuration (CLS_WelraviaConfigurationInfo).
+IF OBJECT_ID(N'CONFIG99') IS NULL
+CREATE TABLE CONFIG99 (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    ClientName NVARCHAR(100) NULL,
+    UserName NVARCHAR(100) NULL,
+    Image VARBINARY(MAX) NULL,
+    ImageName NVARCHAR(255) NULL,
+    LogoFileData VARBINARY(MAX) NULL,
+    LogoFileName NVARCHAR(255) NULL,
+    SmtpServer NVARCHAR(100) NULL,
+    SmtpPort INT NULL,
+    SmtpLogin NVARCHAR(100) NULL,
+    SmtpPass NVARCHAR(255) NULL,
+    SmtpSSL BIT NULL,
+    SendStatistics BIT NULL,
+    BackupFrecuency INT NULL,
+    CultureFormat NVARCHAR(20) NULL,
+    Theme NVARCHAR(50) NULL,
+    Use_training_project BIT NULL,
+    Last_production_project INT NULL,
+    Existing_Account_Option INT NULL
+)
+
+-- Messages (CLS_MessageInfo).
+IF OBJECT_ID(N'MENSAJES77') IS NULL
+CREATE TABLE MENSAJES77 (
+    ID INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    MTIPO__77 INT NULL,
+    MSTATUS77 INT NULL,
+    MCVEDES77 INT NULL,
+    MNOMORI77 NVARCHAR(100) NULL,
+    MFHACAP77 DATETIME NULL,
+    MFHAINI77 DATETIME NULL,
+    MFHAFIN77 DATETIME NULL,
+    MMENSAJE77 NVARCHAR(MAX) NULL,
+    MSENDER77 INT NULL,
+    MCONFIRM77 BIT NULL,
+    mAsunto NVARCHAR(255) NULL,
+    mUbicacion NVARCHAR(255) NULL,
+    ScheduleCode NVARCHAR(50) NULL,
+    HTMLField NVARCHAR(MAX) NULL,
+    MCIDCONFIRM77 INT NULL,
+    MIDREF77 INT NULL,
+    MFHALEC77 DATETIME NULL,
+    MFHACONF77 DATETIME NULL,
+    MBORORI77 BIT NULL
+)
+
+-- The bitácora (CLS_BitacoraInfo).
+IF OBJECT_ID(N'BITACORA') IS NULL
+CREATE TABLE BITACORA (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    UsrBita INT NULL,
+    TipoBita INT NULL,
+    MensBita NVARCHAR(MAX) NULL,
+    EstaBita NVARCHAR(100) NULL,
+    FechBita DATETIME NULL,
+    ModuBita NVARCHAR(100) NULL,
+    FormBita NVARCHAR(100) NULL,
+    ElmtBita INT NULL,
+    VersBita NVARCHAR(50) NULL,
+    UsrNameBita NVARCHAR(100) NULL,
+    Enviado BIT NOT NULL DEFAULT 0,
+    IntentosEnvio INT NOT NULL DEFAULT 0,
+    EnviadoSCC BIT NOT NULL DEFAULT 0
+)
+
+IF OBJECT_ID(N'MODULE_VARIABLES') IS NULL
+CREATE TABLE MODULE_VARIABLES (
+    MODULE_NAME NVARCHAR(100) NOT NULL,
+    VAR_NAME NVARCHAR(100) NOT NULL,
+    VAR_DESC NVARCHAR(255) NULL,
+    VAR_TYPE NVARCHAR(50) NULL,
+    CREATE_DATE DATETIME NULL,
+    VAR_MODE NVARCHAR(50) NULL
+)
+
+IF OBJECT_ID(N'WELRAVIA_PRODUCT_INFO') IS NULL
+CREATE TABLE WELRAVIA_PRODUCT_INFO (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    WelraviaVersion NVARCHAR(50) NULL
+)
+
+-- Satellites registered on this machine (CLS_SatelliteInfo).
+IF OBJECT_ID(N'SATELLITES') IS NULL
+CREATE TABLE SATELLITES (
+    ProgramCode NVARCHAR(50) NOT NULL PRIMARY KEY,
+    SerialKey NVARCHAR(100) NULL,
+    CreationDate DATETIME NULL,
+    IsActive BIT NULL,
+    ExpirationDate DATETIME NULL,
+    Version NVARCHAR(50) NULL,
+    FIELD06 DATETIME NULL,
+    FIELD07 BIT NULL
+)
+
+-- 002 CLS_ProductsProcess reads the database's size from the second result set's BackupSize.
+IF OBJECT_ID(N'sp_CheckSizeBackupDB') IS NULL
+EXEC (N'CREATE PROCEDURE sp_CheckSizeBackupDB @DatabaseProgram NVARCHAR(128) AS
+BEGIN
+    SELECT @DatabaseProgram AS DatabaseName
+    SELECT ''Size: '' + CONVERT(VARCHAR(20), CAST(ISNULL(SUM(size), 0) * 8 / 1024.0 AS DECIMAL(18,2))) + '' MB'' AS BackupSize FROM sysfiles
+END')
