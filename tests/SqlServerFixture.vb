@@ -28,6 +28,32 @@ Public Class SqlServerFixture
         Return Server.ConnectionString(name)
     End Function
 
+    ''' <summary>
+    ''' Creates a project database and applies its schema script (eBook, Pass, Welravia or
+    ''' DbMinetra), the one CoreFoundation carries for it; gives the connection string.
+    ''' </summary>
+    Public Function CreateProjectDatabase(ByVal name As String, ByVal script As String) As String
+        Dim connectionString = CreateDatabase(name)
+        RunScript(connectionString, script)
+        Return connectionString
+    End Function
+
+    Public Shared Function SchemaScript(ByVal script As String) As String
+        Dim coreFoundation = GetType(LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo).Assembly
+        Using reader As New StreamReader(coreFoundation.GetManifestResourceStream("LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.Scripts." & script & ".sql"))
+            Return reader.ReadToEnd()
+        End Using
+    End Function
+
+    Public Shared Sub RunScript(ByVal connectionString As String, ByVal script As String)
+        Using connection As New SqlConnection(connectionString)
+            connection.Open()
+            Using command As New SqlCommand(SchemaScript(script), connection)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SqlConnection.ClearAllPools()
         Server.Stop()

@@ -62,4 +62,40 @@ Public Class SqlServerTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SchemaScriptsMakeEachProjectDatabaseAndCanRunAgain()
+        Dim expected As New Dictionary(Of String, String()) From {
+            {"eBook", {"CONF_BLOQ", "PLANTILLA", "PLANTILLA_CAMPOS"}},
+            {"Pass", {"USUARIO", "GRUPO", "GRUPO_USUARIO", "PERMISOS_USUARIO", "CG_USUARIOS"}},
+            {"Welravia", {"NIVMEN00", "FILE01", "BITACORA", "SATELLITES"}},
+            {"DbMinetra", {"ARK_PROYECTOS", "ciNotificaciones", "RESULTADOPROCESO"}}}
+        For Each database In expected
+            Dim connectionString = _sql.CreateProjectDatabase("Schema" & database.Key, database.Key)
+            ' Applying a script again leaves what is there: a database is verified with it too.
+            SqlServerFixture.RunScript(connectionString, database.Key)
+            Using connection As New SqlConnection(connectionString)
+                connection.Open()
+                For Each table In database.Value
+                    Using exists As New SqlCommand("SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = @Name", connection)
+                        exists.Parameters.AddWithValue("@Name", table)
+                        Assert.True(CInt(exists.ExecuteScalar()) = 1, database.Key & " lacks " & table)
+                    End Using
+                Next
+            End Using
+        Next
+
+        ' The pass database answers 005 CLS_PERMISOS's names for a user saved the 008 way.
+        Using connection As New SqlConnection(_sql.Server.ConnectionString("SchemaPass"))
+            connection.Open()
+            Using save As New SqlCommand("INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN) VALUES ('AB', 'Ana', 'ana') " &
+                                         "INSERT INTO GruposUsuarios (IdGrupo, IdUsuario) VALUES (3, SCOPE_IDENTITY())", connection)
+                save.ExecuteNonQuery()
+            End Using
+            Using read As New SqlCommand("SELECT GRUPO_USUARIO.ID_GRUP FROM USUARIO INNER JOIN GRUPO_USUARIO ON USUARIO.ID_USUA = GRUPO_USUARIO.ID_USUA " &
+                                         "WHERE USUARIO.CODE_USUA = 'ANA' AND USUARIO.ID_USUA = dbo.FN_GET_ID_USUA('ana') AND GRUPO_USUARIO.ESTATUS_USUARIO = 'A'", connection)
+                Assert.Equal(3, CInt(read.ExecuteScalar()))
+            End Using
+        End Using
+    End Sub
+
 End Class

@@ -515,10 +515,10 @@ Friend Module Translator
     ''' </summary>
     Private Function ColumnDefinition(ByVal engine As SqlEngine, ByVal definition As List(Of Token), ByVal added As Boolean) As String
         If definition.Count > 2 AndAlso definition(1).Is("AS") Then
-            ' A computed column: name AS (expression).
+            ' A computed column: name AS (expression); text compares without case, as everywhere.
             Dim computed As New List(Of Token) From {definition(0), RawToken("GENERATED ALWAYS AS (")}
             computed.AddRange(definition.Skip(2).Where(Function(x) Not x.Is("PERSISTED")))
-            computed.Add(RawToken(") VIRTUAL"))
+            computed.Add(RawToken(") VIRTUAL COLLATE NOCASE"))
             Return Translate(engine, computed, Function(n) DBNull.Value, New List(Of SqliteParameter)())
         End If
         Dim output As New List(Of Token) From {definition(0)}
