@@ -232,6 +232,8 @@ Friend Module TSqlText
         If t.Kind <> TokenKind.Word OrElse Not StatementWords.Contains(t.Text) Then Return False
         Dim first = current.First().Upper
         Dim previous = current.Tokens(current.Tokens.Count - 1).Upper
+        ' WITH cte AS (...) SELECT|INSERT|UPDATE|DELETE is one statement.
+        If first = "WITH" AndAlso previous = "" AndAlso current.Tokens(current.Tokens.Count - 1).IsSym(")") Then Return False
         Select Case t.Upper
             Case "SELECT"
                 If {"UNION", "ALL", "EXCEPT", "INTERSECT"}.Contains(previous) Then Return False

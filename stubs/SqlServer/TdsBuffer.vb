@@ -274,7 +274,7 @@ Friend Class TdsReader
             Case &H1F : Return DBNull.Value
             Case &H30 : Return CByte([Byte]())
             Case &H32 : Return [Byte]() <> 0
-            Case &H34 : Return CShort(Word16())
+            Case &H34 : Return BitConverter.ToInt16(Bytes(2), 0)
             Case &H38 : Return Int()
             Case &H7F : Return [Long]()
             Case &H3B : Return CDbl(BitConverter.ToSingle(Bytes(4), 0))
@@ -291,7 +291,7 @@ Friend Class TdsReader
                     Case &H26
                         Select Case length
                             Case 1 : Return CByte([Byte]())
-                            Case 2 : Return CShort(Word16())
+                            Case 2 : Return BitConverter.ToInt16(Bytes(2), 0)
                             Case 4 : Return Int()
                             Case Else : Return [Long]()
                         End Select
@@ -375,13 +375,13 @@ Friend Class TdsReader
             Return origin.AddDays(days).AddMinutes(Word16())
         End If
         Dim wholeDays = Int()
-        Dim ticks = CUInt(Int())
+        Dim ticks = BitConverter.ToUInt32(Bytes(4), 0)
         Return origin.AddDays(wholeDays).AddMilliseconds(Math.Round(ticks / 0.3))
     End Function
 
     Private Function ReadDate() As Date
         Dim raw = Bytes(3)
-        Return New Date(1, 1, 1).AddDays(raw(0) Or (raw(1) << 8) Or (raw(2) << 16))
+        Return New Date(1, 1, 1).AddDays(CInt(raw(0)) Or (CInt(raw(1)) << 8) Or (CInt(raw(2)) << 16))
     End Function
 
     Private Function ReadMoney(ByVal length As Integer) As Decimal

@@ -155,6 +155,8 @@ Friend Class TdsSession
             _engine.Execute(sql, New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase), results)
         Catch ex As TSqlException
             failure = ex
+        Catch ex As Exception When Not TypeOf ex Is IOException
+            failure = New TSqlException(50000, ex.Message)
         End Try
         WriteOutcomes(results, reply, &HFD)
         If failure IsNot Nothing Then
@@ -201,6 +203,8 @@ Friend Class TdsSession
             End If
         Catch ex As TSqlException
             failure = ex
+        Catch ex As Exception When Not TypeOf ex Is IOException
+            failure = New TSqlException(50000, ex.Message)
         End Try
         WriteOutcomes(results, reply, &HFF)
         If failure IsNot Nothing Then
