@@ -35,12 +35,6 @@ Friend Class SqlEngine
         End Get
     End Property
 
-    Public ReadOnly Property DataFolder As String
-        Get
-            Return _dataFolder
-        End Get
-    End Property
-
     Public ReadOnly Property TranCount As Integer
         Get
             Return _tranCount

@@ -570,15 +570,16 @@ Friend Module Translator
                 output.Add(New Token(TokenKind.Sym, "("))
                 output.AddRange(If(added, literal, expression))
                 output.Add(New Token(TokenKind.Sym, ")"))
-            ElseIf added AndAlso t.Is("NOT") AndAlso i + 1 < definition.Count AndAlso definition(i + 1).Is("NULL") AndAlso
-                Not definition.Skip(i).Any(Function(x) x.Is("DEFAULT")) AndAlso Not hasDefault Then
-                ' SQLite adds a NOT NULL column only with a default.
-                i += 2
             Else
                 output.Add(t)
                 i += 1
             End If
         End While
+        If added AndAlso Not hasDefault Then
+            ' SQLite adds a NOT NULL column only with a constant default.
+            Dim notAt = output.FindIndex(Function(x) x.Is("NOT"))
+            If notAt >= 0 AndAlso notAt + 1 < output.Count AndAlso output(notAt + 1).Is("NULL") Then output.RemoveRange(notAt, 2)
+        End If
         If Not identity AndAlso Not collated AndAlso TextTypes.Contains(typeName) Then output.Add(RawToken("COLLATE NOCASE"))
         Return Translate(engine, output, Function(n) DBNull.Value, New List(Of SqliteParameter)())
     End Function
