@@ -11,6 +11,16 @@ Public Class CLS_BackgroundResponseInfo
         Updating = 3
         Deleting = 4
     End Enum
+    ''' <summary>
+    ''' Stages of a download and verification task, for StepCustom.
+    ''' </summary>
+    Public Enum StepType
+        Start = 0
+        CheckDownload = 1
+        CheckVerify = 2
+        Completed = 3
+        Cancel = 4
+    End Enum
     Public Property IsProcessing As Boolean = False
     Public Property MssgGral As String = String.Empty
     Public Property MssgDet As String = String.Empty
