@@ -47,6 +47,33 @@ Namespace DORVOVIK.EntityObjects
             Message
         End Enum
 
+        ''' <summary>
+        ''' Columnas de la tabla de mensajes (MENSAJES77). El estado guarda 0 para leído y 1 para nuevo.
+        ''' </summary>
+        Public Class FieldName
+            Public Const TableName As String = "MENSAJES77"
+            Public Const Id As String = "ID"
+            Public Const Type As String = "MTIPO__77"
+            Public Const Status As String = "MSTATUS77"
+            Public Const DestinationId As String = "MCVEDES77"
+            Public Const SenderName As String = "MNOMORI77"
+            Public Const CreationDate As String = "MFHACAP77"
+            Public Const InitialDate As String = "MFHAINI77"
+            Public Const FinalDate As String = "MFHAFIN77"
+            Public Const Message As String = "MMENSAJE77"
+            Public Const SenderId As String = "MSENDER77"
+            Public Const RequireConfirmation As String = "MCONFIRM77"
+            Public Const Asunto As String = "mAsunto"
+            Public Const Ubicacion As String = "mUbicacion"
+            Public Const ScheduleCode As String = "ScheduleCode"
+            Public Const HTMLField As String = "HTMLField"
+            Public Const IdConfirmationMessage As String = "MCIDCONFIRM77"
+            Public Const IdReferencedMessage As String = "MIDREF77"
+            Public Const ReadDate As String = "MFHALEC77"
+            Public Const ReadConfirmationDate As String = "MFHACONF77"
+            Public Const DeletedBySender As String = "MBORORI77"
+        End Class
+
 
         Private _initialdate As DateTime
 

@@ -13,6 +13,19 @@ Namespace DORVOVIK.EntityObjects
 #End Region
 
         ''' <summary>
+        ''' Columnas de la tabla de permisos por sistema (PERMISOS99).
+        ''' </summary>
+        Public Class FieldName
+            Public Const TableName As String = "PERMISOS99"
+            Public Const Id As String = "ID"
+            Public Const Index As String = "PERMISO"
+            Public Const Description As String = "DESPERMIT"
+            Public Const SystemId As String = "CVESIST"
+            Public Const UserDefault As String = "DEFUSR"
+            Public Const Group As String = "GRUPO"
+        End Class
+
+        ''' <summary>
         ''' Identifica al sistema al cual pertenece este permiso.
         ''' </summary>
         Public Property SystemId() As Int32

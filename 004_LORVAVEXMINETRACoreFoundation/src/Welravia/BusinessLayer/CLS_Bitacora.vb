@@ -104,7 +104,7 @@ Namespace Welravia.BusinessLayer
             Return Me.jr.GetSCCBitacora(ConnectionString)
         End Function
 
-        Public Function GetBitacora(ByVal Row As Data.DataRow) As CLS_BitacoraInfo
+        Public Function GetBitacora(ByVal Row As DataRow) As CLS_BitacoraInfo
             Return Me.jr.GetBitacora(Row)
         End Function
 

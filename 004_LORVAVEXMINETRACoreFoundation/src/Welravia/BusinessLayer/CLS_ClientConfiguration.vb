@@ -17,7 +17,7 @@ Namespace Welravia.BusinessLayer
         ''' Each instance owns its own data-layer object. The connection string set here applies
         ''' only to that object.
         ''' </summary>
-        Private _CLS_CONFIG99 As New CLS_CONFIG99
+        Private _CLS_CONFIG99 As New Welravia.DataLayer.CLS_CONFIG99
 
         ''' <summary>
         ''' Propriedade ConnectionString

@@ -44,6 +44,14 @@ Namespace Common.EntityObjects
             ''' </summary>
             MesProcesoSinf
             AnioProcesoSinf
+            ''' <summary>
+            ''' Contraer los importes de trabajo (variable de proyecto CollapseDGOnWorkingAmounts)
+            ''' </summary>
+            CollapseDGWorkingAmounts
+            ''' <summary>
+            ''' Contraer las diferencias de trabajo (variable de proyecto CollapseDGOnWorkingDifference)
+            ''' </summary>
+            CollapseDGWorkingDifference
         End Enum
 
         ''' <summary>

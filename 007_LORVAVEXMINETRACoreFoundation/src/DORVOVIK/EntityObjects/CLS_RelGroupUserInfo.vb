@@ -15,6 +15,7 @@ Namespace DORVOVIK.EntityObjects
         Public Enum eStatus
             Active
             Inactive
+            Activo = Active
         End Enum
 
         ''' <summary>

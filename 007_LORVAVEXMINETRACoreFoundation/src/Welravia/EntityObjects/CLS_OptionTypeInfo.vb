@@ -27,6 +27,8 @@ Namespace Welravia.EntityObjects
             IntegradorV2
             ControlCalendario
             DLL
+            ' Elemento sin definir: el primer valor (None), para los registros sin tipo de opción.
+            IndefinidoFirstValue = None
         End Enum
     End Class
 End Namespace
