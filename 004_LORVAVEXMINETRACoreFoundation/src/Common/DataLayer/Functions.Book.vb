@@ -75,40 +75,6 @@ Namespace Common.DataLayer
             Next
         End Sub
 
-        ''' <summary>
-        ''' INSERT de los campos (y del campo de liga, si lo hay) con un parámetro por valor.
-        ''' </summary>
-        Public Shared Function InsertStatement(TableName As String, Fields As List(Of CLS_FieldValues), Link As CLS_FieldValues, Parameters As List(Of SqlParameter)) As String
-            Dim All As New List(Of CLS_FieldValues)
-            If Link IsNot Nothing Then All.Add(Link)
-            If Fields IsNot Nothing Then All.AddRange(Fields)
-            If All.Count = 0 Then Throw New ArgumentException("No hay campos que guardar.", NameOf(Fields))
-            Dim Columns As New List(Of String)
-            Dim Values As New List(Of String)
-            For Each Field As CLS_FieldValues In All
-                Dim Name As String = "@p" & Parameters.Count
-                Columns.Add(QuoteName(Field.FieldName))
-                Values.Add(Name)
-                Parameters.Add(New SqlParameter(Name, Field.DbValue()))
-            Next
-            Return String.Format("INSERT INTO {0} ({1}) VALUES ({2})", QuoteName(TableName), String.Join(", ", Columns), String.Join(", ", Values))
-        End Function
-
-        ''' <summary>
-        ''' UPDATE del encabezado Id con un parámetro por valor.
-        ''' </summary>
-        Public Shared Function UpdateStatement(TableName As String, Fields As List(Of CLS_FieldValues), Id As Integer, Parameters As List(Of SqlParameter)) As String
-            If Fields Is Nothing OrElse Fields.Count = 0 Then Throw New ArgumentException("No hay campos que guardar.", NameOf(Fields))
-            Dim Assignments As New List(Of String)
-            For Each Field As CLS_FieldValues In Fields
-                Dim Name As String = "@p" & Parameters.Count
-                Assignments.Add(QuoteName(Field.FieldName) & " = " & Name)
-                Parameters.Add(New SqlParameter(Name, Field.DbValue()))
-            Next
-            Parameters.Add(New SqlParameter("@Id", Id))
-            Return String.Format("UPDATE {0} SET {1} WHERE [Id] = @Id", QuoteName(TableName), String.Join(", ", Assignments))
-        End Function
-
         Private Shared Function BookTable(TableName As String, BookName As String) As String
             If String.IsNullOrWhiteSpace(TableName) Then Throw New Exception(String.Format("No existe el libro {0} en el sistema", BookName))
             Return TableName
