@@ -7,7 +7,7 @@ Namespace Common.DataLayer
 
         ''' <summary>
         ''' Da de alta un renglón del libro: el encabezado con Fields y, debajo, un renglón de detalle
-        ''' por cada lista de Details (ligado por la columna [encabezado]Id). Todo en una transacción;
+        ''' por cada lista de Details (ligado por CLS_MAESTRA.LinkColumnOf, la columna [encabezado]Id). Todo en una transacción;
         ''' devuelve el Id del encabezado.
         ''' </summary>
         Public Shared Function InsertinBook(BookName As String, Fields As List(Of CLS_FieldValues), Details As List(Of List(Of CLS_FieldValues)), ConnectionString As String) As Integer
@@ -59,7 +59,7 @@ Namespace Common.DataLayer
             Dim Result As Integer = Transact.ExecuteNonQuery(Sql, Parameters.ToArray())
             If Details IsNot Nothing Then
                 Dim DetailTable As String = BookTable(Tables.GetDetailTableName(BookName), BookName)
-                Transact.ExecuteNonQuery(String.Format("DELETE FROM {0} WHERE {1} = @Id", QuoteName(DetailTable), QuoteName(HeaderTable & "Id")), New SqlParameter("@Id", Id))
+                Transact.ExecuteNonQuery(String.Format("DELETE FROM {0} WHERE {1} = @Id", QuoteName(DetailTable), QuoteName(CLS_MAESTRA.LinkColumnOf(HeaderTable))), New SqlParameter("@Id", Id))
                 InsertDetails(Tables, BookName, HeaderTable, Id, Details, Transact)
             End If
             Return Result
@@ -68,7 +68,7 @@ Namespace Common.DataLayer
         Private Shared Sub InsertDetails(Tables As CLS_MAESTRA, BookName As String, HeaderTable As String, Id As Integer, Details As List(Of List(Of CLS_FieldValues)), Transact As CLS_SqlCommandWithTransaction)
             If Details Is Nothing OrElse Details.Count = 0 Then Return
             Dim DetailTable As String = BookTable(Tables.GetDetailTableName(BookName), BookName)
-            Dim Link As New CLS_FieldValues(HeaderTable & "Id", Id, FieldType.Numero)
+            Dim Link As New CLS_FieldValues(CLS_MAESTRA.LinkColumnOf(HeaderTable), Id, FieldType.Numero)
             For Each Detail As List(Of CLS_FieldValues) In Details
                 Dim Parameters As New List(Of SqlParameter)
                 Transact.ExecuteNonQuery(InsertStatement(DetailTable, Detail, Link, Parameters), Parameters.ToArray())
