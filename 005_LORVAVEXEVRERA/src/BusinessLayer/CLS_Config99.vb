@@ -291,6 +291,19 @@ Public Class CLS_Config99
             _WelraviaConnectionString = value
         End Set
     End Property
+    ''' <summary>
+    ''' The database the system connection string names (its Initial Catalog), or DbSystem when
+    ''' that string cannot be parsed.
+    ''' </summary>
+    Public ReadOnly Property SystemDatabaseName As String
+        Get
+            Try
+                Return New SqlClient.SqlConnectionStringBuilder(_SystemConnectionString).InitialCatalog
+            Catch ex As ArgumentException
+                Return _DbSystem
+            End Try
+        End Get
+    End Property
     Public Property LicenseServer As String
         Get
             Return _LicenseServer

@@ -8,10 +8,11 @@ Namespace Classes
 Public Class CLS_SISTEMA
 
     ''' <summary>
-    ''' Every system; CLAVESIS repeats CLAVE_SISTEMA under the name the user classes read.
+    ''' Every system. CLAVESIS and IDUSUARIO repeat CLAVE_SISTEMA and ID_SIST under the names the
+    ''' products' user classes read the system's key and id from.
     ''' </summary>
     Public Shared Function GetAllSistemas_() As DataTable
-        Return SqlHelper.ExecuteDatatable("SELECT ID_SIST, CLAVE_SISTEMA, CLAVE_SISTEMA AS CLAVESIS FROM SISTEMA ORDER BY ID_SIST", [GLOBAL].CONFIG.PassConnectionString)
+        Return SqlHelper.ExecuteDatatable("SELECT ID_SIST, CLAVE_SISTEMA, CLAVE_SISTEMA AS CLAVESIS, ID_SIST AS IDUSUARIO FROM SISTEMA ORDER BY ID_SIST", [GLOBAL].CONFIG.PassConnectionString)
     End Function
 
     ''' <summary>

@@ -6,7 +6,7 @@ Namespace Common.BusinessLayer
 Public Class CLS_SQL
 
     Public Shared Function TableExists(ByVal TableName As String, ByVal ConnectionString As String) As Boolean
-        Return DataAccess.SQL.SQLDisconectedSchema.TableExists(TableName, ConnectionString)
+        Return PROCNASA.DataAccess.SQL.SQLDisconectedSchema.TableExists(TableName, ConnectionString)
     End Function
 
     Public Shared Function CreateDatabase(ByVal Server As String, ByVal UserName As String, ByVal Password As String, ByVal Database As String) As Boolean
@@ -20,7 +20,7 @@ Public Class CLS_SQL
     ''' </summary>
     Public Shared Function MachineIsDatabaseServer(ByVal Server As String, ByVal UserName As String, ByVal Password As String, ByVal Database As String) As Boolean
         Dim machine As String = Environment.MachineName
-        Dim dbserver As String = DataAccess.SQL.SQLFunctions.GetSQLServerName(Server, UserName, Password, Database)
+        Dim dbserver As String = PROCNASA.DataAccess.SQL.SQLFunctions.GetSQLServerName(Server, UserName, Password, Database)
         If dbserver.Length >= machine.Length Then
             dbserver = dbserver.Substring(0, machine.Length)
         Else
