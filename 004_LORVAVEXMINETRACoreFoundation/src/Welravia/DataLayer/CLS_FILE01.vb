@@ -151,17 +151,21 @@ Namespace Welravia.DataLayer
         End Function
 
         ''' <summary>
-        ''' Las opciones de los menús que el usuario tiene permitidos por sus iniciales, su puesto o sus
-        ''' grupos (CLS_MenuPermitions.GetAllUserPermitions).
+        ''' Las opciones de los menús que el usuario tiene permitidos por sus iniciales, por su puesto o
+        ''' por su grupo (los permisos de menú de CLS_MenuPermitions).
         ''' </summary>
         Public Function GetOptionTableForUSer(Initials As String, PositionCode As String, GroupCode As String) As DataTable
             Dim Options As DataTable = GetOptionTable(False)
-            Dim Permitions As DataTable = (New CLS_MenuPermitions(ConnectionString)).GetAllUserPermitions(Initials, PositionCode, GroupCode)
+            Dim Permitions As New CLS_MenuPermitions(ConnectionString)
             Dim Allowed As New HashSet(Of Integer)
-            For Each row As DataRow In Permitions.Rows
-                If Not IsDBNull(row("ITEM_ID")) AndAlso Not IsDBNull(row("TIENE_PERMISOS")) AndAlso CInt(row("TIENE_PERMISOS")) <> 0 Then
-                    Allowed.Add(CInt(row("ITEM_ID")))
-                End If
+            For Each Granted As DataTable In {Permitions.GetMenuPermitionsByUser(If(Initials, String.Empty)),
+                                              Permitions.GetMenuPermitionByPositionCode(If(PositionCode, String.Empty)),
+                                              Permitions.GetMenuPermitionByGroupCode(If(GroupCode, String.Empty))}
+                For Each row As DataRow In Granted.Rows
+                    If Not IsDBNull(row("ITEM_ID")) AndAlso Not IsDBNull(row("TIENE_PERMISOS")) AndAlso CInt(row("TIENE_PERMISOS")) <> 0 Then
+                        Allowed.Add(CInt(row("ITEM_ID")))
+                    End If
+                Next
             Next
             For Each row As DataRow In Options.Select()
                 If Not Allowed.Contains(CInt(row("ID"))) Then row.Delete()
