@@ -42,6 +42,11 @@ Public Module [GLOBAL]
     ''' </summary>
     Public ForceUseOldEncrypt As Boolean = False
 
+    ''' <summary>
+    ''' Skin and culture of the user's windows; Apply puts them in force.
+    ''' </summary>
+    Public Customization As New Global.LORVAVEX.CLS_Customization
+
     Public Const MDI_FORM_CAPTION As String = "Welravia"
 
     ''' <summary>
