@@ -63,6 +63,8 @@ Namespace DevExpress.Utils
             Items.Clear()
             If Not String.IsNullOrEmpty(args.Title.Text) Then Items.Add(New ToolTipTitleItem With {.Text = args.Title.Text})
             If Not String.IsNullOrEmpty(args.Contents.Text) Then Items.Add(New ToolTipItem With {.Text = args.Contents.Text})
+            If args.ShowFooterSeparator Then Items.Add(New ToolTipSeparatorItem())
+            If Not String.IsNullOrEmpty(args.Footer.Text) Then Items.Add(New ToolTipItem With {.Text = args.Footer.Text})
         End Sub
 
         Friend Function GetText() As String
@@ -70,9 +72,33 @@ Namespace DevExpress.Utils
         End Function
     End Class
 
+    ''' <summary>Shows the text of a control's SuperToolTip as its tooltip.</summary>
+    Friend NotInheritable Class SuperTipProvider
+        Private Shared ReadOnly Tips As New ToolTip()
+        Private Shared ReadOnly Assigned As New System.Runtime.CompilerServices.ConditionalWeakTable(Of Control, SuperToolTip)
+
+        Friend Shared Function GetSuperTip(control As Control) As SuperToolTip
+            Dim tip As SuperToolTip = Nothing
+            Assigned.TryGetValue(control, tip)
+            Return tip
+        End Function
+
+        Friend Shared Sub SetSuperTip(control As Control, tip As SuperToolTip)
+            Dim known As SuperToolTip = Nothing
+            If Assigned.TryGetValue(control, known) Then
+                Assigned.Remove(control)
+            Else
+                AddHandler control.MouseEnter, Sub() Tips.SetToolTip(control, If(GetSuperTip(control)?.GetText(), String.Empty))
+            End If
+            If tip IsNot Nothing Then Assigned.Add(control, tip)
+        End Sub
+    End Class
+
     Public Class SuperToolTipSetupArgs
         Public ReadOnly Property Title As New ToolTipItem
         Public ReadOnly Property Contents As New ToolTipItem
+        Public ReadOnly Property Footer As New ToolTipItem
+        Public Property ShowFooterSeparator As Boolean
     End Class
 
     Public Class AppearanceOptions
@@ -81,6 +107,7 @@ Namespace DevExpress.Utils
         Public Property UseBackColor As Boolean
         Public Property UseTextOptions As Boolean
         Public Property UseImage As Boolean
+        Public Property UseBorderColor As Boolean
     End Class
 
     Public Class TextOptions
@@ -128,6 +155,20 @@ Namespace DevExpress.Utils
             Set(value As Color)
                 _backColor = value
                 Options.UseBackColor = True
+                RaiseEvent Changed(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        Public Property BorderColor As Color = Color.Empty
+
+        Private _image As Image
+        Public Property Image As Image
+            Get
+                Return _image
+            End Get
+            Set(value As Image)
+                _image = value
+                Options.UseImage = True
                 RaiseEvent Changed(Me, EventArgs.Empty)
             End Set
         End Property
@@ -202,6 +243,12 @@ Namespace DevExpress.Utils
             _keys.Add(String.Empty)
         End Sub
 
+        Friend Sub Insert(index As Integer, image As Image, name As String)
+            index = Math.Max(0, Math.Min(index, _images.Count))
+            _images.Insert(index, image)
+            _keys.Insert(index, name)
+        End Sub
+
         Public Sub SetKeyName(index As Integer, name As String)
             While _images.Count <= index
                 Add(Nothing)
@@ -235,6 +282,10 @@ Namespace DevExpress.Utils
 
         Public Sub AddImage(image As Image)
             Images.Add(image)
+        End Sub
+
+        Public Sub InsertImage(image As Image, name As String, resourceType As Type, index As Integer)
+            Images.Insert(index, image, name)
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

@@ -67,6 +67,7 @@ Namespace DevExpress.XtraBars
 
     Public Class BarItemImageOptions
         Public Property Image As Image
+        Public Property LargeImage As Image
         Public Property ImageIndex As Integer = -1
         Public Property LargeImageIndex As Integer = -1
         Public Property DisabledImageIndex As Integer = -1
@@ -197,6 +198,7 @@ Namespace DevExpress.XtraBars
 
         Private Function GetImage() As Image
             If ImageOptions.Image IsNot Nothing Then Return ImageOptions.Image
+            If ImageOptions.LargeImage IsNot Nothing Then Return ImageOptions.LargeImage
             If OwnerRibbon Is Nothing Then Return Nothing
             Return If(ImageCollection.GetImage(OwnerRibbon.Images, ImageIndex), ImageCollection.GetImage(OwnerRibbon.LargeImages, LargeImageIndex))
         End Function

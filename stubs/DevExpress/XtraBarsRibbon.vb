@@ -106,8 +106,20 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Friend Event Changed As EventHandler
 
+        Private _visible As Boolean = True
+
         Public Property Name As String = String.Empty
         Public ReadOnly Property Groups As New NotifyingCollection(Of RibbonPageGroup)
+
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                RaiseEvent Changed(Me, EventArgs.Empty)
+            End Set
+        End Property
 
         Public Property Text As String
             Get
@@ -130,10 +142,24 @@ Namespace DevExpress.XtraBars.Ribbon
             Me.Text = text
         End Sub
 
+        Private _visible As Boolean = True
+
+        Friend Event Changed As EventHandler
+
         Public Property Name As String = String.Empty
         Public Property Text As String = String.Empty
         Public Property ShowCaptionButton As Boolean = True
         Public ReadOnly Property ItemLinks As New BarItemLinkCollection
+
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                RaiseEvent Changed(Me, EventArgs.Empty)
+            End Set
+        End Property
     End Class
 
     Public Class RibbonQuickAccessToolbar
@@ -294,9 +320,14 @@ Namespace DevExpress.XtraBars.Ribbon
                 Next
                 For Each page In Pages
                     If _watchedPages.Add(page) Then AddHandler page.Changed, AddressOf OnContentChanged
+                    If Not page.Visible Then Continue For
                     Dim strip As New ToolStrip() With {.Dock = DockStyle.Fill, .GripStyle = ToolStripGripStyle.Hidden}
                     For Each group In page.Groups
-                        If _watchedGroups.Add(group) Then AddHandler group.ItemLinks.Changed, AddressOf OnContentChanged
+                        If _watchedGroups.Add(group) Then
+                            AddHandler group.ItemLinks.Changed, AddressOf OnContentChanged
+                            AddHandler group.Changed, AddressOf OnContentChanged
+                        End If
+                        If Not group.Visible Then Continue For
                         If strip.Items.Count > 0 Then strip.Items.Add(New ToolStripSeparator())
                         strip.Items.Add(New ToolStripLabel(group.Text) With {.ForeColor = SystemColors.GrayText})
                         BarItem.AddLinks(strip.Items, group.ItemLinks, False)
@@ -305,7 +336,7 @@ Namespace DevExpress.XtraBars.Ribbon
                     pageTab.Controls.Add(strip)
                     _tabs.TabPages.Add(pageTab)
                 Next
-                If _selectedPage Is Nothing OrElse Not Pages.Contains(_selectedPage) Then _selectedPage = Pages.FirstOrDefault()
+                If _selectedPage Is Nothing OrElse Not Pages.Contains(_selectedPage) OrElse Not _selectedPage.Visible Then _selectedPage = Pages.FirstOrDefault(Function(p) p.Visible)
                 For Each shownTab As TabPage In _tabs.TabPages
                     If shownTab.Tag Is _selectedPage Then _tabs.SelectedTab = shownTab
                 Next
@@ -349,11 +380,29 @@ Namespace DevExpress.XtraBars.Alerter
             Me.AlertForm = alertForm
         End Sub
         Public ReadOnly Property AlertForm As AlertForm
+        Public ReadOnly Property Buttons As AlertFormButtons
+            Get
+                Return AlertForm.Buttons
+            End Get
+        End Property
     End Class
 
     Public Delegate Sub AlertFormLoadEventHandler(sender As Object, e As AlertFormLoadEventArgs)
 
+    ''' <summary>A button of an alert window; a pin button that is down keeps the window open.</summary>
     Public Class AlertButton
+        Friend Event DownChanged As EventHandler
+
+        Public ReadOnly Property Down As Boolean
+
+        Public Sub SetDown(down As Boolean)
+            _Down = down
+            RaiseEvent DownChanged(Me, EventArgs.Empty)
+        End Sub
+    End Class
+
+    Public Class AlertFormButtons
+        Public ReadOnly Property PinButton As New AlertButton
     End Class
 
     ''' <summary>The small window of an alert: caption and text, at the bottom right of the screen.</summary>
@@ -381,10 +430,12 @@ Namespace DevExpress.XtraBars.Alerter
             AddHandler Click, Sub() control.OnAlertClick(Me)
             _timer.Interval = Math.Max(1, control.AutoFormDelay)
             AddHandler _timer.Tick, Sub() Close()
+            AddHandler Buttons.PinButton.DownChanged, Sub() _timer.Enabled = Not Buttons.PinButton.Down
             _timer.Start()
         End Sub
 
         Public ReadOnly Property Info As AlertInfo
+        Public ReadOnly Property Buttons As New AlertFormButtons
 
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing Then _timer.Dispose()

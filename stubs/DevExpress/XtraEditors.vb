@@ -27,9 +27,66 @@ Namespace DevExpress.XtraEditors
         Center
     End Enum
 
+    ''' <summary>A form; its Appearance sets its font and colours, and its image is the background.</summary>
     Public Class XtraForm
         Inherits Form
+
+        Public Sub New()
+            IconOptions = New FormIconOptions(Me)
+            AddHandler Appearance.Changed, Sub()
+                                               Appearance.ApplyTo(Me)
+                                               If Appearance.Image IsNot Nothing Then BackgroundImage = Appearance.Image
+                                           End Sub
+        End Sub
+
         Public ReadOnly Property LookAndFeel As New UserLookAndFeel
+        Public ReadOnly Property Appearance As New AppearanceObject
+        Public ReadOnly Property IconOptions As FormIconOptions
+
+        Public Property BackgroundImageStore As Image
+            Get
+                Return BackgroundImage
+            End Get
+            Set(value As Image)
+                BackgroundImage = value
+            End Set
+        End Property
+
+        Public Property BackgroundImageLayoutStore As ImageLayout
+            Get
+                Return BackgroundImageLayout
+            End Get
+            Set(value As ImageLayout)
+                BackgroundImageLayout = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>The icon of an XtraForm and whether it shows.</summary>
+    Public Class FormIconOptions
+        Private ReadOnly _form As Form
+
+        Friend Sub New(form As Form)
+            _form = form
+        End Sub
+
+        Public Property Icon As Icon
+            Get
+                Return _form.Icon
+            End Get
+            Set(value As Icon)
+                If value IsNot Nothing Then _form.Icon = value
+            End Set
+        End Property
+
+        Public Property ShowIcon As Boolean
+            Get
+                Return _form.ShowIcon
+            End Get
+            Set(value As Boolean)
+                _form.ShowIcon = value
+            End Set
+        End Property
     End Class
 
     Public Class XtraUserControl
@@ -41,7 +98,9 @@ Namespace DevExpress.XtraEditors
         Inherits Panel
         Public Sub New()
             AutoScroll = True
+            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
         End Sub
+        Public ReadOnly Property Appearance As New AppearanceObject
     End Class
 
     Public Class PanelControl
@@ -147,11 +206,24 @@ Namespace DevExpress.XtraEditors
 
         Public Sub New()
             ImageOptions = New SimpleButtonImageOptions(Me)
-            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
+            AddHandler Appearance.Changed, Sub()
+                                               Appearance.ApplyTo(Me)
+                                               If Appearance.Image IsNot Nothing Then Image = Appearance.Image
+                                           End Sub
         End Sub
 
         Public Shadows ReadOnly Property Appearance As New AppearanceObject
         Public ReadOnly Property ImageOptions As SimpleButtonImageOptions
+        Public Property StyleController As Object
+
+        Public Property SuperTip As SuperToolTip
+            Get
+                Return SuperTipProvider.GetSuperTip(Me)
+            End Get
+            Set(value As SuperToolTip)
+                SuperTipProvider.SetSuperTip(Me, value)
+            End Set
+        End Property
 
         Public Property AllowFocus As Boolean
             Get
@@ -175,6 +247,15 @@ Namespace DevExpress.XtraEditors
         Public Property StyleController As Object
         Public Property MenuManager As Object
 
+        Public Property SuperTip As SuperToolTip
+            Get
+                Return SuperTipProvider.GetSuperTip(Me)
+            End Get
+            Set(value As SuperToolTip)
+                SuperTipProvider.SetSuperTip(Me, value)
+            End Set
+        End Property
+
         Public Property EditValue As Object
             Get
                 Return Text
@@ -183,6 +264,11 @@ Namespace DevExpress.XtraEditors
                 Text = If(value Is Nothing OrElse IsDBNull(value), String.Empty, value.ToString())
             End Set
         End Property
+    End Class
+
+    ''' <summary>A text editor holding a link.</summary>
+    Public Class HyperLinkEdit
+        Inherits TextEdit
     End Class
 
     ''' <summary>A check box; Properties.Caption is its text.</summary>
@@ -196,6 +282,15 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property Properties As RepositoryItemCheckEdit
         Public Property StyleController As Object
         Public Property MenuManager As Object
+
+        Public Property SuperTip As SuperToolTip
+            Get
+                Return SuperTipProvider.GetSuperTip(Me)
+            End Get
+            Set(value As SuperToolTip)
+                SuperTipProvider.SetSuperTip(Me, value)
+            End Set
+        End Property
 
         Public Property EditValue As Object
             Get
@@ -255,7 +350,9 @@ Namespace DevExpress.XtraEditors
             Controls.Clear()
             Dim top = 4
             For index = 0 To Properties.Items.Count - 1
-                Dim button As New RadioButton() With {.Text = Properties.Items(index).Description, .Tag = index, .AutoSize = True, .Location = New Point(6, top), .Checked = index = _selectedIndex}
+                Dim item = Properties.Items(index)
+                Dim button As New RadioButton() With {.Text = item.Description, .Tag = index, .AutoSize = True, .Location = New Point(6, top), .Checked = index = _selectedIndex, .Enabled = item.Enabled}
+                AddHandler item.EnabledChanged, Sub() button.Enabled = item.Enabled
                 AddHandler button.CheckedChanged, Sub(sender, e)
                                                       If Not _updating AndAlso CType(sender, RadioButton).Checked Then SelectedIndex = CInt(CType(sender, RadioButton).Tag)
                                                   End Sub
@@ -334,12 +431,32 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     Public Class RadioGroupItem
+        Private _enabled As Boolean = True
+
         Public Sub New(value As Object, description As String)
             Me.Value = value
             Me.Description = description
         End Sub
+
+        Public Sub New(value As Object, description As String, enabled As Boolean)
+            Me.New(value, description)
+            _enabled = enabled
+        End Sub
+
+        Friend Event EnabledChanged As EventHandler
+
         Public Property Value As Object
         Public Property Description As String
+
+        Public Property Enabled As Boolean
+            Get
+                Return _enabled
+            End Get
+            Set(value As Boolean)
+                _enabled = value
+                RaiseEvent EnabledChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
     End Class
 
 
@@ -354,6 +471,7 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public Property Name As String = String.Empty
         Public Property AutoHeight As Boolean = True
+        Public Property AllowFocused As Boolean = True
         Public Overridable Property [ReadOnly] As Boolean
         Public ReadOnly Property Appearance As New AppearanceObject
 
@@ -436,6 +554,7 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public Property CheckStyle As CheckStyles
         Public Property GlyphAlignment As HorzAlignment
+        Public ReadOnly Property ImageOptions As New CheckEditImageOptions
 
         Public Property Caption As String
             Get
@@ -445,6 +564,12 @@ Namespace DevExpress.XtraEditors.Repository
                 _owner.Text = value
             End Set
         End Property
+    End Class
+
+    Public Class CheckEditImageOptions
+        Public Property ImageChecked As Image
+        Public Property ImageUnchecked As Image
+        Public Property ImageGrayed As Image
     End Class
 
     Public Class RepositoryItemRadioGroup

@@ -75,6 +75,7 @@ Namespace DevExpress.XtraGrid
             AddHandler _grid.CellContentClick, AddressOf Grid_CellContentClick
             AddHandler _grid.DoubleClick, Sub(sender, e) _mainView?.RaiseDoubleClick(e)
             AddHandler _grid.Click, Sub(sender, e) _mainView?.RaiseClick(e)
+            AddHandler _grid.EditingControlShowing, Sub(sender, e) TryCast(_mainView, ColumnView)?.RaiseShownEditor()
         End Sub
 
         Friend ReadOnly Property Grid As DataGridView
@@ -146,6 +147,10 @@ Namespace DevExpress.XtraGrid
                 For Each column In view.Columns.Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex)
                     _grid.Columns.Add(column.CreateGridColumn(properties?.Find(column.FieldName, True)))
                 Next
+                Dim selector = view.CheckBoxSelectorField()
+                If selector IsNot Nothing AndAlso Not _grid.Columns.Cast(Of DataGridViewColumn).Any(Function(c) c.DataPropertyName = selector) Then
+                    _grid.Columns.Insert(0, New DataGridViewCheckBoxColumn() With {.DataPropertyName = selector, .HeaderText = String.Empty, .Width = 30})
+                End If
             End If
             If view IsNot Nothing Then
                 _grid.ReadOnly = Not view.OptionsBehavior.Editable
@@ -205,6 +210,8 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property AllowMove As Boolean = True
         Public Property AllowFocus As Boolean = True
         Public Property AllowGroup As DefaultBoolean = DefaultBoolean.Default
+        Public Property AllowShowHide As Boolean = True
+        Public Property ShowInCustomizationForm As Boolean = True
     End Class
 
     ''' <summary>A column of a view: the field it shows, its caption, place, width and editor.</summary>
@@ -256,6 +263,10 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property ColumnEdit As RepositoryItem
         Public Property UnboundType As UnboundColumnType
         Public Property UnboundExpression As String
+        Public Property ToolTip As String
+        Public Property CustomizationCaption As String
+        Public ReadOnly Property OptionsFilter As New Global.DevExpress.XtraGrid.Views.Base.OptionsFilter
+        Public ReadOnly Property Summary As New NotifyingCollection(Of GridSummaryItem)
         Public ReadOnly Property OptionsColumn As New OptionsColumn
         Public ReadOnly Property AppearanceCell As New AppearanceObject
         Public ReadOnly Property AppearanceHeader As New AppearanceObject
@@ -282,6 +293,7 @@ Namespace DevExpress.XtraGrid.Columns
             If AppearanceCell.Font IsNot Nothing Then shown.DefaultCellStyle.Font = AppearanceCell.Font
             If AppearanceCell.TextOptions.HAlignment = HorzAlignment.Center Then shown.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             If TypeOf ColumnEdit Is RepositoryItemMemoEdit Then shown.DefaultCellStyle.WrapMode = DataGridViewTriState.True
+            shown.ToolTipText = ToolTip
             shown.Tag = Me
             Return shown
         End Function
@@ -363,6 +375,24 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Property MultiSelect As Boolean
         Public Property EnableAppearanceFocusedCell As Boolean = True
         Public Property MultiSelectMode As Global.DevExpress.XtraGrid.Views.Grid.GridMultiSelectMode
+        Public Property CheckBoxSelectorField As String
+        Public Property ShowCheckBoxSelectorInColumnHeader As DefaultBoolean
+    End Class
+
+    Public Class OptionsFind
+        Public Property AllowFindPanel As Boolean = True
+    End Class
+
+    Public Class OptionsDetail
+        Public Property ShowDetailTabs As Boolean = True
+    End Class
+
+    ''' <summary>The editor of the cell being edited; its Properties act on the cell's text box.</summary>
+    Public Class CellEditor
+        Friend Sub New(editor As TextBox)
+            Properties = New RepositoryItemTextEdit(editor)
+        End Sub
+        Public ReadOnly Property Properties As RepositoryItemTextEdit
     End Class
 
     Public Class OptionsView
@@ -420,12 +450,45 @@ Namespace DevExpress.XtraGrid.Views.Base
             Columns = New GridColumnCollection(Me)
         End Sub
 
+        Public Event ShownEditor As EventHandler
+
         Public ReadOnly Property Columns As GridColumnCollection
-        Public ReadOnly Property SortInfo As New Collection(Of GridColumnSortInfo)
+        Public ReadOnly Property SortInfo As New NotifyingCollection(Of GridColumnSortInfo)
         Public ReadOnly Property OptionsBehavior As New OptionsBehavior
         Public ReadOnly Property OptionsSelection As New OptionsSelection
         Public ReadOnly Property OptionsView As New OptionsView
         Public ReadOnly Property OptionsFilter As New OptionsFilter
+
+        ''' <summary>The field whose check box selects a row, when rows are selected by check boxes.</summary>
+        Friend Function CheckBoxSelectorField() As String
+            If OptionsSelection.MultiSelectMode <> Global.DevExpress.XtraGrid.Views.Grid.GridMultiSelectMode.CheckBoxRowSelect OrElse String.IsNullOrEmpty(OptionsSelection.CheckBoxSelectorField) Then Return Nothing
+            Return OptionsSelection.CheckBoxSelectorField
+        End Function
+
+        ''' <summary>The selected rows: those checked in the selector field, else those selected in the grid.</summary>
+        Public Function GetSelectedRows() As Integer()
+            If GridControl Is Nothing Then Return New Integer() {}
+            Dim selector = CheckBoxSelectorField()
+            If selector IsNot Nothing Then
+                Return Enumerable.Range(0, RowCount).Where(Function(h)
+                                                               Dim value = GetRowCellValue(h, selector)
+                                                               Return value IsNot Nothing AndAlso Not IsDBNull(value) AndAlso CBool(value)
+                                                           End Function).ToArray()
+            End If
+            Return GridControl.Grid.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).OrderBy(Function(i) i).ToArray()
+        End Function
+
+        Public Function GetDataSourceRowIndex(rowHandle As Integer) As Integer
+            Return If(rowHandle >= 0 AndAlso rowHandle < RowCount, rowHandle, -1)
+        End Function
+
+        ''' <summary>The editor of the cell being edited, or Nothing.</summary>
+        Public ReadOnly Property ActiveEditor As CellEditor
+            Get
+                Dim editor = TryCast(GridControl?.Grid.EditingControl, TextBox)
+                Return If(editor Is Nothing, Nothing, New CellEditor(editor))
+            End Get
+        End Property
 
         Private ReadOnly Property Rows As DataGridViewRowCollection
             Get
@@ -451,6 +514,10 @@ Namespace DevExpress.XtraGrid.Views.Base
                 If cell IsNot Nothing Then grid.CurrentCell = cell
             End Set
         End Property
+
+        Friend Sub RaiseShownEditor()
+            RaiseEvent ShownEditor(Me, EventArgs.Empty)
+        End Sub
 
         Friend Sub OnColumnsChanged()
             If GridControl IsNot Nothing AndAlso GridControl.MainView Is Me Then GridControl.ShowData()
@@ -556,7 +623,15 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Inherits Global.DevExpress.XtraGrid.Views.Base.ColumnView
 
         Public Property GroupPanelText As String
+        Public Property GroupCount As Integer
         Public ReadOnly Property GroupSummary As New GridSummaryItemCollection
+        Public ReadOnly Property OptionsFind As New Global.DevExpress.XtraGrid.Views.Base.OptionsFind
+        Public ReadOnly Property OptionsDetail As New Global.DevExpress.XtraGrid.Views.Base.OptionsDetail
+
+        ''' <summary>The grid shows no group rows, so no row is one.</summary>
+        Public Function IsGroupRow(rowHandle As Integer) As Boolean
+            Return False
+        End Function
     End Class
 
     Public Class GridSummaryItemCollection
@@ -599,18 +674,61 @@ Namespace DevExpress.XtraGrid.Views.Layout
         Text
     End Enum
 
-    ''' <summary>A card view; here its cards are the rows of the grid.</summary>
+    Public Class LayoutViewAppearances
+        Public ReadOnly Property Card As New AppearanceObject
+    End Class
+
+    Public Class OptionsCustomization
+        Public Property AllowFilter As Boolean = True
+        Public Property AllowSort As Boolean = True
+    End Class
+
+    Public Class OptionsItemText
+        Public Property AlignMode As FieldTextAlignMode
+        Public Property TextToControlDistance As Integer
+    End Class
+
+    Public Class OptionsMultiRecordMode
+        Public Property MaxCardColumns As Integer
+        Public Property MaxCardRows As Integer
+        Public Property MultiRowScrollBarOrientation As ScrollBarOrientation
+    End Class
+
+    Public Class LayoutViewOptionsView
+        Public Property AnimationType As Global.DevExpress.XtraGrid.Views.Base.GridAnimationType
+        Public Property ShowCardCaption As Boolean = True
+        Public Property ShowHeaderPanel As Boolean = True
+        Public Property ViewMode As LayoutViewMode
+    End Class
+
+    Public Class OptionsField
+        Public Property SortFilterButtonShowMode As SortFilterButtonShowMode
+    End Class
+
+    ''' <summary>A card view; here its cards are the rows of the grid and the card settings are kept only.</summary>
     Public Class LayoutView
         Inherits Global.DevExpress.XtraGrid.Views.Base.ColumnView
+
+        Public ReadOnly Property Appearance As New LayoutViewAppearances
+        Public Property CardMinSize As Size
+        Public Property TemplateCard As LayoutViewCard
+        Public ReadOnly Property HiddenItems As New Global.DevExpress.XtraLayout.LayoutItemCollection
+        Public ReadOnly Property OptionsCustomization As New OptionsCustomization
+        Public ReadOnly Property OptionsItemText As New OptionsItemText
+        Public ReadOnly Property OptionsMultiRecordMode As New OptionsMultiRecordMode
+        Public Shadows ReadOnly Property OptionsView As New LayoutViewOptionsView
     End Class
 
     Public Class LayoutViewField
         Inherits Global.DevExpress.XtraLayout.LayoutControlItem
         Public Property EditorPreferredWidth As Integer
+        Public ReadOnly Property OptionsField As New OptionsField
     End Class
 
     Public Class LayoutViewCard
         Inherits Global.DevExpress.XtraLayout.LayoutControlGroup
+        Public Property HeaderButtonsLocation As GroupElementLocation
+        Public ReadOnly Property OptionsItemText As New OptionsItemText
     End Class
 
 End Namespace

@@ -68,6 +68,12 @@ Namespace DevExpress.XtraLayout
             End Set
         End Property
 
+        Public ReadOnly Property Visible As Boolean
+            Get
+                Return _visibility <> LayoutVisibility.Never
+            End Get
+        End Property
+
         Protected Overridable Sub OnVisibilityChanged()
         End Sub
     End Class
@@ -131,6 +137,10 @@ Namespace DevExpress.XtraLayout
         End Function
     End Class
 
+    Public Class LayoutOptionsView
+        Public Property UseDefaultDragAndDropRendering As Boolean = True
+    End Class
+
     Public Class OptionsCustomizationForm
         Public Property DesignTimeCustomizationFormPositionAndSize As Rectangle
     End Class
@@ -143,6 +153,7 @@ Namespace DevExpress.XtraLayout
         Public Property Root As LayoutControlGroup
         Public ReadOnly Property HiddenItems As New LayoutItemCollection
         Public ReadOnly Property OptionsCustomizationForm As New OptionsCustomizationForm
+        Public ReadOnly Property OptionsView As New LayoutOptionsView
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

@@ -178,6 +178,11 @@ Namespace DevExpress.XtraWizard
         Public Property UseCancelButton As Boolean = True
         Public Property HelpText As String
         Public Property Image As Image
+        Public Property ImageWidth As Integer
+        Public Property ImageLayout As ImageLayout
+        Public Property HeaderImage As Image
+        Public Property ShowHeaderImage As Boolean
+        Public Property TitleImage As Image
 
         Public Property NextText As String
             Get
