@@ -221,7 +221,6 @@ Namespace DevExpress.Utils
 
     ''' <summary>The images of an ImageCollection. A key set at an index not yet filled keeps a blank place.</summary>
     Public Class ImageCollectionImages
-        Implements IEnumerable(Of Image)
         Private ReadOnly _images As New List(Of Image)
         Private ReadOnly _keys As New List(Of String)
 
@@ -256,13 +255,6 @@ Namespace DevExpress.Utils
             _keys(index) = name
         End Sub
 
-        Public Function GetEnumerator() As IEnumerator(Of Image) Implements IEnumerable(Of Image).GetEnumerator
-            Return _images.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
     End Class
 
     Public Class ImageCollection
@@ -340,17 +332,15 @@ Namespace DevExpress.LookAndFeel
         Public Shared ReadOnly Property [Default] As New UserLookAndFeel
 
         Public Property SkinName As String = "DevExpress Style"
-        Public Property UseDefaultLookAndFeel As Boolean = True
 
         Public ReadOnly Property ActiveSkinName As String
             Get
-                Return If(UseDefaultLookAndFeel AndAlso Me IsNot [Default], [Default].SkinName, SkinName)
+                Return SkinName
             End Get
         End Property
 
         Public Sub SetSkinStyle(skinName As String)
             Me.SkinName = skinName
-            UseDefaultLookAndFeel = False
         End Sub
     End Class
 

@@ -283,40 +283,15 @@ Namespace DevExpress.XtraBars
         End Function
     End Class
 
-    ''' <summary>An editor on a bar: a progress bar for a progress editor, else its value as text.</summary>
+    ''' <summary>An editor on a bar; it shows as its caption.</summary>
     Public Class BarEditItem
         Inherits BarItem
 
-        Private _editValue As Object
-
-        Public Property Edit As Global.DevExpress.XtraEditors.Repository.RepositoryItem
         Public Property EditWidth As Integer
 
-        Public Property EditValue As Object
-            Get
-                Return _editValue
-            End Get
-            Set(value As Object)
-                _editValue = value
-                UpdateShown()
-            End Set
-        End Property
-
         Friend Overrides Function CreateToolStripItem(link As BarItemLink, inMenu As Boolean) As ToolStripItem
-            If TypeOf Edit Is Global.DevExpress.XtraEditors.Repository.RepositoryItemProgressBar Then Return Track(New ToolStripProgressBar(), link)
             Return Track(New ToolStripLabel(), link)
         End Function
-
-        Protected Overrides Sub UpdateItem(shown As ToolStripItem)
-            MyBase.UpdateItem(shown)
-            Dim progress = TryCast(shown, ToolStripProgressBar)
-            If progress IsNot Nothing Then
-                Dim value As Integer
-                If _editValue IsNot Nothing AndAlso Integer.TryParse(_editValue.ToString(), value) Then progress.Value = Math.Max(progress.Minimum, Math.Min(progress.Maximum, value))
-            ElseIf _editValue IsNot Nothing Then
-                shown.Text = _editValue.ToString()
-            End If
-        End Sub
     End Class
 
     Public Class BarItemLink
@@ -327,8 +302,8 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Public ReadOnly Property Item As BarItem
-        Public Property BeginGroup As Boolean
-        Public Property Visible As Boolean = True
+        Friend Property BeginGroup As Boolean
+        Friend Property Visible As Boolean = True
 
         Public Property Caption As String
             Get
@@ -417,9 +392,9 @@ Namespace DevExpress.XtraBars
             Me.BeginGroup = beginGroup
         End Sub
 
-        Public ReadOnly Property Item As BarItem
-        Public ReadOnly Property BeginGroup As Boolean
-        Public ReadOnly Property Caption As String
+        Friend ReadOnly Property Item As BarItem
+        Friend ReadOnly Property BeginGroup As Boolean
+        Friend ReadOnly Property Caption As String
     End Class
 
     Public Class LinksInfo
@@ -474,7 +449,7 @@ Namespace DevExpress.XtraBars
             ItemLinks.Clear()
         End Sub
 
-        Public Sub ShowPopup(screenPoint As Point)
+        Friend Sub ShowPopup(screenPoint As Point)
             Dim menu As New ContextMenuStrip()
             BarItem.FillItems(menu.Items, ItemLinks, True)
             AddHandler menu.Closed, Sub() menu.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))

@@ -28,10 +28,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
     Public Class RibbonMergeEventArgs
         Inherits EventArgs
-        Public Sub New(mergedChild As RibbonControl)
-            Me.MergedChild = mergedChild
-        End Sub
-        Public ReadOnly Property MergedChild As RibbonControl
     End Class
 
     Public Delegate Sub RibbonMergeEventHandler(sender As Object, e As RibbonMergeEventArgs)
@@ -148,7 +144,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Property Name As String = String.Empty
         Public Property Text As String = String.Empty
-        Public Property ShowCaptionButton As Boolean = True
         Public ReadOnly Property ItemLinks As New BarItemLinkCollection
 
         Public Property Visible As Boolean
@@ -208,7 +203,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Private _applicationMenu As Object
 
         Public Event SelectedPageChanging As RibbonPageChangingEventHandler
-        Public Event SelectedPageChanged As EventHandler
         ' No ribbon is merged into another here, so BeforeUnMerge is never raised.
         Public Event BeforeUnMerge As RibbonMergeEventHandler
 
@@ -295,7 +289,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Private Sub Tabs_Selected(sender As Object, e As TabControlEventArgs)
             If _rebuilding Then Return
             _selectedPage = If(e.TabPage Is Nothing, Nothing, CType(e.TabPage.Tag, RibbonPage))
-            RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
 
         ''' <summary>Shows the application menu and the pages again.</summary>
@@ -393,7 +386,7 @@ Namespace DevExpress.XtraBars.Alerter
     Public Class AlertButton
         Friend Event DownChanged As EventHandler
 
-        Public ReadOnly Property Down As Boolean
+        Friend ReadOnly Property Down As Boolean
 
         Public Sub SetDown(down As Boolean)
             _Down = down
@@ -456,7 +449,7 @@ Namespace DevExpress.XtraBars.Alerter
         Public Event AlertClick As AlertClickEventHandler
         Public Event FormLoad As AlertFormLoadEventHandler
 
-        Public Property AutoFormDelay As Integer = 7000
+        Friend Const AutoFormDelay As Integer = 7000
         Public Property AutoHeight As Boolean
         Public ReadOnly Property Buttons As New Collection(Of AlertButton)
 

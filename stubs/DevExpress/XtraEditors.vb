@@ -482,7 +482,7 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         ''' <summary>The text that a cell holding value shows.</summary>
-        Public Overridable Function GetDisplayText(value As Object) As String
+        Friend Overridable Function GetDisplayText(value As Object) As String
             Return If(value Is Nothing OrElse IsDBNull(value), String.Empty, value.ToString())
         End Function
     End Class
@@ -614,7 +614,7 @@ Namespace DevExpress.XtraEditors.Repository
             Return Items.FirstOrDefault(Function(i) Object.Equals(i.Value, value) OrElse (i.Value IsNot Nothing AndAlso value IsNot Nothing AndAlso i.Value.ToString() = value.ToString()))
         End Function
 
-        Public Overrides Function GetDisplayText(value As Object) As String
+        Friend Overrides Function GetDisplayText(value As Object) As String
             Dim item = FindItem(value)
             Return If(item Is Nothing, MyBase.GetDisplayText(value), item.Description)
         End Function
@@ -641,10 +641,6 @@ Namespace DevExpress.XtraEditors.Repository
             Select Case editorName
                 Case "MemoEdit" : item = New RepositoryItemMemoEdit()
                 Case "HyperLinkEdit" : item = New RepositoryItemHyperLinkEdit()
-                Case "CheckEdit" : item = New RepositoryItemCheckEdit()
-                Case "PictureEdit" : item = New RepositoryItemPictureEdit()
-                Case "ProgressBar" : item = New RepositoryItemProgressBar()
-                Case "ImageComboBoxEdit" : item = New RepositoryItemImageComboBox()
                 Case Else : item = New RepositoryItemTextEdit()
             End Select
             Add(item)

@@ -26,15 +26,10 @@ Namespace DevExpress.XtraGrid
         End Sub
     End Class
 
+    ''' <summary>A summary of a column or group; the DataGridView shows no footer, so it is kept only.</summary>
     Public Class GridSummaryItem
         Public Sub New(summaryType As SummaryItemType, fieldName As String, displayFormat As String)
-            Me.SummaryType = summaryType
-            Me.FieldName = fieldName
-            Me.DisplayFormat = displayFormat
         End Sub
-        Public Property SummaryType As SummaryItemType
-        Public Property FieldName As String
-        Public Property DisplayFormat As String
     End Class
 
     Public Class GridColumnSummaryItem
@@ -121,10 +116,6 @@ Namespace DevExpress.XtraGrid
             End Set
         End Property
 
-        Public Sub RefreshDataSource()
-            ShowData()
-        End Sub
-
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             _initializing = True
         End Sub
@@ -143,7 +134,7 @@ Namespace DevExpress.XtraGrid
             _grid.AutoGenerateColumns = view Is Nothing OrElse view.Columns.Count = 0
             If Not _grid.AutoGenerateColumns Then
                 Dim properties As PropertyDescriptorCollection = Nothing
-                If _dataSource IsNot Nothing Then properties = ListBindingHelper.GetListItemProperties(_dataSource, _dataMember, Nothing)
+                If _dataSource IsNot Nothing Then properties = ItemProperties()
                 For Each column In view.Columns.Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex)
                     _grid.Columns.Add(column.CreateGridColumn(properties?.Find(column.FieldName, True)))
                 Next
@@ -162,6 +153,19 @@ Namespace DevExpress.XtraGrid
             End If
             If view IsNot Nothing Then view.ApplySort()
         End Sub
+
+        ''' <summary>The fields of the rows of the DataSource (a table, a view, a data set's member or a list).</summary>
+        Private Function ItemProperties() As PropertyDescriptorCollection
+            Dim list As Object = _dataSource
+            Dim data = TryCast(list, DataSet)
+            If data IsNot Nothing AndAlso data.Tables.Contains(_dataMember) Then list = data.Tables(_dataMember)
+            If TypeOf list Is IListSource Then list = CType(list, IListSource).GetList()
+            If TypeOf list Is ITypedList Then Return CType(list, ITypedList).GetItemProperties(Nothing)
+            Dim items = TryCast(list, IList)
+            If items IsNot Nothing AndAlso items.Count > 0 AndAlso items(0) IsNot Nothing Then Return TypeDescriptor.GetProperties(items(0))
+            Dim listType = list.GetType().GetInterfaces().FirstOrDefault(Function(i) i.IsGenericType AndAlso i.GetGenericTypeDefinition() Is GetType(IList(Of )))
+            Return If(listType Is Nothing, Nothing, TypeDescriptor.GetProperties(listType.GetGenericArguments()(0)))
+        End Function
 
         Private Function ColumnOf(index As Integer) As GridColumn
             If index < 0 OrElse index >= _grid.Columns.Count Then Return Nothing
@@ -269,7 +273,6 @@ Namespace DevExpress.XtraGrid.Columns
         Public ReadOnly Property Summary As New NotifyingCollection(Of GridSummaryItem)
         Public ReadOnly Property OptionsColumn As New OptionsColumn
         Public ReadOnly Property AppearanceCell As New AppearanceObject
-        Public ReadOnly Property AppearanceHeader As New AppearanceObject
 
         ''' <summary>The DataGridView column that shows this column; the field's type chooses check box or image cells.</summary>
         Friend Function CreateGridColumn(field As PropertyDescriptor) As DataGridViewColumn
@@ -304,8 +307,8 @@ Namespace DevExpress.XtraGrid.Columns
             Me.Column = column
             Me.SortOrder = sortOrder
         End Sub
-        Public ReadOnly Property Column As GridColumn
-        Public ReadOnly Property SortOrder As ColumnSortOrder
+        Friend ReadOnly Property Column As GridColumn
+        Friend ReadOnly Property SortOrder As ColumnSortOrder
     End Class
 
     Public Class LayoutViewColumn
@@ -533,7 +536,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             End If
         End Sub
 
-        Public Function GetRow(rowHandle As Integer) As Object
+        Friend Function GetRow(rowHandle As Integer) As Object
             If rowHandle < 0 OrElse rowHandle >= RowCount Then Return Nothing
             Return Rows(rowHandle).DataBoundItem
         End Function

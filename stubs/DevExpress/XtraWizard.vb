@@ -23,19 +23,16 @@ Namespace DevExpress.XtraWizard
         End Sub
         Public ReadOnly Property Direction As Direction
         Public Property Valid As Boolean = True
-        Public Property ErrorText As String
     End Class
 
     Public Delegate Sub WizardPageValidatingEventHandler(sender As Object, e As WizardPageValidatingEventArgs)
 
     Public Class WizardPageChangingEventArgs
         Inherits CancelEventArgs
-        Public Sub New(prevPage As BaseWizardPage, page As BaseWizardPage, direction As Direction)
-            Me.PrevPage = prevPage
+        Public Sub New(page As BaseWizardPage, direction As Direction)
             Me.Page = page
             Me.Direction = direction
         End Sub
-        Public ReadOnly Property PrevPage As BaseWizardPage
         Public ReadOnly Property Page As BaseWizardPage
         Public ReadOnly Property Direction As Direction
     End Class
@@ -89,7 +86,6 @@ Namespace DevExpress.XtraWizard
         Friend Function Validate(direction As Direction) As Boolean
             Dim e As New WizardPageValidatingEventArgs(direction)
             RaiseEvent PageValidating(Me, e)
-            If Not e.Valid AndAlso Not String.IsNullOrEmpty(e.ErrorText) Then MessageBox.Show(e.ErrorText, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return e.Valid
         End Function
 
@@ -158,7 +154,6 @@ Namespace DevExpress.XtraWizard
         Private _finishText As String = "&Finish"
 
         Public Event SelectedPageChanging As WizardPageChangingEventHandler
-        Public Event SelectedPageChanged As EventHandler
         Public Event FinishClick As CancelEventHandler
         Public Event CancelClick As CancelEventHandler
 
@@ -250,7 +245,7 @@ Namespace DevExpress.XtraWizard
             Controls.Add(page)
             page.BringToFront()
             AddHandler page.AllowChanged, Sub() UpdateButtons()
-            If _selectedPage Is Nothing Then ShowPage(page)
+            If _selectedPage Is Nothing Then ShowPage(page) Else UpdateButtons()
         End Sub
 
         Private Function IsLastPage() As Boolean
@@ -272,13 +267,12 @@ Namespace DevExpress.XtraWizard
         End Sub
 
         Private Sub ChangePage(page As BaseWizardPage, direction As Direction, commit As Boolean)
-            Dim e As New WizardPageChangingEventArgs(_selectedPage, page, direction)
+            Dim e As New WizardPageChangingEventArgs(page, direction)
             RaiseEvent SelectedPageChanging(Me, e)
             If e.Cancel Then Return
             If commit AndAlso _selectedPage IsNot Nothing Then _selectedPage.Commit()
             ShowPage(page)
             page.Init()
-            RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
 
         Private Sub ShowPage(page As BaseWizardPage)
