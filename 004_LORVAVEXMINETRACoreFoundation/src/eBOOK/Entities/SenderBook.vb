@@ -16,7 +16,6 @@ Public Module SenderBook
     Public Const DB_COLUMN_SECUENCIAL As String = "Secuencial"
     Public Const DB_COLUMN_CODE As String = CLS_Sender_Info.FieldName.Code
     Public Const DB_COLUMN_DESCRIPTION As String = CLS_Sender_Info.FieldName.Description
-    Public Const DB_COLUMN_EMAIL As String = CLS_Sender_Info.FieldName.Email
     ''' <summary>
     ''' The validity letter of a sender (A active) is kept in the REVISION column that every book
     ''' header has.

@@ -437,6 +437,8 @@ Public Class CLS_BookInfo
     Public Enum eStatus
         Active = 0
         Inactive = 1
+        ' The Spanish name some callers use for Active.
+        Activo = Active
     End Enum
 
     ''' <summary>

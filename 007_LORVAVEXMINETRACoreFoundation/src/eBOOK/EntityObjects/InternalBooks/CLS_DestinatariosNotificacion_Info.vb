@@ -29,6 +29,11 @@ Namespace eBOOK.EntityObjects.InternalBooks
 
          GRUPO
 
+         ' The English names the data layer uses, on the same values.
+         none = NINGUNO
+         User = USUARIO
+         Authority = PUESTO
+         ComunityGroup = GRUPO
       End Enum
 
 
