@@ -12,7 +12,7 @@ Namespace eBook.BusinessLayer.InternalBooks
     ''' </summary>
     Public Class CLS_EmailTemplate
         Inherits BusinessLayer.CLS_InternalBook
-        Implements BusinessLayer.IInternalBook
+        Implements IInternalBook
 
         Dim m_CLS As DataLayer.InternalBooks.CLS_EmailTemplate = New DataLayer.InternalBooks.CLS_EmailTemplate
         Public Const m_FixedTableName As Boolean = True
