@@ -7,7 +7,7 @@ Namespace Common.DataLayer
 
         ''' <summary>
         ''' Da de alta un renglón del libro: el encabezado con Fields y, debajo, un renglón de detalle
-        ''' por cada lista de Details (ligado por la columna [encabezado]Id). Todo en una transacción;
+        ''' por cada lista de Details (ligado por CLS_MAESTRA.LinkColumnOf, la columna [encabezado]Id). Todo en una transacción;
         ''' devuelve el Id del encabezado.
         ''' </summary>
         Public Shared Function InsertinBook(BookName As String, Fields As List(Of CLS_FieldValues), Details As List(Of List(Of CLS_FieldValues)), ConnectionString As String) As Integer
@@ -59,7 +59,7 @@ Namespace Common.DataLayer
             Dim Result As Integer = Transact.ExecuteNonQuery(Sql, Parameters.ToArray())
             If Details IsNot Nothing Then
                 Dim DetailTable As String = BookTable(Tables.GetDetailTableName(BookName), BookName)
-                Transact.ExecuteNonQuery(String.Format("DELETE FROM {0} WHERE {1} = @Id", QuoteName(DetailTable), QuoteName(HeaderTable & "Id")), New SqlParameter("@Id", Id))
+                Transact.ExecuteNonQuery(String.Format("DELETE FROM {0} WHERE {1} = @Id", QuoteName(DetailTable), QuoteName(CLS_MAESTRA.LinkColumnOf(HeaderTable))), New SqlParameter("@Id", Id))
                 InsertDetails(Tables, BookName, HeaderTable, Id, Details, Transact)
             End If
             Return Result
@@ -68,46 +68,12 @@ Namespace Common.DataLayer
         Private Shared Sub InsertDetails(Tables As CLS_MAESTRA, BookName As String, HeaderTable As String, Id As Integer, Details As List(Of List(Of CLS_FieldValues)), Transact As CLS_SqlCommandWithTransaction)
             If Details Is Nothing OrElse Details.Count = 0 Then Return
             Dim DetailTable As String = BookTable(Tables.GetDetailTableName(BookName), BookName)
-            Dim Link As New CLS_FieldValues(HeaderTable & "Id", Id, FieldType.Numero)
+            Dim Link As New CLS_FieldValues(CLS_MAESTRA.LinkColumnOf(HeaderTable), Id, FieldType.Numero)
             For Each Detail As List(Of CLS_FieldValues) In Details
                 Dim Parameters As New List(Of SqlParameter)
                 Transact.ExecuteNonQuery(InsertStatement(DetailTable, Detail, Link, Parameters), Parameters.ToArray())
             Next
         End Sub
-
-        ''' <summary>
-        ''' INSERT de los campos (y del campo de liga, si lo hay) con un parámetro por valor.
-        ''' </summary>
-        Public Shared Function InsertStatement(TableName As String, Fields As List(Of CLS_FieldValues), Link As CLS_FieldValues, Parameters As List(Of SqlParameter)) As String
-            Dim All As New List(Of CLS_FieldValues)
-            If Link IsNot Nothing Then All.Add(Link)
-            If Fields IsNot Nothing Then All.AddRange(Fields)
-            If All.Count = 0 Then Throw New ArgumentException("No hay campos que guardar.", NameOf(Fields))
-            Dim Columns As New List(Of String)
-            Dim Values As New List(Of String)
-            For Each Field As CLS_FieldValues In All
-                Dim Name As String = "@p" & Parameters.Count
-                Columns.Add(QuoteName(Field.FieldName))
-                Values.Add(Name)
-                Parameters.Add(New SqlParameter(Name, Field.DbValue()))
-            Next
-            Return String.Format("INSERT INTO {0} ({1}) VALUES ({2})", QuoteName(TableName), String.Join(", ", Columns), String.Join(", ", Values))
-        End Function
-
-        ''' <summary>
-        ''' UPDATE del encabezado Id con un parámetro por valor.
-        ''' </summary>
-        Public Shared Function UpdateStatement(TableName As String, Fields As List(Of CLS_FieldValues), Id As Integer, Parameters As List(Of SqlParameter)) As String
-            If Fields Is Nothing OrElse Fields.Count = 0 Then Throw New ArgumentException("No hay campos que guardar.", NameOf(Fields))
-            Dim Assignments As New List(Of String)
-            For Each Field As CLS_FieldValues In Fields
-                Dim Name As String = "@p" & Parameters.Count
-                Assignments.Add(QuoteName(Field.FieldName) & " = " & Name)
-                Parameters.Add(New SqlParameter(Name, Field.DbValue()))
-            Next
-            Parameters.Add(New SqlParameter("@Id", Id))
-            Return String.Format("UPDATE {0} SET {1} WHERE [Id] = @Id", QuoteName(TableName), String.Join(", ", Assignments))
-        End Function
 
         Private Shared Function BookTable(TableName As String, BookName As String) As String
             If String.IsNullOrWhiteSpace(TableName) Then Throw New Exception(String.Format("No existe el libro {0} en el sistema", BookName))
