@@ -892,7 +892,7 @@ Public NotInheritable Class MainForm
                                                                                        }).GetEntityObject()
                     If currentProduct.WelraviaVersion < "4.0.0.0" Then
                         If (MessageBox.Show(String.Format("Usted está entrando a una base de datos no actualizada ({0}), desea hacer la actualización automática de la BD destino a la versión actual ({1})?", "4.0.0.0", currentProduct.WelraviaVersion, vbCrLf), "Actualización de Base de Datos", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then
-                            With New LORVAVEX.MINETRA.Chk_Net.BusinessLayer.CLS_Project()
+                            With New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project()
                                 Using xProgressForm As New LORVAVEX.MINETRA.WinForms.xFrmProgress(.ProgressTable)
                                     xProgressForm.ProgressBarControl1.Properties.Maximum = 11
                                     xProgressForm.Show()

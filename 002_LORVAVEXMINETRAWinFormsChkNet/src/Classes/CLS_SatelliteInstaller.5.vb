@@ -106,7 +106,7 @@ Partial Public Class CLS_SatelliteInstaller
 
                             'ChkNetCommand
                             If strCommand.Equals("ChkNetCommand.exe") Then
-                                Dim _classProject = New LORVAVEX.MINETRA.Chk_Net.BusinessLayer.CLS_Project()
+                                Dim _classProject = New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project()
                                 Dim Message As String = String.Empty
                                 Dim _DatabasesVerified As Boolean
                                 ' Repeats the check while the user answers Yes; answering No

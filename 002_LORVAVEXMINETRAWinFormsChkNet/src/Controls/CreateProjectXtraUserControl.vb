@@ -636,7 +636,7 @@ Public Class CreateProjectXtraUserControl
     ''' </summary>
     Public Function CreateProject() As Boolean
 
-        Dim BLL_Project As New LORVAVEX.MINETRA.Chk_Net.BusinessLayer.CLS_Project
+        Dim BLL_Project As New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
 
         'Validar Configuracion
         If Me.ValidateActualConfiguration Then
@@ -698,7 +698,7 @@ Public Class CreateProjectXtraUserControl
     End Sub
 
     Public Function CopyProject(ByVal SourceProjectInfo As CLS_ProjectInfo) As Integer
-        Dim BLL_Project As New LORVAVEX.MINETRA.Chk_Net.BusinessLayer.CLS_Project
+        Dim BLL_Project As New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
         Dim ProjectId As Integer
         'Validar Configuracion
         If Me.ValidateActualConfiguration Then

@@ -138,7 +138,7 @@ Namespace Forms
 
                                 Me.SetProgramMessage("Actualizando la Versión del Proyecto hasta la versión requerida por el Software Chk-Net")
 
-                                Dim prjr = New Global.LORVAVEX.MINETRA.Chk_Net.BusinessLayer.CLS_Project()
+                                Dim prjr = New Global.LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project()
 
                                 ' The target version is stored on the project info before that
                                 ' object is handed to VerifyProjectDatabases below.

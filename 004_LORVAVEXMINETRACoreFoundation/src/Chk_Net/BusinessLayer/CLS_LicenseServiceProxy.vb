@@ -1,0 +1,186 @@
+Imports System.ComponentModel
+Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
+Imports LicenseService = LORVAVEX.MINETRA.CoreFoundation.MinetraLicenseService
+
+Namespace Chk_Net.BusinessLayer
+
+    ''' <summary>
+    ''' Chk_Net's access to the Minetra licence service (the SOAP client MinetraLicenseService.Service,
+    ''' at the URL of My.Settings): licences, projects and satellite keys, handed back as
+    ''' CHK_NET entity objects. The service decides; nothing here answers in its place. A call the
+    ''' service fails raises its exception, and an empty answer comes back as Nothing, an empty
+    ''' list, False or 0, so each caller shows its own message.
+    ''' </summary>
+    Public Class CLS_LicenseServiceProxy
+        Inherits Component
+
+        ''' <summary>
+        ''' Which licences the proxy serves: the customer's (CustomService) or the evaluation keys
+        ''' of satellites (TRIAL). Both are kept by the one licence service of the settings. None
+        ''' is what LicenseServiceActive reports when the service does not answer.
+        ''' </summary>
+        Public Enum eActiveService
+            None
+            CustomService
+            TRIAL
+        End Enum
+
+        Public Property ActiveService As eActiveService = eActiveService.CustomService
+
+        ''' <summary>
+        ''' Asks the service for an answer (HelloWorld): ActiveService when it answers, None when
+        ''' it does not. It never throws.
+        ''' </summary>
+        Public Function LicenseServiceActive() As eActiveService
+            Try
+                Using Service = NewService()
+                    Service.HelloWorld()
+                End Using
+                Return ActiveService
+            Catch ex As Exception
+                Return eActiveService.None
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Whether the licence with that serial key may have one more project.
+        ''' </summary>
+        Public Function CanCreateNewProject(ByVal SerialKey As String) As Boolean
+            Using Service = NewService()
+                Return Service.CanCreateNewProject(SerialKey)
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' The projects of the licence; an empty list when the service knows none.
+        ''' </summary>
+        Public Function GetProjects(ByVal SerialKey As String) As List(Of CLS_ProjectInfo)
+            Dim Projects As New List(Of CLS_ProjectInfo)
+            Using Service = NewService()
+                Dim Answer = Service.GetProjects(SerialKey)
+                If Answer IsNot Nothing Then
+                    For Each Project In Answer
+                        Projects.Add(ToEntity(Project))
+                    Next
+                End If
+            End Using
+            Return Projects
+        End Function
+
+        ''' <summary>
+        ''' The project with that Id; Nothing when the service knows none.
+        ''' </summary>
+        Public Function GetProject(ByVal ProjectId As Integer) As CLS_ProjectInfo
+            Using Service = NewService()
+                Return ToEntity(Service.GetProject(ProjectId))
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' Registers a new project of the licence; the Id the service gives it, 0 when it does not
+        ''' register it.
+        ''' </summary>
+        Public Function CreateProject(ByVal ProjectInfo As CLS_ProjectInfo) As Integer
+            Using Service = NewService()
+                Return Service.CreateProject(ToService(ProjectInfo))
+            End Using
+        End Function
+
+        Public Function DeleteProject(ByVal ProjectInfo As CLS_ProjectInfo) As Boolean
+            Return DeleteProject(ProjectInfo.Id)
+        End Function
+
+        Public Function DeleteProject(ByVal ProjectId As Integer) As Boolean
+            Using Service = NewService()
+                Return Service.DeleteProject(ProjectId)
+            End Using
+        End Function
+
+        Public Function UpdateProjectVersion(ByVal ProjectId As Integer, ByVal ProductVersion As String) As Boolean
+            Using Service = NewService()
+                Return Service.UpdateProjectVersion(ProjectId, ProductVersion)
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' The server, user and password new projects' databases go to; Nothing when the service
+        ''' gives none.
+        ''' </summary>
+        Public Function GetMinetraConnectionInfo() As CLS_DatabaseConnectionInfo
+            Using Service = NewService()
+                Dim Server = Service.GetMinetraConnectionInfo()
+                If Server Is Nothing Then Return Nothing
+                Return New CLS_DatabaseConnectionInfo With {.Server = If(Server.Server, String.Empty), .UserName = If(Server.UserName, String.Empty), .Password = If(Server.Password, String.Empty)}
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' The key as the service keeps it; Nothing when the service does not know it for that
+        ''' program.
+        ''' </summary>
+        Public Function GetSatelliteSerialKey(ByVal ProgramCode As String, ByVal SerialKey As String) As CLS_SatelliteSerialKeyInfo
+            Using Service = NewService()
+                Dim Key = Service.GetSatelliteSerialKey(ProgramCode, SerialKey)
+                If Key Is Nothing Then Return Nothing
+                Return New CLS_SatelliteSerialKeyInfo With {.ProgramCode = Key.ProgramCode, .SerialKey = Key.SerialKey, .CreationDate = Key.CreationDate, .IsActive = Key.IsActive,
+                                                            .ExpirationDate = Key.ExpirationDate, .SaleCode = Key.SaleCode, .SaleQuantity = Key.SaleQuantity}
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' Registers the satellite for the project; True when the service gave the registration an
+        ''' id.
+        ''' </summary>
+        Public Function RegisterSatellite(ByVal ProjectId As Integer, ByVal ProgramCode As String) As Boolean
+            Using Service = NewService()
+                Return Service.RegisterSatellite(ProjectId, ProgramCode) > 0
+            End Using
+        End Function
+
+        Public Function RegisterSatelliteSerialKey(ByVal ProjectId As Integer, ByVal ProgramCode As String, ByVal SerialKey As String) As Boolean
+            Using Service = NewService()
+                Return Service.RegisterSatelliteSerialKey(ProjectId, ProgramCode, SerialKey)
+            End Using
+        End Function
+
+        Public Function UnregisterSatellite(ByVal ProjectId As Integer, ByVal ProgramCode As String) As Boolean
+            Using Service = NewService()
+                Return Service.UnregisterSatellite(ProjectId, ProgramCode)
+            End Using
+        End Function
+
+        Private Shared Function NewService() As LicenseService.Service
+            Return New LicenseService.Service()
+        End Function
+
+        Private Shared Function ToEntity(ByVal Project As LicenseService.CLS_ProjectInfo) As CLS_ProjectInfo
+            If Project Is Nothing Then Return Nothing
+            Return New CLS_ProjectInfo With {
+                .Id = Project.Id, .ClientId = Project.ClientId, .IdSerial = Project.LicenseId,
+                .ConfigurationName = If(Project.ConfigurationName, String.Empty), .CreationDate = Project.CreationDate,
+                .Comment = If(Project.Comment, String.Empty), .ProjectKey = If(Project.ProjectCode, String.Empty), .ProjectCode = If(Project.ProjectCode, String.Empty),
+                .EbookServer = If(Project.EbookServer, String.Empty), .EbookDatabase = If(Project.EbookDatabase, String.Empty),
+                .EbookUser = If(Project.EbookUser, String.Empty), .EbookPassword = If(Project.EbookPassword, String.Empty),
+                .PasswordServer = If(Project.PasswordServer, String.Empty), .PasswordDatabase = If(Project.PasswordDatabase, String.Empty),
+                .PasswordUser = If(Project.PasswordUser, String.Empty), .PasswordPassword = If(Project.PasswordPassword, String.Empty),
+                .WelraviaServer = If(Project.WelraviaServer, String.Empty), .WelraviaDatabase = If(Project.WelraviaDatabsase, String.Empty),
+                .WelraviaUser = If(Project.WelraviaUser, String.Empty), .WelraviaPassword = If(Project.WelraviaPassword, String.Empty),
+                .LibraryCategory = Project.LibraryCategory, .LibraryPrice = Project.LibraryPrice, .LibraryName = If(Project.LibraryName, String.Empty),
+                .Exe_Version = Project.ProductVersion, .LicenseObjectId = If(Project.LicenseObjectId, String.Empty), .LicenseSerial = If(Project.SerialKey, String.Empty)}
+        End Function
+
+        Private Shared Function ToService(ByVal Project As CLS_ProjectInfo) As LicenseService.CLS_ProjectInfo
+            Return New LicenseService.CLS_ProjectInfo With {
+                .Id = Project.Id, .ClientId = Project.ClientId, .LicenseId = Project.IdSerial,
+                .ConfigurationName = Project.ConfigurationName, .CreationDate = Project.CreationDate, .Comment = Project.Comment,
+                .ProjectCode = If(String.IsNullOrEmpty(Project.ProjectKey), Project.ProjectCode, Project.ProjectKey),
+                .EbookServer = Project.EbookServer, .EbookDatabase = Project.EbookDatabase, .EbookUser = Project.EbookUser, .EbookPassword = Project.EbookPassword,
+                .PasswordServer = Project.PasswordServer, .PasswordDatabase = Project.PasswordDatabase, .PasswordUser = Project.PasswordUser, .PasswordPassword = Project.PasswordPassword,
+                .WelraviaServer = Project.WelraviaServer, .WelraviaDatabsase = Project.WelraviaDatabase, .WelraviaUser = Project.WelraviaUser, .WelraviaPassword = Project.WelraviaPassword,
+                .LibraryCategory = Project.LibraryCategory, .LibraryPrice = Project.LibraryPrice, .LibraryName = Project.LibraryName,
+                .ProductVersion = Project.Exe_Version, .LicenseObjectId = Project.LicenseObjectId, .SerialKey = Project.LicenseSerial}
+        End Function
+
+    End Class
+End Namespace
