@@ -8,9 +8,9 @@ Namespace Chk_Net.BusinessLayer
     ''' <summary>
     ''' Chk_Net's access to the Minetra licence service (the SOAP client MinetraLicenseService.Service,
     ''' at the URL of My.Settings): licences, projects and satellite keys, handed back as
-    ''' CHK_NET entity objects. The service decides; nothing here answers in its place. A call the
-    ''' service fails raises its exception, and an empty answer comes back as Nothing, an empty
-    ''' list, False or 0, so each caller shows its own message.
+    ''' CHK_NET entity objects. The service decides; nothing here answers in its place. A refusal,
+    ''' an empty answer or a call the service does not complete all come back the same way, as
+    ''' Nothing, an empty list, False or 0, so each caller goes on to its own message.
     ''' </summary>
     Public Class CLS_LicenseServiceProxy
         Inherits Component
@@ -30,51 +30,33 @@ Namespace Chk_Net.BusinessLayer
 
         ''' <summary>
         ''' Asks the service for an answer (HelloWorld): ActiveService when it answers, None when
-        ''' it does not. It never throws.
+        ''' it does not.
         ''' </summary>
         Public Function LicenseServiceActive() As eActiveService
-            Try
-                Using Service = NewService()
-                    Service.HelloWorld()
-                End Using
-                Return ActiveService
-            Catch ex As Exception
-                Return eActiveService.None
-            End Try
+            Return If(Ask(Function(Service) Service.HelloWorld(), Nothing) Is Nothing, eActiveService.None, ActiveService)
         End Function
 
         ''' <summary>
         ''' Whether the licence with that serial key may have one more project.
         ''' </summary>
         Public Function CanCreateNewProject(ByVal SerialKey As String) As Boolean
-            Using Service = NewService()
-                Return Service.CanCreateNewProject(SerialKey)
-            End Using
+            Return Ask(Function(Service) Service.CanCreateNewProject(SerialKey), False)
         End Function
 
         ''' <summary>
         ''' The projects of the licence; an empty list when the service knows none.
         ''' </summary>
         Public Function GetProjects(ByVal SerialKey As String) As List(Of CLS_ProjectInfo)
-            Dim Projects As New List(Of CLS_ProjectInfo)
-            Using Service = NewService()
-                Dim Answer = Service.GetProjects(SerialKey)
-                If Answer IsNot Nothing Then
-                    For Each Project In Answer
-                        Projects.Add(ToEntity(Project))
-                    Next
-                End If
-            End Using
-            Return Projects
+            Dim Answer = Ask(Function(Service) Service.GetProjects(SerialKey), Nothing)
+            If Answer Is Nothing Then Return New List(Of CLS_ProjectInfo)
+            Return Answer.Select(AddressOf ToEntity).ToList()
         End Function
 
         ''' <summary>
         ''' The project with that Id; Nothing when the service knows none.
         ''' </summary>
         Public Function GetProject(ByVal ProjectId As Integer) As CLS_ProjectInfo
-            Using Service = NewService()
-                Return ToEntity(Service.GetProject(ProjectId))
-            End Using
+            Return ToEntity(Ask(Function(Service) Service.GetProject(ProjectId), Nothing))
         End Function
 
         ''' <summary>
@@ -82,9 +64,7 @@ Namespace Chk_Net.BusinessLayer
         ''' register it.
         ''' </summary>
         Public Function CreateProject(ByVal ProjectInfo As CLS_ProjectInfo) As Integer
-            Using Service = NewService()
-                Return Service.CreateProject(ToService(ProjectInfo))
-            End Using
+            Return Ask(Function(Service) Service.CreateProject(ToService(ProjectInfo)), 0)
         End Function
 
         Public Function DeleteProject(ByVal ProjectInfo As CLS_ProjectInfo) As Boolean
@@ -92,15 +72,11 @@ Namespace Chk_Net.BusinessLayer
         End Function
 
         Public Function DeleteProject(ByVal ProjectId As Integer) As Boolean
-            Using Service = NewService()
-                Return Service.DeleteProject(ProjectId)
-            End Using
+            Return Ask(Function(Service) Service.DeleteProject(ProjectId), False)
         End Function
 
         Public Function UpdateProjectVersion(ByVal ProjectId As Integer, ByVal ProductVersion As String) As Boolean
-            Using Service = NewService()
-                Return Service.UpdateProjectVersion(ProjectId, ProductVersion)
-            End Using
+            Return Ask(Function(Service) Service.UpdateProjectVersion(ProjectId, ProductVersion), False)
         End Function
 
         ''' <summary>
@@ -108,11 +84,9 @@ Namespace Chk_Net.BusinessLayer
         ''' gives none.
         ''' </summary>
         Public Function GetMinetraConnectionInfo() As CLS_DatabaseConnectionInfo
-            Using Service = NewService()
-                Dim Server = Service.GetMinetraConnectionInfo()
-                If Server Is Nothing Then Return Nothing
-                Return New CLS_DatabaseConnectionInfo With {.Server = If(Server.Server, String.Empty), .UserName = If(Server.UserName, String.Empty), .Password = If(Server.Password, String.Empty)}
-            End Using
+            Dim Server = Ask(Function(Service) Service.GetMinetraConnectionInfo(), Nothing)
+            If Server Is Nothing Then Return Nothing
+            Return New CLS_DatabaseConnectionInfo With {.Server = If(Server.Server, String.Empty), .UserName = If(Server.UserName, String.Empty), .Password = If(Server.Password, String.Empty)}
         End Function
 
         ''' <summary>
@@ -120,12 +94,10 @@ Namespace Chk_Net.BusinessLayer
         ''' program.
         ''' </summary>
         Public Function GetSatelliteSerialKey(ByVal ProgramCode As String, ByVal SerialKey As String) As CLS_SatelliteSerialKeyInfo
-            Using Service = NewService()
-                Dim Key = Service.GetSatelliteSerialKey(ProgramCode, SerialKey)
-                If Key Is Nothing Then Return Nothing
-                Return New CLS_SatelliteSerialKeyInfo With {.ProgramCode = Key.ProgramCode, .SerialKey = Key.SerialKey, .CreationDate = Key.CreationDate, .IsActive = Key.IsActive,
-                                                            .ExpirationDate = Key.ExpirationDate, .SaleCode = Key.SaleCode, .SaleQuantity = Key.SaleQuantity}
-            End Using
+            Dim Key = Ask(Function(Service) Service.GetSatelliteSerialKey(ProgramCode, SerialKey), Nothing)
+            If Key Is Nothing Then Return Nothing
+            Return New CLS_SatelliteSerialKeyInfo With {.ProgramCode = Key.ProgramCode, .SerialKey = Key.SerialKey, .CreationDate = Key.CreationDate, .IsActive = Key.IsActive,
+                                                        .ExpirationDate = Key.ExpirationDate, .SaleCode = Key.SaleCode, .SaleQuantity = Key.SaleQuantity}
         End Function
 
         ''' <summary>
@@ -133,25 +105,28 @@ Namespace Chk_Net.BusinessLayer
         ''' id.
         ''' </summary>
         Public Function RegisterSatellite(ByVal ProjectId As Integer, ByVal ProgramCode As String) As Boolean
-            Using Service = NewService()
-                Return Service.RegisterSatellite(ProjectId, ProgramCode) > 0
-            End Using
+            Return Ask(Function(Service) Service.RegisterSatellite(ProjectId, ProgramCode), 0L) > 0
         End Function
 
         Public Function RegisterSatelliteSerialKey(ByVal ProjectId As Integer, ByVal ProgramCode As String, ByVal SerialKey As String) As Boolean
-            Using Service = NewService()
-                Return Service.RegisterSatelliteSerialKey(ProjectId, ProgramCode, SerialKey)
-            End Using
+            Return Ask(Function(Service) Service.RegisterSatelliteSerialKey(ProjectId, ProgramCode, SerialKey), False)
         End Function
 
         Public Function UnregisterSatellite(ByVal ProjectId As Integer, ByVal ProgramCode As String) As Boolean
-            Using Service = NewService()
-                Return Service.UnregisterSatellite(ProjectId, ProgramCode)
-            End Using
+            Return Ask(Function(Service) Service.UnregisterSatellite(ProjectId, ProgramCode), False)
         End Function
 
-        Private Shared Function NewService() As LicenseService.Service
-            Return New LicenseService.Service()
+        ''' <summary>
+        ''' The service's answer to one question; Refusal when the call does not complete.
+        ''' </summary>
+        Private Shared Function Ask(Of T)(ByVal Question As Func(Of LicenseService.Service, T), ByVal Refusal As T) As T
+            Try
+                Using Service As New LicenseService.Service()
+                    Return Question(Service)
+                End Using
+            Catch ex As Exception
+                Return Refusal
+            End Try
         End Function
 
         Private Shared Function ToEntity(ByVal Project As LicenseService.CLS_ProjectInfo) As CLS_ProjectInfo

@@ -1,0 +1,153 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports LORVAVEX.EVRERA
+Imports LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.DataLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects
+Imports Xunit
+
+''' <summary>
+''' CoreFoundation's CLS_Project and CLS_SatelliteDAL: the projects list, the connection strings
+''' of a project, and, against the SQL Server stand-in, its databases, the copy kept in DbMinetra
+''' and the satellites' evaluation.
+''' </summary>
+<Collection("SQL Server")>
+Public Class ChkNetProjectTests
+
+    Private ReadOnly _sql As SqlServerFixture
+
+    Public Sub New(ByVal sql As SqlServerFixture)
+        _sql = sql
+    End Sub
+
+    Private Function Server() As String
+        Return "127.0.0.1," & _sql.Server.Port
+    End Function
+
+    Private Function Project(ByVal name As String) As CLS_ProjectInfo
+        Return New CLS_ProjectInfo With {
+            .Id = 41, .ConfigurationName = name, .ProjectKey = name.ToUpper(), .LicenseSerial = "SERIAL-1", .Exe_Version = "5.2.3",
+            .EbookServer = Server(), .EbookUser = "sa", .EbookPassword = "sa", .EbookDatabase = name & "B",
+            .PasswordServer = Server(), .PasswordUser = "sa", .PasswordPassword = "sa", .PasswordDatabase = name & "P",
+            .WelraviaServer = Server(), .WelraviaUser = "sa", .WelraviaPassword = "sa", .WelraviaDatabase = name & "E"}
+    End Function
+
+    <Fact>
+    Public Sub ProjectsListComesBackFromItsEncryptedFile()
+        Dim file As String = Path.GetTempFileName()
+        Try
+            Dim bal As New CLS_Project With {.ProjectsFileName = file}
+            Dim first = Project("Norte")
+            Dim second = Project("Sur")
+            second.Id = 42
+            bal.SerializeProjects(New List(Of CLS_ProjectInfo) From {first, second})
+
+            Assert.DoesNotContain("Norte", IO.File.ReadAllText(file))
+            Dim read = New CLS_Project With {.ProjectsFileName = file}.DeserializeProjects()
+            Assert.Equal({41, 42}, read.Select(Function(p) p.Id).ToArray())
+            Assert.Equal("Sur", read(1).ConfigurationName)
+            Assert.Equal("SurP", read(1).PasswordDatabase)
+            Assert.Equal("sa", read(1).WelraviaPassword)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NoProjectsFileMeansNoProjects()
+        Dim bal As New CLS_Project With {.ProjectsFileName = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dat")}
+        Assert.Empty(bal.DeserializeProjects())
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionStringsObjectPointsAtTheProjectsThreeDatabases()
+        Dim config = New CLS_Project().GetConnectionStringsObject(Project("Centro"))
+
+        Dim system As New SqlConnectionStringBuilder(config.SystemConnectionString)
+        Assert.Equal(Server(), system.DataSource)
+        Assert.Equal("CentroB", system.InitialCatalog)
+        Assert.Equal("sa", system.UserID)
+        Assert.Equal("CentroP", New SqlConnectionStringBuilder(config.PassConnectionString).InitialCatalog)
+        Assert.Equal("CentroE", New SqlConnectionStringBuilder(config.WelraviaConnectionString).InitialCatalog)
+        Assert.Equal("41", config.ProjectCode)
+        Assert.Equal("SERIAL-1", config.LicenseSerial)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectWithoutUserUsesWindowsAuthentication()
+        Dim info = Project("Oeste")
+        info.PasswordUser = String.Empty
+        Dim pass As New SqlConnectionStringBuilder(New CLS_Project().GetConnectionStringsObject(info).PassConnectionString)
+        Assert.True(pass.IntegratedSecurity)
+        Assert.Equal(String.Empty, pass.UserID)
+    End Sub
+
+    <Fact>
+    Public Sub VerifyingTheDatabasesCreatesTheirObjectsAndRecordsTheVersion()
+        Dim info = Project("Verif")
+        _sql.CreateDatabase(info.EbookDatabase)
+        _sql.CreateDatabase(info.PasswordDatabase)
+        _sql.CreateDatabase(info.WelraviaDatabase)
+
+        Dim bal As New CLS_Project
+        Assert.True(bal.VerifyProjectDatabases(info))
+
+        Dim welravia = _sql.Server.ConnectionString(info.WelraviaDatabase)
+        Assert.Equal("5.2.3", CStr(DataAccess.SqlHelper.ExecuteScalar("SELECT WelraviaVersion FROM WELRAVIA_PRODUCT_INFO", welravia)))
+        Assert.True(DataAccess.SQL.SQLDisconectedSchema.TableExists("CONF_BLOQ", _sql.Server.ConnectionString(info.EbookDatabase)))
+        Assert.Equal(100, bal.ProgressTable(0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub MissingDatabaseIsNamedWhenTheConnectionsAreChecked()
+        Dim info = Project("Falta")
+        _sql.CreateDatabase(info.EbookDatabase)
+        Dim ex = Assert.Throws(Of Exception)(Sub() Call New CLS_Project().VerifyConnectionToProjectDatabases(info))
+        Assert.Contains("FaltaP", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectKeptInDbMinetraIsUpdatedInPlaceAndReadBackDecrypted()
+        Dim dbMinetra = _sql.CreateProjectDatabase("MinetraLocal", "DbMinetra")
+        [GLOBAL].CONFIG_CORP.DbMinetraServer = Server()
+        [GLOBAL].CONFIG_CORP.DbMinetraUser = "sa"
+        [GLOBAL].CONFIG_CORP.DbMinetraPassword = "sa"
+        [GLOBAL].CONFIG_CORP.DbMinetraDataBase = "MinetraLocal"
+
+        Dim bal As New CLS_Project
+        Dim info = Project("Local")
+        Dim id = bal.SaveProjectsLocal(info, "SERIAL-1")
+        info.EbookDatabase = "LocalB2"
+        Assert.Equal(id, bal.SaveProjectsLocal(info, "SERIAL-1"))
+
+        Dim stored = DataAccess.SqlHelper.ExecuteDatatable("SELECT EBOOKDATABASE FROM ARK_PROYECTOS", dbMinetra)
+        Assert.Equal(1, stored.Rows.Count)
+        Assert.NotEqual("LocalB2", CStr(stored.Rows(0)(0)))
+
+        Dim read = bal.GetProjects("SERIAL-1").Single()
+        Assert.Equal(41, read.Id)
+        Assert.Equal(id, read.Consecutivo)
+        Assert.Equal("LocalB2", read.EbookDatabase)
+        Assert.Equal("Local", read.ConfigurationName)
+    End Sub
+
+    <Fact>
+    Public Sub UnregisteringASatelliteDoesNotRestartItsEvaluation()
+        Dim satellites As New CLS_SatelliteDAL With {.ConnectionString = _sql.CreateProjectDatabase("SatellitesE", "Welravia")}
+        Assert.True(satellites.RegisterSatellite("Nomina", "1.0"))
+        Assert.Equal(Date.Today, satellites.GetSatellite("NOMINA").ExpirationDate)
+
+        Dim expired As Date = Date.Today.AddDays(-30)
+        satellites.RegisterSatellite("Nomina", "1.0", expired)
+        Assert.True(satellites.UnRegisterSatellite("nomina"))
+        Assert.Null(satellites.GetSatellite("Nomina"))
+        Assert.Empty(satellites.GetSatellites())
+
+        Assert.True(satellites.RegisterSatellite("Nomina", "1.1"))
+        Dim again = satellites.GetSatellite("Nomina")
+        Assert.Equal(expired, again.ExpirationDate)
+        Assert.Equal("1.1", again.Version)
+        Assert.False(again.LicenseEnabled)
+    End Sub
+
+End Class
