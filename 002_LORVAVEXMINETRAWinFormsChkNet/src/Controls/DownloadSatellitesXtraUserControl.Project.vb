@@ -11,9 +11,6 @@ Namespace Controls
     Partial Public Class DownloadSatellitesXtraUserControl
         Inherits DevExpress.XtraEditors.XtraUserControl
 
-#Region "PROPERTIES"
-        Public Property Project As CLS_ProjectInfo
-#End Region
 
 
         ''' <summary>

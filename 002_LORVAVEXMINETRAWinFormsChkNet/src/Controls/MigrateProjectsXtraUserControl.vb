@@ -1090,7 +1090,7 @@ Public Class MigrateProjectsXtraUserControl
 
     End Sub
 
-    Private Sub AddProducts(ByVal listsass As List(Of CLS_SatelliteInfo), ByVal CodeProject As Integer, ByVal nameProject As String)
+    Private Sub AddProducts(ByVal listsass As List(Of CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo), ByVal CodeProject As Integer, ByVal nameProject As String)
         Dim dr As DataRow
         Dim ProductsVersion As Object
 
@@ -1102,7 +1102,7 @@ Public Class MigrateProjectsXtraUserControl
 
             End If
 
-            For Each pr As CLS_SatelliteInfo In listsass
+            For Each pr As CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo In listsass
 
                 dr = dtImportProducts.NewRow
 
