@@ -404,7 +404,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
                 Dim programCode As String = CStr(grvProducts.GetFocusedRowCellValue(grdColCode))
 
                 SetStatusMessage("Buscando satelite...")
-                Dim satellite As CLS_SatelliteInfo = New CLS_SatelliteBAL().GetSatellite(programCode)
+                Dim satellite As CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo = New CLS_SatelliteBAL().GetSatellite(programCode)
 
                 If satellite IsNot Nothing AndAlso
                     MessageBox.Show(String.Format("¿Desea desinstalar el satelite {0}?", programCode), "Confirmar", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then

@@ -160,11 +160,11 @@ Namespace Controls
                 If CONFIG IsNot Nothing AndAlso Not String.IsNullOrEmpty(CONFIG.SystemConnectionString) AndAlso GridControl1.DataSource IsNot Nothing AndAlso Project IsNot Nothing Then
 
 
-                    Dim localSatelliteObjects As List(Of CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites()
+                    Dim localSatelliteObjects As List(Of CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites()
                     If localSatelliteObjects IsNot Nothing Then
                         If localSatelliteObjects.Count > 0 Then
                             Dim prApp As Integer
-                            For Each localSatelliteObject As CLS_SatelliteInfo In localSatelliteObjects
+                            For Each localSatelliteObject As CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo In localSatelliteObjects
                                 If localSatelliteObject IsNot Nothing Then
 
 
@@ -258,12 +258,12 @@ Namespace Controls
                 If CONFIG IsNot Nothing AndAlso Not String.IsNullOrEmpty(CONFIG.SystemConnectionString) AndAlso GridControl1.DataSource IsNot Nothing AndAlso Project IsNot Nothing Then
 
 
-                    Dim localSatelliteObjects As List(Of CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites()
+                    Dim localSatelliteObjects As List(Of CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites()
                     If localSatelliteObjects IsNot Nothing Then
                         If localSatelliteObjects.Count > 0 Then
 
 
-                            For Each localSatelliteObject As CLS_SatelliteInfo In localSatelliteObjects
+                            For Each localSatelliteObject As CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo In localSatelliteObjects
                                 If localSatelliteObject IsNot Nothing Then
 
                                     For i As Integer = 0 To LayoutView1.RowCount - 1
@@ -302,12 +302,12 @@ Namespace Controls
 
             If CONFIG IsNot Nothing AndAlso Not String.IsNullOrEmpty(CONFIG.SystemConnectionString) Then
 
-                Dim localSatelliteObjects As List(Of CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites()
+                Dim localSatelliteObjects As List(Of CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites()
                 If localSatelliteObjects IsNot Nothing Then
                     If localSatelliteObjects.Count > 0 Then
 
 
-                        For Each localSatelliteObject As CLS_SatelliteInfo In localSatelliteObjects
+                        For Each localSatelliteObject As CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo In localSatelliteObjects
 
                             For i As Integer = 0 To LayoutView1.RowCount - 1
                                 Dim localSerialKey As String = localSatelliteObject.SerialKey

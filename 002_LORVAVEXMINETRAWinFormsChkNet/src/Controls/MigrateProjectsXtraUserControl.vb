@@ -576,7 +576,7 @@ Public Class MigrateProjectsXtraUserControl
 
                                     If SqlHelper.IsHostAvailable(LORVAVEX.EVRERA.GLOBAL.CONFIG.Server, 5) Then
 
-                                        Dim ss As List(Of CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites
+                                        Dim ss As List(Of CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo) = New CLS_SatelliteBAL().GetSatellites
 
                                         Me.AddProducts(ss, CInt(Me.projectId), Me.projectName)
 
