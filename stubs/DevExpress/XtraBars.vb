@@ -287,11 +287,36 @@ Namespace DevExpress.XtraBars
     Public Class BarEditItem
         Inherits BarItem
 
+        Private _editValue As Object
+
+        Public Property Edit As Global.DevExpress.XtraEditors.Repository.RepositoryItem
         Public Property EditWidth As Integer
 
+        Public Property EditValue As Object
+            Get
+                Return _editValue
+            End Get
+            Set(value As Object)
+                _editValue = value
+                UpdateShown()
+            End Set
+        End Property
+
         Friend Overrides Function CreateToolStripItem(link As BarItemLink, inMenu As Boolean) As ToolStripItem
+            If TypeOf Edit Is Global.DevExpress.XtraEditors.Repository.RepositoryItemProgressBar Then Return Track(New ToolStripProgressBar(), link)
             Return Track(New ToolStripLabel(), link)
         End Function
+
+        Protected Overrides Sub UpdateItem(shown As ToolStripItem)
+            MyBase.UpdateItem(shown)
+            Dim progress = TryCast(shown, ToolStripProgressBar)
+            If progress IsNot Nothing Then
+                Dim value As Integer
+                If _editValue IsNot Nothing AndAlso Integer.TryParse(_editValue.ToString(), value) Then progress.Value = Math.Max(progress.Minimum, Math.Min(progress.Maximum, value))
+            ElseIf _editValue IsNot Nothing Then
+                shown.Text = _editValue.ToString()
+            End If
+        End Sub
     End Class
 
     Public Class BarItemLink
