@@ -787,6 +787,19 @@ Partial Public NotInheritable Class BookSelectionForm
 
     End Sub
 
+    Private Sub CollectCheckedChildren(ByVal tnd As System.Windows.Forms.TreeNode)
+        For Each child As System.Windows.Forms.TreeNode In tnd.Nodes
+            If child.Checked Then
+                CheckedCount += 1
+                ReDim Preserve CheckedTags(CheckedCount - 1)
+                CheckedTags(CheckedCount - 1) = CStr(child.Tag)
+                ReDim Preserve CheckedTexts(CheckedCount - 1)
+                CheckedTexts(CheckedCount - 1) = child.Text
+            End If
+            CollectCheckedChildren(child)
+        Next
+    End Sub
+
     Private Sub CheckAllNodes(ByVal blnMarcar As Boolean)
 
         Dim inti As Integer
