@@ -41,35 +41,60 @@ Public Module ModFunciones
         Dim ConnectionString As String = LORVAVEX.EVRERA.[GLOBAL].CONFIG.SystemConnectionString
         Dim Columns As List(Of String) = SharedColumns(Users, HeaderTableName, ConnectionString)
         For Each Row As DataRow In Users.Rows
-            InsertPassRow(Row, HeaderTableName, Columns, ConnectionString)
+            InsertBookRow(Row, HeaderTableName, Columns, ConnectionString)
         Next
     End Sub
+
+    ''' <summary>
+    ''' Inserts every position row of Positions into the header table of the positions book, copying
+    ''' the columns the two tables share.
+    ''' </summary>
+    Public Sub insertTabPuessBook(ByVal Positions As DataTable, ByVal HeaderTableName As String, ByVal BookId As Integer)
+        insertTabPassBook(Positions, HeaderTableName, BookId)
+    End Sub
+
+    ''' <summary>
+    ''' Column of the positions table that identifies a position row inside the positions book.
+    ''' </summary>
+    Public Const POSITIONSBOOK_KEY_COLUMN As String = "CVEPTO"
 
     ''' <summary>
     ''' Updates the passwords book rows of the users in Users (matched by IDUSUARIO), inserting the
     ''' ones the book does not hold yet.
     ''' </summary>
     Public Sub updateTabPassBook(ByVal Users As DataTable, ByVal HeaderTableName As String, ByVal BookId As Integer)
-        If Users Is Nothing OrElse String.IsNullOrWhiteSpace(HeaderTableName) Then Return
+        UpdateBookRows(Users, HeaderTableName, PASSBOOK_KEY_COLUMN)
+    End Sub
+
+    ''' <summary>
+    ''' Updates the positions book rows of the positions in Positions (matched by CVEPTO), inserting
+    ''' the ones the book does not hold yet.
+    ''' </summary>
+    Public Sub updateTabPuessBook(ByVal Positions As DataTable, ByVal HeaderTableName As String, ByVal BookId As Integer)
+        UpdateBookRows(Positions, HeaderTableName, POSITIONSBOOK_KEY_COLUMN)
+    End Sub
+
+    Private Sub UpdateBookRows(ByVal Source As DataTable, ByVal HeaderTableName As String, ByVal KeyColumn As String)
+        If Source Is Nothing OrElse String.IsNullOrWhiteSpace(HeaderTableName) Then Return
         Dim ConnectionString As String = LORVAVEX.EVRERA.[GLOBAL].CONFIG.SystemConnectionString
-        Dim Columns As List(Of String) = SharedColumns(Users, HeaderTableName, ConnectionString)
-        If Not Columns.Contains(PASSBOOK_KEY_COLUMN) Then Throw New Exception(String.Format("El libro {0} no tiene la columna {1}.", HeaderTableName, PASSBOOK_KEY_COLUMN))
-        For Each Row As DataRow In Users.Rows
+        Dim Columns As List(Of String) = SharedColumns(Source, HeaderTableName, ConnectionString)
+        If Not Columns.Contains(KeyColumn) Then Throw New Exception(String.Format("El libro {0} no tiene la columna {1}.", HeaderTableName, KeyColumn))
+        For Each Row As DataRow In Source.Rows
             Dim Parameters As New List(Of SqlParameter)
             Dim Sets As New List(Of String)
             For Each Column As String In Columns
-                If Column = PASSBOOK_KEY_COLUMN Then Continue For
+                If Column = KeyColumn Then Continue For
                 Sets.Add(String.Format("[{0}] = @p{1}", Column, Parameters.Count))
                 Parameters.Add(New SqlParameter("@p" & Parameters.Count, Row(Column)))
             Next
-            Parameters.Add(New SqlParameter("@key", Row(PASSBOOK_KEY_COLUMN)))
+            Parameters.Add(New SqlParameter("@key", Row(KeyColumn)))
             Dim Affected As Integer = 0
             If Sets.Count > 0 Then
-                Affected = SqlHelper.ExecuteNonQuery(String.Format("UPDATE [{0}] SET {1} WHERE [{2}] = @key", HeaderTableName, String.Join(", ", Sets), PASSBOOK_KEY_COLUMN), ConnectionString, Parameters.ToArray)
+                Affected = SqlHelper.ExecuteNonQuery(String.Format("UPDATE [{0}] SET {1} WHERE [{2}] = @key", HeaderTableName, String.Join(", ", Sets), KeyColumn), ConnectionString, Parameters.ToArray)
             Else
-                Affected = CInt(SqlHelper.ExecuteScalar(String.Format("SELECT COUNT(*) FROM [{0}] WHERE [{1}] = @key", HeaderTableName, PASSBOOK_KEY_COLUMN), ConnectionString, Parameters.ToArray))
+                Affected = CInt(SqlHelper.ExecuteScalar(String.Format("SELECT COUNT(*) FROM [{0}] WHERE [{1}] = @key", HeaderTableName, KeyColumn), ConnectionString, Parameters.ToArray))
             End If
-            If Affected <= 0 Then InsertPassRow(Row, HeaderTableName, Columns, ConnectionString)
+            If Affected <= 0 Then InsertBookRow(Row, HeaderTableName, Columns, ConnectionString)
         Next
     End Sub
 
@@ -98,7 +123,7 @@ Public Module ModFunciones
         Return Result
     End Function
 
-    Private Sub InsertPassRow(ByVal Row As DataRow, ByVal HeaderTableName As String, ByVal Columns As List(Of String), ByVal ConnectionString As String)
+    Private Sub InsertBookRow(ByVal Row As DataRow, ByVal HeaderTableName As String, ByVal Columns As List(Of String), ByVal ConnectionString As String)
         If Columns.Count = 0 Then Return
         Dim Parameters As New List(Of SqlParameter)
         Dim Names As New List(Of String)
