@@ -17,26 +17,7 @@ Public Class EBookDatabaseTests
 
     <Fact>
     Public Sub AnInternalBookIsRegisteredWithItsTableAndDefaultRows()
-        Dim ConnectionString As String = _sql.CreateDatabase("eBook")
-        Using connection As New SqlConnection(ConnectionString)
-            connection.Open()
-            Using create As New SqlCommand(
-                "CREATE TABLE CONF_BLOQ (CVE_BLOQ INT IDENTITY(1,1) PRIMARY KEY, NOMBRE NVARCHAR(100), DES_BLOQ NVARCHAR(255), CVE_DOC INT, FECHA_CREA DATETIME, FECHA_CIERRE DATETIME, " &
-                "FOLIO_INI INT, FOLIO_ACT INT, ESTATUS INT, ULT_USUARIO NVARCHAR(50), FECHA_MOD DATETIME, REPORTE1 NVARCHAR(255), REPORTE2 NVARCHAR(255), POSICION INT, MENSUAL BIT, " &
-                "PROC_OPCIONAL NVARCHAR(255), PARAM_OPCIONAL NVARCHAR(255), PROC_OBLIGATORIO NVARCHAR(255), PARAM_OBLIGATORIO NVARCHAR(255), BOOKVIRTUAL BIT, WORKSPACE BIT, INTERNO BIT, " &
-                "EXCEL BIT, NOMBRE_PARCIAL1 NVARCHAR(100), NOMBRE_PARCIAL2 NVARCHAR(100), NOMBRE_PARCIAL3 NVARCHAR(100), NOMBRE_PARCIAL4 NVARCHAR(100), NOMBRE_PARCIAL5 NVARCHAR(100), " &
-                "LISTA_TAREAS1 INT, LISTA_TAREAS2 INT, CARPETA NVARCHAR(255), TAB_ENC NVARCHAR(128), TAB_DET NVARCHAR(128), IsForModule BIT, ModuleName NVARCHAR(100), " &
-                "IdObjetoObligatorio INT, PROJECT_ID INT, SOBRENOMBRE NVARCHAR(100)); " &
-                "CREATE TABLE PLANTILLA (CVE_DOC INT IDENTITY(1,1) PRIMARY KEY, DESC_DOC NVARCHAR(100), VERSION NVARCHAR(50), TIPO INT, ULT_USUARIO NVARCHAR(50), FECHA_MOD DATETIME); " &
-                "CREATE TABLE PLANTILLA_CAMPOS (ID INT IDENTITY(1,1) PRIMARY KEY, CVE_DOC INT, NOMBRE_CAMPO NVARCHAR(128), DESCRIPCION NVARCHAR(255), SECCION NVARCHAR(1), " &
-                "TIPO_CAMPO NVARCHAR(50), LONGITUD INT, OBLIGATORIO BIT, INDICE INT, COORD_X INT, COORD_Y INT, ANCHO INT, ID_AYUDA INT, LETRA NVARCHAR(50), " &
-                "VALOR_DEFAULT NVARCHAR(255), SOLO_LECTURA BIT, UNICO BIT, CAMPO_BASE INT); " &
-                "CREATE TABLE TABEST (ID INT IDENTITY(1,1) PRIMARY KEY, CODIGO NVARCHAR(50), DESCRIPCION NVARCHAR(255), TABLA NVARCHAR(128), CAMPO1 NVARCHAR(128), " &
-                "CAMPO2 NVARCHAR(128), CAMPO3 NVARCHAR(128), ENCABEZADO1 NVARCHAR(100), ENCABEZADO2 NVARCHAR(100), ENCABEZADO3 NVARCHAR(100))", connection)
-                create.ExecuteNonQuery()
-            End Using
-        End Using
-
+        Dim ConnectionString As String = CreateBookDatabase("eBook")
         Dim Previous As CLS_Config99 = [GLOBAL].CONFIG
         Try
             [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = ConnectionString}
@@ -72,4 +53,60 @@ Public Class EBookDatabaseTests
             [GLOBAL].CONFIG = Previous
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheSystemBooksAreCreatedWithTheirDefaultRecordsOnce()
+        Dim ConnectionString As String = CreateBookDatabase("eBookSystem")
+        Dim PreviousConfig As CLS_Config99 = [GLOBAL].CONFIG
+        Dim PreviousUser As LORVAVEX.EVRERA.Classes.CLS_USUARIO = [GLOBAL].gUsuario
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = ConnectionString}
+            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.Login = "admin", .Iniciales = "ADM"}
+            Dim Verification As New CLS_InternalBook_StructVerification()
+            Verification.ExecuteBookVerification()
+            Verification.ExecuteBookVerification()
+
+            Dim Books As New CLS_Conf_Bloq(ConnectionString)
+            For Each Name As String In {"Meses", "TiposDeCuenta", "Remitentes", "iDirectoryConfig", "EmailTemplate", "Resultados del proceso", "ProductosSatelite"}
+                Assert.True(Books.GetBookId(Name) > 0, Name)
+            Next
+            Dim Count = Function(Sql As String) CInt(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteScalar(Sql, ConnectionString))
+            Assert.Equal(12, Count("SELECT COUNT(*) FROM [Meses]"))
+            Assert.Equal(1, Count("SELECT COUNT(*) FROM [Remitentes] WHERE Code = 'OFI'"))
+            Assert.Equal(1, Count("SELECT COUNT(*) FROM [iDirectoryConfig] WHERE Codigo = 'iDirectorioSistema'"))
+            Assert.Equal(1, Count("SELECT COUNT(*) FROM [TablasPassword] WHERE CODIGO = 'USR'"))
+            Assert.Equal(100, Verification.ProgressTable.Rows(0)("Maximum"))
+        Finally
+            [GLOBAL].CONFIG = PreviousConfig
+            [GLOBAL].gUsuario = PreviousUser
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A database with the book registry, the templates, the helps and the password tables.
+    ''' </summary>
+    Private Function CreateBookDatabase(ByVal Name As String) As String
+        Dim ConnectionString As String = _sql.CreateDatabase(Name)
+        Using connection As New SqlConnection(ConnectionString)
+            connection.Open()
+            Using create As New SqlCommand(
+                "CREATE TABLE CONF_BLOQ (CVE_BLOQ INT IDENTITY(1,1) PRIMARY KEY, NOMBRE NVARCHAR(100), DES_BLOQ NVARCHAR(255), CVE_DOC INT, FECHA_CREA DATETIME, FECHA_CIERRE DATETIME, " &
+                "FOLIO_INI INT, FOLIO_ACT INT, ESTATUS INT, ULT_USUARIO NVARCHAR(50), FECHA_MOD DATETIME, REPORTE1 NVARCHAR(255), REPORTE2 NVARCHAR(255), POSICION INT, MENSUAL BIT, " &
+                "PROC_OPCIONAL NVARCHAR(255), PARAM_OPCIONAL NVARCHAR(255), PROC_OBLIGATORIO NVARCHAR(255), PARAM_OBLIGATORIO NVARCHAR(255), BOOKVIRTUAL BIT, WORKSPACE BIT, INTERNO BIT, " &
+                "EXCEL BIT, NOMBRE_PARCIAL1 NVARCHAR(100), NOMBRE_PARCIAL2 NVARCHAR(100), NOMBRE_PARCIAL3 NVARCHAR(100), NOMBRE_PARCIAL4 NVARCHAR(100), NOMBRE_PARCIAL5 NVARCHAR(100), " &
+                "LISTA_TAREAS1 INT, LISTA_TAREAS2 INT, CARPETA NVARCHAR(255), TAB_ENC NVARCHAR(128), TAB_DET NVARCHAR(128), IsForModule BIT, ModuleName NVARCHAR(100), " &
+                "IdObjetoObligatorio INT, PROJECT_ID INT, SOBRENOMBRE NVARCHAR(100)); " &
+                "CREATE TABLE PLANTILLA (CVE_DOC INT IDENTITY(1,1) PRIMARY KEY, DESC_DOC NVARCHAR(100), VERSION NVARCHAR(50), TIPO INT, ULT_USUARIO NVARCHAR(50), FECHA_MOD DATETIME); " &
+                "CREATE TABLE PLANTILLA_CAMPOS (ID INT IDENTITY(1,1) PRIMARY KEY, CVE_DOC INT, NOMBRE_CAMPO NVARCHAR(128), DESCRIPCION NVARCHAR(255), SECCION NVARCHAR(1), " &
+                "TIPO_CAMPO NVARCHAR(50), LONGITUD INT, OBLIGATORIO BIT, INDICE INT, COORD_X INT, COORD_Y INT, ANCHO INT, ID_AYUDA INT, LETRA NVARCHAR(50), " &
+                "VALOR_DEFAULT NVARCHAR(255), SOLO_LECTURA BIT, UNICO BIT, CAMPO_BASE INT); " &
+                "CREATE TABLE TABEST (ID INT IDENTITY(1,1) PRIMARY KEY, CODIGO NVARCHAR(50), DESCRIPCION NVARCHAR(255), TABLA NVARCHAR(128), CAMPO1 NVARCHAR(128), " &
+                "CAMPO2 NVARCHAR(128), CAMPO3 NVARCHAR(128), ENCABEZADO1 NVARCHAR(100), ENCABEZADO2 NVARCHAR(100), ENCABEZADO3 NVARCHAR(100)); " &
+                "CREATE TABLE TABPASS (CODIGO NVARCHAR(20), DESCRIPCION NVARCHAR(100), TABLA NVARCHAR(100)); " &
+                "INSERT INTO TABPASS (CODIGO, DESCRIPCION, TABLA) VALUES ('USR', 'Usuarios', 'USUARIO')", connection)
+                create.ExecuteNonQuery()
+            End Using
+        End Using
+        Return ConnectionString
+    End Function
 End Class

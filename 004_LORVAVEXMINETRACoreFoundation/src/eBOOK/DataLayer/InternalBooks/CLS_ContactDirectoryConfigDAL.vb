@@ -4,11 +4,20 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Namespace eBook.DataLayer.InternalBooks
 ''' <summary>
 ''' The contact directory configurations (book iDirectoryConfig): which book holds each directory.
+''' The columns are the fields of the book's template (CLS_ContactDirectoryConfigBAL); the entity's
+''' IsPublic has none and is not stored.
 ''' </summary>
 Public Class CLS_ContactDirectoryConfigDAL
     Inherits CLS_InternalBookDAL
 
     Public Const m_BookName As String = "iDirectoryConfig"
+
+    Public Class Column
+        Public Const Code As String = "Codigo"
+        Public Const Name As String = "Nombre"
+        Public Const Description As String = "Descripcion"
+        Public Const BookId As String = "Id_Libro"
+    End Class
 
     Protected Overrides ReadOnly Property BookName As String
         Get
@@ -20,11 +29,11 @@ Public Class CLS_ContactDirectoryConfigDAL
         If Row Is Nothing Then Return Nothing
         Return New CLS_ContactDirectoryConfigInfo With {
             .Id = Field(Of Integer)(Row, CLS_MAESTRA.KEY_COLUMN),
-            .Code = Field(Of String)(Row, CLS_ContactDirectoryConfigInfo.FieldName.Code, String.Empty),
-            .Name = Field(Of String)(Row, CLS_ContactDirectoryConfigInfo.FieldName.Name, String.Empty),
-            .Description = Field(Of String)(Row, CLS_ContactDirectoryConfigInfo.FieldName.Description, String.Empty),
-            .BookId = Field(Of Integer)(Row, CLS_ContactDirectoryConfigInfo.FieldName.BookId),
-            .IsPublic = Field(Of Boolean)(Row, CLS_ContactDirectoryConfigInfo.FieldName.IsPublic)}
+            .Code = Field(Of String)(Row, Column.Code, String.Empty),
+            .Name = Field(Of String)(Row, Column.Name, String.Empty),
+            .Description = Field(Of String)(Row, Column.Description, String.Empty),
+            .BookId = Field(Of Integer)(Row, Column.BookId),
+            .IsPublic = False}
     End Function
 
     Public Function GetDirectoryConfig(ByVal Id As Integer) As CLS_ContactDirectoryConfigInfo
@@ -32,14 +41,14 @@ Public Class CLS_ContactDirectoryConfigDAL
     End Function
 
     Public Function GetDirectoryConfig(ByVal Code As String) As CLS_ContactDirectoryConfigInfo
-        Return First(Query(CLS_ContactDirectoryConfigInfo.FieldName.Code & " = @code", New SqlParameter("@code", If(Code, String.Empty).Trim)))
+        Return First(Query(Column.Code & " = @code", New SqlParameter("@code", If(Code, String.Empty).Trim)))
     End Function
 
     ''' <summary>
     ''' Id of the configuration with code DirectoryCode, or 0.
     ''' </summary>
     Public Function GetId(ByVal DirectoryCode As String) As Integer
-        Return FirstId(Query(CLS_ContactDirectoryConfigInfo.FieldName.Code & " = @code", New SqlParameter("@code", If(DirectoryCode, String.Empty).Trim)))
+        Return FirstId(Query(Column.Code & " = @code", New SqlParameter("@code", If(DirectoryCode, String.Empty).Trim)))
     End Function
 
     ''' <summary>
@@ -64,7 +73,7 @@ Public Class CLS_ContactDirectoryConfigDAL
     End Function
 
     Public Function GetSimpleHelpTable(ByVal BookId As Integer) As DataTable
-        Return Query(CLS_ContactDirectoryConfigInfo.FieldName.BookId & " = @book", New SqlParameter("@book", BookId))
+        Return Query(Column.BookId & " = @book", New SqlParameter("@book", BookId))
     End Function
 
     ''' <summary>
@@ -75,9 +84,9 @@ Public Class CLS_ContactDirectoryConfigDAL
         Dim Parameters As New List(Of SqlParameter)
         If Configuration IsNot Nothing Then
             If Configuration.Id > 0 Then Conditions.Add(CLS_MAESTRA.KEY_COLUMN & " = @id") : Parameters.Add(New SqlParameter("@id", Configuration.Id))
-            If Not String.IsNullOrWhiteSpace(Configuration.Code) Then Conditions.Add(CLS_ContactDirectoryConfigInfo.FieldName.Code & " = @code") : Parameters.Add(New SqlParameter("@code", Configuration.Code.Trim))
-            If Not String.IsNullOrWhiteSpace(Configuration.Name) Then Conditions.Add(CLS_ContactDirectoryConfigInfo.FieldName.Name & " LIKE @name") : Parameters.Add(New SqlParameter("@name", "%" & Configuration.Name.Trim & "%"))
-            If Configuration.BookId > 0 Then Conditions.Add(CLS_ContactDirectoryConfigInfo.FieldName.BookId & " = @book") : Parameters.Add(New SqlParameter("@book", Configuration.BookId))
+            If Not String.IsNullOrWhiteSpace(Configuration.Code) Then Conditions.Add(Column.Code & " = @code") : Parameters.Add(New SqlParameter("@code", Configuration.Code.Trim))
+            If Not String.IsNullOrWhiteSpace(Configuration.Name) Then Conditions.Add(Column.Name & " LIKE @name") : Parameters.Add(New SqlParameter("@name", "%" & Configuration.Name.Trim & "%"))
+            If Configuration.BookId > 0 Then Conditions.Add(Column.BookId & " = @book") : Parameters.Add(New SqlParameter("@book", Configuration.BookId))
         End If
         Dim Result As New List(Of CLS_ContactDirectoryConfigInfo)
         For Each Row As DataRow In Query(String.Join(" AND ", Conditions), Parameters.ToArray).Rows
@@ -106,11 +115,10 @@ Public Class CLS_ContactDirectoryConfigDAL
 
     Private Shared Function Values(ByVal Configuration As CLS_ContactDirectoryConfigInfo) As Dictionary(Of String, Object)
         Return New Dictionary(Of String, Object) From {
-            {CLS_ContactDirectoryConfigInfo.FieldName.Code, Configuration.Code},
-            {CLS_ContactDirectoryConfigInfo.FieldName.Name, Configuration.Name},
-            {CLS_ContactDirectoryConfigInfo.FieldName.Description, Configuration.Description},
-            {CLS_ContactDirectoryConfigInfo.FieldName.BookId, Configuration.BookId},
-            {CLS_ContactDirectoryConfigInfo.FieldName.IsPublic, Configuration.IsPublic}}
+            {Column.Code, Configuration.Code},
+            {Column.Name, Configuration.Name},
+            {Column.Description, Configuration.Description},
+            {Column.BookId, Configuration.BookId}}
     End Function
 End Class
 End Namespace
