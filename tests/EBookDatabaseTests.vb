@@ -82,6 +82,37 @@ Public Class EBookDatabaseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AUserLayoutIsPreferredToTheDefaultOneAndProjectVariablesAreFoundByTheirNames()
+        Dim ConnectionString As String = CreateBookDatabase("eBookLayouts")
+        Dim PreviousConfig As CLS_Config99 = [GLOBAL].CONFIG
+        Dim PreviousUser As LORVAVEX.EVRERA.Classes.CLS_USUARIO = [GLOBAL].gUsuario
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = ConnectionString}
+            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.Login = "ana", .Iniciales = "ANA"}
+            Dim Verification As New CLS_InternalBook_StructVerification()
+            Verification.ExecuteBookVerification()
+
+            Dim Layouts As New InternalBooks.CLS_eControlLayout_BAL()
+            Layouts.SaveDefaultLayout(New LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info With {.FormName = "Clientes", .LayoutName = "Grid", .ExtraKey = "", .LayoutXml = "<default/>"})
+            Assert.Equal("<default/>", Layouts.GetLayoutXml("Clientes", "Grid", ""))
+            Layouts.SaveUserLayout("ana", New LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info With {.FormName = "Clientes", .LayoutName = "Grid", .ExtraKey = "", .LayoutXml = "<ana/>"})
+            Layouts.SaveUserLayout("ana", New LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info With {.FormName = "Clientes", .LayoutName = "Grid", .ExtraKey = "", .LayoutXml = "<ana2/>"})
+            Assert.Equal("<ana2/>", Layouts.GetLayoutXml("Clientes", "Grid", ""))
+            Assert.True(Layouts.ExistsDefaultLayout("Clientes", "Grid", ""))
+            Assert.NotEqual(Layouts.GetDefaultLayoutId("Clientes", "Grid", ""), Layouts.GetUserLayoutId("ana", "Clientes", "Grid", ""))
+
+            Dim Variables As New InternalBooks.CLS_ProjectVariableBAL()
+            Variables.Save(New LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks.CLS_ProjectVariableInfo With {.ProgramName = "SIE_CNG", .SectionName = "E01", .VariableName = "Mes", .VariableType = "N", .NumeroValue = 7})
+            Dim Stored = Variables.GetProjectVariable("SIE_CNG", "E01", "Mes")
+            Assert.Equal(7.0, Stored.NumeroValue)
+            Assert.Equal(1, Variables.GetAllProjectVariables().Count)
+        Finally
+            [GLOBAL].CONFIG = PreviousConfig
+            [GLOBAL].gUsuario = PreviousUser
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A database with the book registry, the templates, the helps and the password tables.
     ''' </summary>

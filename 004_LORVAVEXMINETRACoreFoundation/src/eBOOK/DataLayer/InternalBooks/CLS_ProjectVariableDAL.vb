@@ -3,12 +3,25 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 
 Namespace eBook.DataLayer.InternalBooks
 ''' <summary>
-''' The project variables (book VarProy_Sistema): a value per program, section and variable name.
+''' The project variables (book VarProy_Sistema): a value per program, section and variable name,
+''' on the columns of the book's template (CLS_ProjectVariableBAL). The text value is kept in
+''' ValorString, the number in Valor_N and the date, as ISO text, in Valor_F; the entity's value
+''' type, key value and file have no column and are not stored.
 ''' </summary>
 Public Class CLS_ProjectVariableDAL
     Inherits CLS_InternalBookDAL
 
     Public Const m_BookName As String = "VarProy_Sistema"
+
+    Public Class Column
+        Public Const ProgramName As String = "Funcion"
+        Public Const SectionName As String = "Gasto"
+        Public Const VariableType As String = "Tipo_Variable"
+        Public Const VariableName As String = "Variable"
+        Public Const TextoValue As String = "ValorString"
+        Public Const NumeroValue As String = "Valor_N"
+        Public Const FechaValue As String = "Valor_F"
+    End Class
 
     Protected Overrides ReadOnly Property BookName As String
         Get
@@ -21,8 +34,8 @@ Public Class CLS_ProjectVariableDAL
     End Function
 
     Public Function GetProjectVariable(ByVal ProgramName As String, ByVal SectionName As String, ByVal VariableName As String) As CLS_ProjectVariableInfo
-        Return First(Query(String.Format("{0} = @program AND {1} = @section AND {2} = @variable", CLS_ProjectVariableInfo.DBFieldName.ProgramName, CLS_ProjectVariableInfo.DBFieldName.SectionName,
-                                         CLS_ProjectVariableInfo.DBFieldName.VariableName),
+        Return First(Query(String.Format("{0} = @program AND {1} = @section AND {2} = @variable", Column.ProgramName, Column.SectionName,
+                                         Column.VariableName),
                            New SqlParameter("@program", If(ProgramName, String.Empty)), New SqlParameter("@section", If(SectionName, String.Empty)), New SqlParameter("@variable", If(VariableName, String.Empty))))
     End Function
 
@@ -59,16 +72,14 @@ Public Class CLS_ProjectVariableDAL
         Dim Info As New CLS_ProjectVariableInfo
         With Info
             .Id = Field(Of Integer)(Row, CLS_MAESTRA.KEY_COLUMN)
-            .ProgramName = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.ProgramName, String.Empty)
-            .SectionName = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.SectionName, String.Empty)
-            .VariableName = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.VariableName, String.Empty)
-            .VariableType = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.VariableType, String.Empty)
-            .ValueType = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.ValueType, String.Empty)
-            .ClaveValue = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.ClaveValue, String.Empty)
-            .TextoValue = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.TextoValue, String.Empty)
-            .NumeroValue = Field(Of Double)(Row, CLS_ProjectVariableInfo.DBFieldName.NumeroValue)
-            .FechaValue = Field(Of Date)(Row, CLS_ProjectVariableInfo.DBFieldName.FechaValue)
-            .FileValue = Field(Of String)(Row, CLS_ProjectVariableInfo.DBFieldName.FileValue)
+            .ProgramName = Field(Of String)(Row, Column.ProgramName, String.Empty)
+            .SectionName = Field(Of String)(Row, Column.SectionName, String.Empty)
+            .VariableName = Field(Of String)(Row, Column.VariableName, String.Empty)
+            .VariableType = Field(Of String)(Row, Column.VariableType, String.Empty)
+            .TextoValue = Field(Of String)(Row, Column.TextoValue, String.Empty)
+            .NumeroValue = Field(Of Double)(Row, Column.NumeroValue)
+            Dim FechaValue As Date
+            If Date.TryParse(Field(Of String)(Row, Column.FechaValue, String.Empty), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, FechaValue) Then .FechaValue = FechaValue
         End With
         Return Info
     End Function
@@ -76,16 +87,13 @@ Public Class CLS_ProjectVariableDAL
     Private Shared Function Values(ByVal Variable As CLS_ProjectVariableInfo) As Dictionary(Of String, Object)
         With Variable
             Return New Dictionary(Of String, Object) From {
-                {CLS_ProjectVariableInfo.DBFieldName.ProgramName, .ProgramName},
-                {CLS_ProjectVariableInfo.DBFieldName.SectionName, .SectionName},
-                {CLS_ProjectVariableInfo.DBFieldName.VariableName, .VariableName},
-                {CLS_ProjectVariableInfo.DBFieldName.VariableType, .VariableType},
-                {CLS_ProjectVariableInfo.DBFieldName.ValueType, .ValueType},
-                {CLS_ProjectVariableInfo.DBFieldName.ClaveValue, .ClaveValue},
-                {CLS_ProjectVariableInfo.DBFieldName.TextoValue, .TextoValue},
-                {CLS_ProjectVariableInfo.DBFieldName.NumeroValue, .NumeroValue},
-                {CLS_ProjectVariableInfo.DBFieldName.FechaValue, If(.FechaValue = Date.MinValue, Nothing, CObj(.FechaValue))},
-                {CLS_ProjectVariableInfo.DBFieldName.FileValue, .FileValue}}
+                {Column.ProgramName, .ProgramName},
+                {Column.SectionName, .SectionName},
+                {Column.VariableName, .VariableName},
+                {Column.VariableType, .VariableType},
+                {Column.TextoValue, .TextoValue},
+                {Column.NumeroValue, .NumeroValue},
+                {Column.FechaValue, If(.FechaValue = Date.MinValue, Nothing, .FechaValue.ToString("s", Globalization.CultureInfo.InvariantCulture))}}
         End With
     End Function
 End Class

@@ -3,20 +3,25 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks
 
 Namespace eBOOK.DataLayer.InternalBooks
 ''' <summary>
-''' Saved layouts of the forms' controls (book eControlLayout): one default layout per form, layout
-''' name and extra key, and one per user.
+''' Saved layouts of the forms' controls (book eControlLayout, on the columns of its template: Forma,
+''' Layout, Key, Xml and Fha_cambio). A default layout keeps its extra key in Key; a user's layout
+''' keeps "login|extra key" there, so each user has one layout per form, layout name and extra key.
 ''' </summary>
 Public Class CLS_eControlLayout_DAL
     Inherits CLS_InternalBookDAL
 
     Public Const m_BookName As String = "eControlLayout"
-    Public Const COLUMN_USER As String = "UserLogin"
-    Public Const COLUMN_CHANGED As String = "Fha_cambio"
+    Public Const USER_SEPARATOR As Char = "|"c
 
-    Private Const KEY_CONDITION As String = CLS_eControlLayout_Info.FieldName.FormName & " = @form AND " & CLS_eControlLayout_Info.FieldName.LayoutName & " = @layout AND " &
-                                            CLS_eControlLayout_Info.FieldName.ExtraKey & " = @extra"
-    Private Const DEFAULT_CONDITION As String = KEY_CONDITION & " AND " & CLS_eControlLayout_Info.FieldName.IsDefault & " = 1"
-    Private Const USER_CONDITION As String = KEY_CONDITION & " AND " & CLS_eControlLayout_Info.FieldName.IsDefault & " = 0 AND " & COLUMN_USER & " = @user"
+    Public Class Column
+        Public Const FormName As String = "Forma"
+        Public Const LayoutName As String = "Layout"
+        Public Const Key As String = "Key"
+        Public Const LayoutXml As String = "Xml"
+        Public Const Changed As String = "Fha_cambio"
+    End Class
+
+    Private Const KEY_CONDITION As String = "[" & Column.FormName & "] = @form AND [" & Column.LayoutName & "] = @layout AND [" & Column.Key & "] = @key"
 
     Protected Overrides ReadOnly Property BookName As String
         Get
@@ -29,19 +34,19 @@ Public Class CLS_eControlLayout_DAL
     End Function
 
     Public Function GetDefaultLayout(ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String) As CLS_eControlLayout_Info
-        Return First(Query(DEFAULT_CONDITION, Key(FormName, LayoutName, ExtraKey)))
+        Return First(Query(KEY_CONDITION, Key(FormName, LayoutName, StoredKey(Nothing, ExtraKey))))
     End Function
 
     Public Function GetUserLayout(ByVal UserLogin As String, ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String) As CLS_eControlLayout_Info
-        Return First(Query(USER_CONDITION, UserKey(UserLogin, FormName, LayoutName, ExtraKey)))
+        Return First(Query(KEY_CONDITION, Key(FormName, LayoutName, StoredKey(If(UserLogin, String.Empty), ExtraKey))))
     End Function
 
     Public Function GetDefaultLayoutId(ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String) As Integer
-        Return FirstId(Query(DEFAULT_CONDITION, Key(FormName, LayoutName, ExtraKey)))
+        Return FirstId(Query(KEY_CONDITION, Key(FormName, LayoutName, StoredKey(Nothing, ExtraKey))))
     End Function
 
     Public Function GetUserLayoutId(ByVal UserLogin As String, ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String) As Integer
-        Return FirstId(Query(USER_CONDITION, UserKey(UserLogin, FormName, LayoutName, ExtraKey)))
+        Return FirstId(Query(KEY_CONDITION, Key(FormName, LayoutName, StoredKey(If(UserLogin, String.Empty), ExtraKey))))
     End Function
 
     ''' <summary>
@@ -49,14 +54,9 @@ Public Class CLS_eControlLayout_DAL
     ''' Date.MinValue when there is none.
     ''' </summary>
     Public Function GetLayout_Fha_cambio(ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String, ByVal IsDefault As Boolean) As Date
-        Dim Table As DataTable
-        If IsDefault Then
-            Table = Query(DEFAULT_CONDITION, Key(FormName, LayoutName, ExtraKey))
-        Else
-            Table = Query(USER_CONDITION, UserKey(CurrentUser, FormName, LayoutName, ExtraKey))
-        End If
+        Dim Table As DataTable = Query(KEY_CONDITION, Key(FormName, LayoutName, StoredKey(If(IsDefault, Nothing, CurrentUser), ExtraKey)))
         If Table Is Nothing OrElse Table.Rows.Count = 0 Then Return Date.MinValue
-        Return Field(Of Date)(Table.Rows(0), COLUMN_CHANGED, Date.MinValue)
+        Return Field(Of Date)(Table.Rows(0), Column.Changed, Date.MinValue)
     End Function
 
     ''' <summary>
@@ -75,45 +75,50 @@ Public Class CLS_eControlLayout_DAL
     ''' Deletes the default and every user layout of the form, layout name and extra key.
     ''' </summary>
     Public Sub DeleteLayoutForms(ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String)
-        Delete(KEY_CONDITION, Key(FormName, LayoutName, ExtraKey))
+        Delete(String.Format("[{0}] = @form AND [{1}] = @layout AND ([{2}] = @key OR [{2}] LIKE @userkey)", Column.FormName, Column.LayoutName, Column.Key),
+               New SqlParameter("@form", If(FormName, String.Empty)), New SqlParameter("@layout", If(LayoutName, String.Empty)),
+               New SqlParameter("@key", If(ExtraKey, String.Empty)), New SqlParameter("@userkey", "%" & USER_SEPARATOR & If(ExtraKey, String.Empty)))
     End Sub
+
+    ''' <summary>
+    ''' What the Key column holds: the extra key of a default layout (UserLogin Nothing), or
+    ''' "login|extra key" for a user's layout.
+    ''' </summary>
+    Public Shared Function StoredKey(ByVal UserLogin As String, ByVal ExtraKey As String) As String
+        If UserLogin Is Nothing Then Return If(ExtraKey, String.Empty)
+        Return UserLogin & USER_SEPARATOR & If(ExtraKey, String.Empty)
+    End Function
 
     Private Shared ReadOnly Property CurrentUser As String
         Get
             If LORVAVEX.EVRERA.[GLOBAL].gUsuario Is Nothing Then Return String.Empty
-            Return LORVAVEX.EVRERA.[GLOBAL].gUsuario.Login
+            Return If(LORVAVEX.EVRERA.[GLOBAL].gUsuario.Login, String.Empty)
         End Get
     End Property
 
-    Private Shared Function Key(ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String) As SqlParameter()
-        Return {New SqlParameter("@form", If(FormName, String.Empty)), New SqlParameter("@layout", If(LayoutName, String.Empty)), New SqlParameter("@extra", If(ExtraKey, String.Empty))}
-    End Function
-
-    Private Shared Function UserKey(ByVal UserLogin As String, ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String) As SqlParameter()
-        Dim Result As New List(Of SqlParameter)(Key(FormName, LayoutName, ExtraKey))
-        Result.Add(New SqlParameter("@user", If(UserLogin, String.Empty)))
-        Return Result.ToArray
+    Private Shared Function Key(ByVal FormName As String, ByVal LayoutName As String, ByVal Stored As String) As SqlParameter()
+        Return {New SqlParameter("@form", If(FormName, String.Empty)), New SqlParameter("@layout", If(LayoutName, String.Empty)), New SqlParameter("@key", Stored)}
     End Function
 
     Private Shared Function First(ByVal Table As DataTable) As CLS_eControlLayout_Info
         If Table Is Nothing OrElse Table.Rows.Count = 0 Then Return Nothing
         Dim Row As DataRow = Table.Rows(0)
-        Return New CLS_eControlLayout_Info With {.Id = Field(Of Integer)(Row, CLS_MAESTRA.KEY_COLUMN), .FormName = Field(Of String)(Row, CLS_eControlLayout_Info.FieldName.FormName, String.Empty),
-                                                 .LayoutName = Field(Of String)(Row, CLS_eControlLayout_Info.FieldName.LayoutName, String.Empty),
-                                                 .ExtraKey = Field(Of String)(Row, CLS_eControlLayout_Info.FieldName.ExtraKey, String.Empty),
-                                                 .LayoutXml = Field(Of String)(Row, CLS_eControlLayout_Info.FieldName.LayoutXml, String.Empty),
-                                                 .IsDefault = Field(Of Boolean)(Row, CLS_eControlLayout_Info.FieldName.IsDefault)}
+        Dim Stored As String = Field(Of String)(Row, Column.Key, String.Empty)
+        Dim Separator As Integer = Stored.IndexOf(USER_SEPARATOR)
+        Return New CLS_eControlLayout_Info With {.Id = Field(Of Integer)(Row, CLS_MAESTRA.KEY_COLUMN), .FormName = Field(Of String)(Row, Column.FormName, String.Empty),
+                                                 .LayoutName = Field(Of String)(Row, Column.LayoutName, String.Empty),
+                                                 .ExtraKey = If(Separator < 0, Stored, Stored.Substring(Separator + 1)),
+                                                 .LayoutXml = Field(Of String)(Row, Column.LayoutXml, String.Empty),
+                                                 .IsDefault = Separator < 0}
     End Function
 
     Private Shared Function Values(ByVal Layout As CLS_eControlLayout_Info) As Dictionary(Of String, Object)
         Return New Dictionary(Of String, Object) From {
-            {CLS_eControlLayout_Info.FieldName.FormName, If(Layout.FormName, String.Empty)},
-            {CLS_eControlLayout_Info.FieldName.LayoutName, If(Layout.LayoutName, String.Empty)},
-            {CLS_eControlLayout_Info.FieldName.ExtraKey, If(Layout.ExtraKey, String.Empty)},
-            {CLS_eControlLayout_Info.FieldName.LayoutXml, Layout.LayoutXml},
-            {CLS_eControlLayout_Info.FieldName.IsDefault, Layout.IsDefault},
-            {COLUMN_USER, If(Layout.IsDefault, String.Empty, CurrentUser)},
-            {COLUMN_CHANGED, Now}}
+            {Column.FormName, If(Layout.FormName, String.Empty)},
+            {Column.LayoutName, If(Layout.LayoutName, String.Empty)},
+            {Column.Key, StoredKey(If(Layout.IsDefault, Nothing, CurrentUser), Layout.ExtraKey)},
+            {Column.LayoutXml, Layout.LayoutXml},
+            {Column.Changed, Now}}
     End Function
 End Class
 End Namespace
