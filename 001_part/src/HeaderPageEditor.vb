@@ -370,8 +370,8 @@ Public NotInheritable Class HeaderPageEditor
 				Next
 				' The tab pages are swapped as well, so tab positions keep matching Order.
 				Dim TabPageTemp As TabPage = _TabPages.TabPages(CurrentRowOrder - 1)
-				_TabPages.TabPages(CurrentRowOrder - 1) = _TabPages.TabPages(CurrentRowOrder)
-				_TabPages.TabPages(CurrentRowOrder) = TabPageTemp
+				_TabPages.TabPages.Remove(TabPageTemp)
+				_TabPages.TabPages.Insert(CurrentRowOrder, TabPageTemp)
 				Me._LoadCatalog()
 				bContinua = True
 				' bContinua is raised so that selecting the moved row refreshes the property grid.
@@ -417,10 +417,10 @@ Public NotInheritable Class HeaderPageEditor
 					End If
 				Next
 				Dim TabPageTemp As TabPage = _TabPages.TabPages(CurrentRowOrder + 1)
-				_TabPages.TabPages(CurrentRowOrder + 1) = _TabPages.TabPages(CurrentRowOrder)
+				_TabPages.TabPages.Remove(TabPageTemp)
 				' grdBuscar.CurrentRowIndex still equals CurrentRowOrder here, so this completes
 				' the swap.
-				_TabPages.TabPages(grdBuscar.CurrentRowIndex) = TabPageTemp
+				_TabPages.TabPages.Insert(grdBuscar.CurrentRowIndex, TabPageTemp)
 				Me._LoadCatalog()
 				bContinua = True
 				grdBuscar.CurrentCell = New DataGridCell(CurrentRowOrder + 1, 0)
