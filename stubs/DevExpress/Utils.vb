@@ -312,8 +312,16 @@ End Namespace
 Namespace DevExpress.Utils.Behaviors
     Public Class BehaviorManager
         Inherits Component
+        Implements ISupportInitialize
+
         Public Sub New(container As IContainer)
             container.Add(Me)
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
     End Class
 End Namespace

@@ -91,7 +91,15 @@ Namespace DevExpress.XtraEditors
 
     Public Class XtraUserControl
         Inherits UserControl
+        Implements ISupportInitialize
+
         Public ReadOnly Property LookAndFeel As New UserLookAndFeel
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     Public Class XtraScrollableControl
@@ -105,6 +113,7 @@ Namespace DevExpress.XtraEditors
 
     Public Class PanelControl
         Inherits Panel
+        Implements ISupportInitialize
 
         Private _borderStyle As BorderStyles = BorderStyles.Default
 
@@ -124,10 +133,23 @@ Namespace DevExpress.XtraEditors
                 MyBase.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
             End Set
         End Property
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     Public Class GroupControl
         Inherits GroupBox
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     ''' <summary>A label; with AllowHtmlString its tags are not shown and a click on it opens its first href.</summary>

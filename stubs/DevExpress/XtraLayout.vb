@@ -41,6 +41,7 @@ Namespace DevExpress.XtraLayout
     ''' <summary>A place in a layout: its name, bounds, caption and visibility.</summary>
     Public Class BaseLayoutItem
         Inherits Component
+        Implements ISupportInitialize
 
         Private _visibility As LayoutVisibility = LayoutVisibility.Always
 
@@ -75,6 +76,12 @@ Namespace DevExpress.XtraLayout
         End Property
 
         Protected Overridable Sub OnVisibilityChanged()
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
     End Class
 
