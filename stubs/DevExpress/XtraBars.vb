@@ -89,7 +89,6 @@ Namespace DevExpress.XtraBars
         Public Property Name As String = String.Empty
         Public Property Id As Integer
         Public Property Description As String
-        Public Property Hint As String
         Public Property Tag As Object
         Public Property SuperTip As SuperToolTip
         Public Property Alignment As BarItemLinkAlignment
@@ -191,8 +190,8 @@ Namespace DevExpress.XtraBars
             Dim link = TryCast(shown.Tag, BarItemLink)
             shown.Text = If(link IsNot Nothing, link.Caption, Caption)
             shown.Enabled = Enabled
-            shown.Visible = Visibility <> BarItemVisibility.Never AndAlso (link Is Nothing OrElse link.Visible)
-            shown.ToolTipText = If(SuperTip IsNot Nothing, SuperTip.GetText(), If(Hint, Description))
+            shown.Visible = Visibility <> BarItemVisibility.Never
+            shown.ToolTipText = If(SuperTip IsNot Nothing, SuperTip.GetText(), Description)
             shown.Image = GetImage()
         End Sub
 
@@ -303,7 +302,6 @@ Namespace DevExpress.XtraBars
 
         Public ReadOnly Property Item As BarItem
         Friend Property BeginGroup As Boolean
-        Friend Property Visible As Boolean = True
 
         Public Property Caption As String
             Get
