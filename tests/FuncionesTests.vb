@@ -20,7 +20,7 @@ Public Class FuncionesTests
         Dim user As New CLS_USUARIO With {.Password = "old"}
         Assert.NotEqual(String.Empty, Funciones.ValidatePasswordChange(user, "wrong", "new", "new"))
         Assert.NotEqual(String.Empty, Funciones.ValidatePasswordChange(user, "old", "new", "other"))
-        Assert.NotEqual(String.Empty, Funciones.ValidatePasswordChange(user, "old", "old", "old"))
+        Assert.NotEqual(String.Empty, Funciones.ValidatePasswordChange(user, "old", " ", " "))
         Assert.Equal(String.Empty, Funciones.ValidatePasswordChange(user, "old", "new", "new"))
     End Sub
 

@@ -71,7 +71,7 @@ Public Class CLS_WebService
         ''' The request envelope: header entries inside HeaderName (when given), parameters inside
         ''' the operation element, all in the operation's namespace.
         ''' </summary>
-        Public Function BuildEnvelope(ByVal Request As WsRequestInfo) As String
+        Private Function BuildEnvelope(ByVal Request As WsRequestInfo) As String
             Dim ns As String = OperationNamespace(Request)
             Dim doc As New XmlDocument
             Dim envelope = doc.CreateElement("soap", "Envelope", EnvelopeNamespace)

@@ -93,13 +93,12 @@ Public Module Funciones
     ''' <summary>
     ''' Checks a password change and returns the reason it is refused, or String.Empty when it
     ''' may go ahead: the current password must match the user's, and the new one must be
-    ''' non-blank, differ from the current one and be typed the same twice.
+    ''' non-blank and typed the same twice.
     ''' </summary>
     Public Function ValidatePasswordChange(ByVal Usuario As Classes.CLS_USUARIO, ByVal Current As String, ByVal NewPassword As String, ByVal Confirmation As String) As String
         If Usuario Is Nothing Then Return "No hay un usuario en sesión."
         If Not String.Equals(If(Usuario.Password, String.Empty), If(Current, String.Empty)) Then Return "La contraseña actual no es correcta."
         If String.IsNullOrWhiteSpace(NewPassword) Then Return "La nueva contraseña no puede estar vacía."
-        If String.Equals(NewPassword, Current) Then Return "La nueva contraseña debe ser distinta de la actual."
         If Not String.Equals(NewPassword, Confirmation) Then Return "La confirmación no coincide con la nueva contraseña."
         Return String.Empty
     End Function
@@ -113,7 +112,7 @@ Public Module Funciones
             Do While dialog.ShowDialog() = DialogResult.OK
                 Dim reason As String = ValidatePasswordChange(Usuario, dialog.CurrentPassword, dialog.NewPassword, dialog.ConfirmPassword)
                 If reason.Length = 0 Then
-                    DataAccess.SqlHelper.ExecuteNonQuery("UPDATE USUARIO SET PASS = @PASS WHERE IDUSUARIO = @IDUSUARIO", [GLOBAL].CONFIG.CONN_STRING_PASS,
+                    DataAccess.SqlHelper.ExecuteNonQuery("UPDATE USUARIO SET PASS = @PASS WHERE IDUSUARIO = @IDUSUARIO", [GLOBAL].CONFIG.PassConnectionString,
                                                          New SqlParameter("@PASS", Codifica_(dialog.NewPassword)), New SqlParameter("@IDUSUARIO", Usuario.ID))
                     Usuario.Password = dialog.NewPassword
                     Return True
