@@ -1,5 +1,5 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects
-Imports LORVAVEX.MINETRA.Presentation.Common.WindowsForms
+Imports LORVAVEX.MINETRA.WinForms
 Imports LORVAVEX.MINETRA.WinForms.Chk_Net.Classes
 Imports LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
 Imports LORVAVEX.EVRERA.GLOBAL

@@ -1,7 +1,7 @@
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class xCNC100014
-    Inherits LORVAVEX.MINETRA.WinForms.Common.eBookGeneralRibbonForm
+    Inherits LORVAVEX.MINETRA.WinForms.eBookGeneralRibbonForm
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -48,6 +48,7 @@ Public Class CLS_EXEC_MENU_OPTIONS
             If target.Length = 0 Then target = IO.Path.Combine(If(optionType Is Nothing, String.Empty, optionType.Path.Trim()), If(MenuOption.ProgramCode, String.Empty).Trim() & ".dll")
             Dim formName As String = If(parameters.ContainsKey("FORM"), parameters("FORM"), MenuOption.Clave)
             Me.ShowForm(CreateForm(InProgramFolder(target), formName), MenuOption, ShowMode)
+            Return
         End If
 
         If target.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then
@@ -64,6 +65,7 @@ Public Class CLS_EXEC_MENU_OPTIONS
             Dim book = New LORVAVEX.MINETRA.CoreFoundation.eBook.DataLayer.CLS_Conf_Bloq().GetBook(bookId)
             If book Is Nothing Then Throw New Exception(String.Format("No existe el libro {0} de la opción {1}.", bookId, MenuOption.ShortDescription))
             Me.ShowForm(New LORVAVEX.MINETRA.WinForms.eBook.Forms.xEBC100013(book.TemplateId) With {.esVirtual = book.IsVirtualBook}, MenuOption, ShowMode)
+            Return
         End If
 
         Throw New NotSupportedException(String.Format("La opción {0} es de un tipo que no se puede ejecutar ({1}).", MenuOption.ShortDescription, If(typeName.Length > 0, typeName, MenuOption.ItemType.ToString())))

@@ -17,6 +17,7 @@ Partial Class xSaveAs
     Private Sub InitializeComponent()
         Me.NameLabel = New System.Windows.Forms.Label()
         Me.NameTextBox = New System.Windows.Forms.TextBox()
+        Me.ErrorLabel = New System.Windows.Forms.Label()
         Me.AcceptButtonControl = New System.Windows.Forms.Button()
         Me.CancelButtonControl = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -36,9 +37,16 @@ Partial Class xSaveAs
         Me.NameTextBox.Size = New System.Drawing.Size(250, 20)
         Me.NameTextBox.TabIndex = 0
         '
+        'ErrorLabel
+        '
+        Me.ErrorLabel.ForeColor = System.Drawing.Color.Firebrick
+        Me.ErrorLabel.Location = New System.Drawing.Point(12, 38)
+        Me.ErrorLabel.Name = "ErrorLabel"
+        Me.ErrorLabel.Size = New System.Drawing.Size(308, 18)
+        '
         'AcceptButtonControl
         '
-        Me.AcceptButtonControl.Location = New System.Drawing.Point(164, 44)
+        Me.AcceptButtonControl.Location = New System.Drawing.Point(164, 60)
         Me.AcceptButtonControl.Name = "AcceptButtonControl"
         Me.AcceptButtonControl.Size = New System.Drawing.Size(75, 23)
         Me.AcceptButtonControl.TabIndex = 1
@@ -47,7 +55,7 @@ Partial Class xSaveAs
         'CancelButtonControl
         '
         Me.CancelButtonControl.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.CancelButtonControl.Location = New System.Drawing.Point(245, 44)
+        Me.CancelButtonControl.Location = New System.Drawing.Point(245, 60)
         Me.CancelButtonControl.Name = "CancelButtonControl"
         Me.CancelButtonControl.Size = New System.Drawing.Size(75, 23)
         Me.CancelButtonControl.TabIndex = 2
@@ -59,9 +67,10 @@ Partial Class xSaveAs
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.CancelButtonControl
-        Me.ClientSize = New System.Drawing.Size(334, 79)
+        Me.ClientSize = New System.Drawing.Size(334, 95)
         Me.Controls.Add(Me.CancelButtonControl)
         Me.Controls.Add(Me.AcceptButtonControl)
+        Me.Controls.Add(Me.ErrorLabel)
         Me.Controls.Add(Me.NameTextBox)
         Me.Controls.Add(Me.NameLabel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -77,6 +86,7 @@ Partial Class xSaveAs
 
     Friend WithEvents NameLabel As System.Windows.Forms.Label
     Friend WithEvents NameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ErrorLabel As System.Windows.Forms.Label
     Friend WithEvents AcceptButtonControl As System.Windows.Forms.Button
     Friend WithEvents CancelButtonControl As System.Windows.Forms.Button
 

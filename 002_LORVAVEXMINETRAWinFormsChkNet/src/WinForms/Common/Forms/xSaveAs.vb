@@ -2,7 +2,7 @@ Namespace Global.LORVAVEX.MINETRA.WinForms.Common.Forms
 ''' <summary>
 ''' Asks for a name. Aceptar takes a name that is not blank and is not one of NotAllowedNames
 ''' (compared without case and surrounding spaces) and closes with OK; SelectedName is the name
-''' without surrounding spaces.
+''' without surrounding spaces. A name it refuses stays, with the reason under it.
 ''' </summary>
 Public Class xSaveAs
 
@@ -23,9 +23,9 @@ Public Class xSaveAs
     Private Sub AcceptButtonControl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AcceptButtonControl.Click
         Dim name As String = Me.NameTextBox.Text.Trim()
         If name.Length = 0 Then
-            MessageBox.Show("Escriba un nombre.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.ErrorLabel.Text = "Escriba un nombre."
         ElseIf Me.NotAllowedNames IsNot Nothing AndAlso Me.NotAllowedNames.Exists(Function(used) String.Equals(If(used, String.Empty).Trim(), name, StringComparison.OrdinalIgnoreCase)) Then
-            MessageBox.Show(String.Format("El nombre {0} ya está en uso.", name), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.ErrorLabel.Text = String.Format("El nombre {0} ya está en uso.", name)
         Else
             Me.SelectedName = name
             Me.DialogResult = DialogResult.OK
