@@ -67,6 +67,7 @@ Namespace DevExpress.XtraBars
 
     Public Class BarItemImageOptions
         Public Property Image As Image
+        Public Property LargeImage As Image
         Public Property ImageIndex As Integer = -1
         Public Property LargeImageIndex As Integer = -1
         Public Property DisabledImageIndex As Integer = -1
@@ -88,7 +89,6 @@ Namespace DevExpress.XtraBars
         Public Property Name As String = String.Empty
         Public Property Id As Integer
         Public Property Description As String
-        Public Property Hint As String
         Public Property Tag As Object
         Public Property SuperTip As SuperToolTip
         Public Property Alignment As BarItemLinkAlignment
@@ -190,13 +190,14 @@ Namespace DevExpress.XtraBars
             Dim link = TryCast(shown.Tag, BarItemLink)
             shown.Text = If(link IsNot Nothing, link.Caption, Caption)
             shown.Enabled = Enabled
-            shown.Visible = Visibility <> BarItemVisibility.Never AndAlso (link Is Nothing OrElse link.Visible)
-            shown.ToolTipText = If(SuperTip IsNot Nothing, SuperTip.GetText(), If(Hint, Description))
+            shown.Visible = Visibility <> BarItemVisibility.Never
+            shown.ToolTipText = If(SuperTip IsNot Nothing, SuperTip.GetText(), Description)
             shown.Image = GetImage()
         End Sub
 
         Private Function GetImage() As Image
             If ImageOptions.Image IsNot Nothing Then Return ImageOptions.Image
+            If ImageOptions.LargeImage IsNot Nothing Then Return ImageOptions.LargeImage
             If OwnerRibbon Is Nothing Then Return Nothing
             Return If(ImageCollection.GetImage(OwnerRibbon.Images, ImageIndex), ImageCollection.GetImage(OwnerRibbon.LargeImages, LargeImageIndex))
         End Function
@@ -281,40 +282,15 @@ Namespace DevExpress.XtraBars
         End Function
     End Class
 
-    ''' <summary>An editor on a bar: a progress bar for a progress editor, else its value as text.</summary>
+    ''' <summary>An editor on a bar; it shows as its caption.</summary>
     Public Class BarEditItem
         Inherits BarItem
 
-        Private _editValue As Object
-
-        Public Property Edit As Global.DevExpress.XtraEditors.Repository.RepositoryItem
         Public Property EditWidth As Integer
 
-        Public Property EditValue As Object
-            Get
-                Return _editValue
-            End Get
-            Set(value As Object)
-                _editValue = value
-                UpdateShown()
-            End Set
-        End Property
-
         Friend Overrides Function CreateToolStripItem(link As BarItemLink, inMenu As Boolean) As ToolStripItem
-            If TypeOf Edit Is Global.DevExpress.XtraEditors.Repository.RepositoryItemProgressBar Then Return Track(New ToolStripProgressBar(), link)
             Return Track(New ToolStripLabel(), link)
         End Function
-
-        Protected Overrides Sub UpdateItem(shown As ToolStripItem)
-            MyBase.UpdateItem(shown)
-            Dim progress = TryCast(shown, ToolStripProgressBar)
-            If progress IsNot Nothing Then
-                Dim value As Integer
-                If _editValue IsNot Nothing AndAlso Integer.TryParse(_editValue.ToString(), value) Then progress.Value = Math.Max(progress.Minimum, Math.Min(progress.Maximum, value))
-            ElseIf _editValue IsNot Nothing Then
-                shown.Text = _editValue.ToString()
-            End If
-        End Sub
     End Class
 
     Public Class BarItemLink
@@ -325,8 +301,7 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Public ReadOnly Property Item As BarItem
-        Public Property BeginGroup As Boolean
-        Public Property Visible As Boolean = True
+        Friend Property BeginGroup As Boolean
 
         Public Property Caption As String
             Get
@@ -415,9 +390,9 @@ Namespace DevExpress.XtraBars
             Me.BeginGroup = beginGroup
         End Sub
 
-        Public ReadOnly Property Item As BarItem
-        Public ReadOnly Property BeginGroup As Boolean
-        Public ReadOnly Property Caption As String
+        Friend ReadOnly Property Item As BarItem
+        Friend ReadOnly Property BeginGroup As Boolean
+        Friend ReadOnly Property Caption As String
     End Class
 
     Public Class LinksInfo
@@ -472,7 +447,7 @@ Namespace DevExpress.XtraBars
             ItemLinks.Clear()
         End Sub
 
-        Public Sub ShowPopup(screenPoint As Point)
+        Friend Sub ShowPopup(screenPoint As Point)
             Dim menu As New ContextMenuStrip()
             BarItem.FillItems(menu.Items, ItemLinks, True)
             AddHandler menu.Closed, Sub() menu.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))

@@ -41,6 +41,7 @@ Namespace DevExpress.XtraLayout
     ''' <summary>A place in a layout: its name, bounds, caption and visibility.</summary>
     Public Class BaseLayoutItem
         Inherits Component
+        Implements ISupportInitialize
 
         Private _visibility As LayoutVisibility = LayoutVisibility.Always
 
@@ -68,7 +69,19 @@ Namespace DevExpress.XtraLayout
             End Set
         End Property
 
+        Public ReadOnly Property Visible As Boolean
+            Get
+                Return _visibility <> LayoutVisibility.Never
+            End Get
+        End Property
+
         Protected Overridable Sub OnVisibilityChanged()
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
     End Class
 
@@ -131,6 +144,10 @@ Namespace DevExpress.XtraLayout
         End Function
     End Class
 
+    Public Class LayoutOptionsView
+        Public Property UseDefaultDragAndDropRendering As Boolean = True
+    End Class
+
     Public Class OptionsCustomizationForm
         Public Property DesignTimeCustomizationFormPositionAndSize As Rectangle
     End Class
@@ -143,6 +160,7 @@ Namespace DevExpress.XtraLayout
         Public Property Root As LayoutControlGroup
         Public ReadOnly Property HiddenItems As New LayoutItemCollection
         Public ReadOnly Property OptionsCustomizationForm As New OptionsCustomizationForm
+        Public ReadOnly Property OptionsView As New LayoutOptionsView
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

@@ -109,7 +109,6 @@ Partial Class MinetraMainMenuRibbonMDIForm
         '
         'ProgressBarEditItem
         '
-        Me.ProgressBarEditItem.Edit = Me.RepositoryItemProgressBar1
         Me.ProgressBarEditItem.EditWidth = 120
         Me.ProgressBarEditItem.Id = 8
         Me.ProgressBarEditItem.Name = "ProgressBarEditItem"
@@ -122,7 +121,7 @@ Partial Class MinetraMainMenuRibbonMDIForm
         'AlertBarStaticItem
         '
         Me.AlertBarStaticItem.Caption = "Alertas"
-        Me.AlertBarStaticItem.Hint = "Mostrar las alertas"
+        Me.AlertBarStaticItem.Description = "Mostrar las alertas"
         Me.AlertBarStaticItem.Id = 9
         Me.AlertBarStaticItem.Name = "AlertBarStaticItem"
         Me.AlertBarStaticItem.Visibility = DevExpress.XtraBars.BarItemVisibility.Never

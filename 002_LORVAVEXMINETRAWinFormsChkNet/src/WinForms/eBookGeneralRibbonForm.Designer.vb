@@ -71,7 +71,6 @@ Partial Class eBookGeneralRibbonForm
         '
         'ProgressBarEditItem
         '
-        Me.ProgressBarEditItem.Edit = Me.RepositoryItemProgressBar1
         Me.ProgressBarEditItem.EditWidth = 120
         Me.ProgressBarEditItem.Id = 5
         Me.ProgressBarEditItem.Name = "ProgressBarEditItem"
