@@ -45,12 +45,14 @@ Public Class CLS_Book
     ''' <remarks></remarks>
     Public Function GetBook(ByVal BookId As Integer) As CLS_BookInfo
 
-        Return _Bloq_DAL.GetBook(BookId)
+        ' A book that is not registered gives an empty CLS_BookInfo (Id 0, blank table names): callers
+        ' test those fields, not Nothing.
+        Return If(_Bloq_DAL.GetBook(BookId), New CLS_BookInfo)
 
     End Function
     Public Function GetBook(ByVal BookName As String) As CLS_BookInfo
 
-        Return _Bloq_DAL.GetBook(BookName)
+        Return If(_Bloq_DAL.GetBook(BookName), New CLS_BookInfo)
 
     End Function
     ''' <summary>
