@@ -573,7 +573,7 @@ Public NotInheritable Class MainForm
     Private Sub LoadApplicationMenu()
         Try
             Me.SetProgramMessage("Cargando Menú Principal.")
-            Me.m_menu = Me.m_clsMenu.GetMenuForUserMenu(LORVAVEX.EVRERA.GLOBAL.gUsuario)
+            Me.m_menu = Me.m_clsMenu.GetMenu()
 
             Dim clsMenuFile As New LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer.CLS_MENU_FILE
             Me.m_Shortcuts = clsMenuFile.GetOptionTableForUser(LORVAVEX.EVRERA.GLOBAL.gUsuario)
@@ -673,7 +673,7 @@ Public NotInheritable Class MainForm
 
     Private Function HasPermision(ByVal menuid As Integer) As Boolean
         Try
-            Dim flt1 As String = String.Format("MENU_ID={0}", menuid)
+            Dim flt1 As String = String.Format("ITEM_ID={0} AND TIENE_PERMISOS > 0", menuid)
             Dim rowOption() As DataRow = Me.m_soft.Select(flt1, String.Empty, DataViewRowState.CurrentRows)
             If (rowOption IsNot Nothing AndAlso rowOption.Length > 0) Then
                 Return True
@@ -1040,7 +1040,7 @@ Public NotInheritable Class MainForm
                                 End If
                                 currentOption.SetExecuteFile(rowOption.Item("EXEC_FILE").ToString.Trim)
                             End With
-                            Dim NewNaVBarItem As DevExpress.XtraNavBar.NavBarItem = Me.UserShortcutNavBarGroup.AddItem().Item
+                            Dim NewNaVBarItem As DevExpress.XtraNavBar.NavBarItem = New ExtendedNavBarItem()
                             With NewNaVBarItem
                                 .Caption = rowOption.Item("CAPTION").ToString.Trim
                                 .Hint = currentOption.GetHint
@@ -1057,6 +1057,7 @@ Public NotInheritable Class MainForm
                                 .SmallImage = optionImage
                                 .Tag = currentOption
                             End With
+                            Me.UserShortcutNavBarGroup.ItemLinks.Add(New DevExpress.XtraNavBar.NavBarItemLink(NewNaVBarItem))
                             AddHandler NewNaVBarItem.LinkClicked, AddressOf ShortcutNavBarItem_LinkClicked
                         End If
                     Next

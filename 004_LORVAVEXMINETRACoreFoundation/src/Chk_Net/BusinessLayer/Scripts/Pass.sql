@@ -253,6 +253,15 @@ CREATE TABLE BLOQUEO_EQUIPOS (
     FECHA DATETIME NULL
 )
 
+-- 009's sessions (funciones.ChechSessionsLicences): who has the program open on which computer.
+IF OBJECT_ID(N'SESIONES') IS NULL
+CREATE TABLE SESIONES (
+    ID_SESION NVARCHAR(50) NOT NULL PRIMARY KEY,
+    ID_USUA INT NOT NULL,
+    EQUIPO NVARCHAR(100) NULL,
+    INICIO DATETIME NULL
+)
+
 -- 002 CLS_ProductsProcess reads the database's size from the second result set's BackupSize.
 IF OBJECT_ID(N'sp_CheckSizeBackupDB') IS NULL
 EXEC (N'CREATE PROCEDURE sp_CheckSizeBackupDB @DatabaseProgram NVARCHAR(128) AS

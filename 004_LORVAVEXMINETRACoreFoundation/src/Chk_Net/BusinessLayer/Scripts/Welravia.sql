@@ -180,6 +180,21 @@ CREATE TABLE SATELLITES (
     FIELD07 BIT NULL
 )
 
+-- 009's shortcut bar (ShortcutEntry): each user's shortcuts to a menu entry (MENU_ID) or a file.
+IF OBJECT_ID(N'ACCESOS_DIRECTOS') IS NULL
+CREATE TABLE ACCESOS_DIRECTOS (
+    OPTION_ID INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    LOGIN NVARCHAR(50) NOT NULL,
+    CAPTION NVARCHAR(100) NULL,
+    HINT NVARCHAR(255) NULL,
+    SHORT_DESC NVARCHAR(100) NULL,
+    LARGE_DESC NVARCHAR(255) NULL,
+    USER_NUMBER NVARCHAR(20) NULL,
+    MENU_ID INT NULL,
+    USER_ID INT NULL,
+    EXEC_FILE NVARCHAR(255) NULL
+)
+
 -- 002 CLS_ProductsProcess reads the database's size from the second result set's BackupSize.
 IF OBJECT_ID(N'sp_CheckSizeBackupDB') IS NULL
 EXEC (N'CREATE PROCEDURE sp_CheckSizeBackupDB @DatabaseProgram NVARCHAR(128) AS

@@ -1,0 +1,200 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Reflection
+Imports DevExpress.XtraBars
+Imports DevExpress.XtraBars.Alerter
+Imports DevExpress.XtraBars.Ribbon
+Imports DevExpress.XtraNavBar
+Imports LORVAVEX.EVRERA
+Imports LORVAVEX.EVRERA.BusinessLayer
+Imports LORVAVEX.EVRERA.Classes
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
+Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
+Imports WebServicesStandIn
+Imports Xunit
+
+''' <summary>
+''' 009's main window over a project of the SQL Server stand-in, behind the hidden configuration:
+''' GLOBAL.CONFIG's connection strings are set directly and the user ana (AR) is signed in. The
+''' project's menu has the module Ventas (program VTA) with its option Clientes and the module
+''' Compras (CMP) with its option Proveedores; AR may use all of them but Proveedores.
+''' </summary>
+<Collection("SQL Server")>
+Public Class MainFormTests
+
+    Private ReadOnly _sql As SqlServerFixture
+
+    Public Sub New(ByVal sql As SqlServerFixture)
+        _sql = sql
+    End Sub
+
+    <Fact>
+    Public Sub TheMenuHoldsTheEntriesTheUserMayUseUnderTheirModules()
+        Using project As New Project(_sql, "MenuRows"), boxes As New MessageBoxes(), main As New MainForm()
+            main.InitData()
+
+            Dim menu As ApplicationMenu = Member(Of ApplicationMenu)(main, "MainApplicationMenu")
+            Assert.Equal({"A. Ventas", "B. Compras", "Configuración del programa", "Cerrar"}, menu.ItemLinks.Select(Function(l) l.Caption))
+            Dim ventas As BarSubItem = CType(menu.ItemLinks(0).Item, BarSubItem)
+            Dim clientes As BarItemLink = Assert.Single(ventas.ItemLinks)
+            Assert.Equal("A. Clientes", clientes.Caption)
+            Assert.Equal(project.Ids("Clientes"), clientes.Item.Tag)
+            Assert.Empty(CType(menu.ItemLinks(1).Item, BarSubItem).ItemLinks)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheUsersShortcutIsInTheBarAndItsClickStartsItsFile()
+        Using project As New Project(_sql, "Shortcuts"), boxes As New MessageBoxes(), main As New MainForm()
+            Dim missing As String = Path.Combine(Path.GetTempPath(), "no-existe-" & Guid.NewGuid().ToString("N") & ".exe")
+            Dim shortcut As New ShortcutEntry()
+            shortcut.SetCaption("Reporte diario")
+            shortcut.SetExecuteFile(missing)
+            shortcut.Save()
+            main.InitData()
+
+            Dim link As NavBarItemLink = Assert.Single(Member(Of NavBarGroup)(main, "UserShortcutNavBarGroup").ItemLinks)
+            Assert.Equal("Reporte diario", link.Caption)
+            link.PerformClick()
+            Assert.Equal({String.Format("El archivo: {0} no se ha localizado, verifique la configuración.", missing)}, boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASatelliteExpiredTenDaysAgoLosesItsMenusAndOneAboutToExpireIsAnnounced()
+        Using project As New Project(_sql, "Satellites"), boxes As New MessageBoxes(), main As New MainForm()
+            project.Execute("INSERT INTO SATELLITES (ProgramCode, IsActive, ExpirationDate) VALUES ('VTA', 1, @Expired), ('CMP', 1, @Expiring)",
+                            New SqlParameter("@Expired", Date.Today.AddDays(-20)), New SqlParameter("@Expiring", Date.Today.AddDays(5)))
+            main.InitData()
+            boxes.Texts.Clear()
+
+            Invoke(main, "VerifyProductsSerialkey")
+
+            Dim menu As ApplicationMenu = Member(Of ApplicationMenu)(main, "MainApplicationMenu")
+            Assert.False(menu.ItemLinks(0).Item.Enabled)
+            Assert.True(menu.ItemLinks(1).Item.Enabled)
+            Assert.Equal({"Pulse el botón CHK_NET para configurar su tarjeta de acceso de cliente y poder usar el producto de la tienda virtual: VTA"}, boxes.Texts)
+            Dim alert As AlertForm = Assert.Single(Application.OpenForms.OfType(Of AlertForm)().Where(Function(f) f.Owner Is main).ToList())
+            Assert.Equal("Período de evaluación", alert.Info.Caption)
+            Assert.Contains("CMP", alert.Info.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A project: a password database with the user, and one database with the Welravia and eBook
+    ''' schemas holding the client's configuration, the menu and the user's menu permissions.
+    ''' </summary>
+    Private NotInheritable Class Project
+        Implements IDisposable
+
+        Public ReadOnly Ids As New Dictionary(Of String, Integer)
+        Private ReadOnly _database As String
+        Private ReadOnly _previousConfig As CLS_Config99 = [GLOBAL].CONFIG
+        Private ReadOnly _previousUser As CLS_USUARIO = [GLOBAL].gUsuario
+
+        Public Sub New(ByVal sql As SqlServerFixture, ByVal Name As String)
+            Dim pass As String = sql.CreateProjectDatabase(Name & "Pass", "Pass")
+            _database = sql.CreateProjectDatabase(Name, "Welravia")
+            SqlServerFixture.RunScript(_database, "eBook")
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = pass, .WelraviaConnectionString = _database, .SystemConnectionString = _database, .ProjectName = Name}
+            [GLOBAL].CONFIG.CONN_STRING_PASS = pass
+            [GLOBAL].CONFIG.CONN_STRING_SIST = _database
+            [GLOBAL].CONFIG.CONN_STRING_BOOK = _database
+            [GLOBAL].gUsuario = New CLS_USUARIO With {.ID = 1, .Iniciales = "AR", .Login = "ana", .Nombre = "Ana Ruiz", .Nivel = 1}
+            Execute("INSERT INTO CONFIG99 (ClientName) VALUES ('Laboratorio'); INSERT INTO EXEC02 (tipo02, ruta02, icon02) VALUES ('PROCNASA.DLL', 'Modules', '')")
+            Dim menu As New CLS_MENU()
+            Ids("Ventas") = menu.CreateMenuItem("VTA", 0, "Ventas", "Módulo de ventas", "VTA")
+            Ids("Clientes") = menu.CreateMenuOption("VTA_CLIENTES", Ids("Ventas"), "Clientes", "Catálogo de clientes", "PROCNASA.DLL", 1, Nothing, String.Empty, "VTA")
+            Ids("Compras") = menu.CreateMenuItem("CMP", 0, "Compras", "Módulo de compras", "CMP")
+            Ids("Proveedores") = menu.CreateMenuOption("CMP_PROVEEDORES", Ids("Compras"), "Proveedores", "Catálogo de proveedores", "PROCNASA.DLL", 2, Nothing, String.Empty, "CMP")
+            For Each allowed As String In {"Ventas", "Clientes", "Compras"}
+                Execute("INSERT INTO EST_MENUS (SCR_ID, ITEM_ID) VALUES (@Id, @Id); INSERT INTO EST_MENUS_VISTA_HIJOS (SCR_ID, SCRCON_PADRE, TIENE_PERMISOS, PADRE_ID) VALUES (@Id, 'AR', 1, 0)",
+                        New SqlParameter("@Id", Ids(allowed)))
+            Next
+        End Sub
+
+        Public Sub Execute(ByVal Sql As String, ByVal ParamArray Parameters As SqlParameter())
+            Using connection As New SqlConnection(_database), command As New SqlCommand(Sql, connection)
+                command.Parameters.AddRange(Parameters)
+                connection.Open()
+                command.ExecuteNonQuery()
+            End Using
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            [GLOBAL].CONFIG = _previousConfig
+            [GLOBAL].gUsuario = _previousUser
+        End Sub
+    End Class
+
+    Friend Shared Function Member(Of T)(ByVal main As MainForm, ByVal Name As String) As T
+        Return CType(GetType(MainForm).GetProperty(Name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(main), T)
+    End Function
+
+    Friend Shared Function Invoke(ByVal main As MainForm, ByVal Name As String) As Object
+        Return GetType(MainForm).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {})
+    End Function
+
+End Class
+
+''' <summary>
+''' The update check of the main window against the update service stand-in, started on the
+''' address MainForm calls (localhost:8080).
+''' </summary>
+Public Class MainFormUpdateTests
+
+    <Fact>
+    Public Sub TheUpdateServicesProductsReachTheUpdateCheckUnpaid()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "updates-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(folder, "products"))
+        File.WriteAllText(Path.Combine(folder, "products", "studer.xml"),
+            "<Producto Nombre=""Minetra Lorvavex Studer"" Exe=""ESP000010.exe"" Url=""http://127.0.0.1/descargas"" TipoInstalacion=""1"" Bloquea=""Control de Calidad|Resultados"">" &
+            "<Version Numero=""4.2.0.0"" Fecha=""2024-01-31"" UrlBoletin=""http://127.0.0.1/boletin""/></Producto>")
+        Dim server As New StandInServer(8080, folder)
+        Dim previousConfig = [GLOBAL].CONFIG
+        server.Start()
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.LicenseSerial = "LIC-1", .ProjectCode = "7"}
+            Using main As New MainForm()
+                Dim products = CType(MainFormTests.Invoke(main, "GetNewProductsVersions"), List(Of CLS_ProductoSatelliteInfo))
+
+                Dim studer As CLS_ProductoSatelliteInfo = Assert.Single(products)
+                Assert.Equal("Minetra Lorvavex Studer", studer.Name)
+                Assert.Equal("4.2.0.0", studer.Version)
+                Assert.Equal("ESP000010.exe", studer.ExeFile)
+                Assert.Equal(1, studer.TipoInstalacion)
+                Assert.Equal("Control de Calidad|Resultados", studer.ProductosPorBloquear)
+            End Using
+        Finally
+            [GLOBAL].CONFIG = previousConfig
+            server.Stop()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class
+
+''' <summary>
+''' Answers the message boxes a window shows while a test runs, keeping their texts.
+''' </summary>
+Friend NotInheritable Class MessageBoxes
+    Implements IDisposable
+
+    Public ReadOnly Texts As New List(Of String)
+    Private ReadOnly _timer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        AddHandler _timer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
+                                        Texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
+                                        box.DialogResult = DialogResult.OK
+                                    Next
+                                End Sub
+        _timer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+End Class
