@@ -21,11 +21,13 @@ Public Class WinFormsFrameworkDatabaseTests
         _sql = sql
     End Sub
 
-    Private Function Database(ByVal Name As String, ByVal Script As String) As String
-        Dim connectionString As String = _sql.CreateDatabase(Name)
+    ''' <summary>A project database of the kind Script names (Pass, Welravia...), made by its schema script, and then Sql.</summary>
+    Private Function Database(ByVal Name As String, ByVal Script As String, ByVal Sql As String, ByVal ParamArray Parameters As SqlParameter()) As String
+        Dim connectionString As String = _sql.CreateProjectDatabase(Name, Script)
         Using connection As New SqlConnection(connectionString)
             connection.Open()
-            Using command As New SqlCommand(Script, connection)
+            Using command As New SqlCommand(Sql, connection)
+                command.Parameters.AddRange(Parameters)
                 command.ExecuteNonQuery()
             End Using
         End Using
@@ -34,24 +36,9 @@ Public Class WinFormsFrameworkDatabaseTests
 
     ''' <summary>A password database whose user "ana" (level 1) has the password "s3creto".</summary>
     Private Function PasswordDatabase(ByVal Name As String) As String
-        Dim connectionString As String = Database(Name,
-            "CREATE TABLE USUARIO (IDUSUARIO INT IDENTITY(1,1) PRIMARY KEY, CVEUSU NVARCHAR(10), NOMBRE NVARCHAR(100), LOGIN NVARCHAR(50), PASS NVARCHAR(255), " &
-            "EMAIL NVARCHAR(100), CVEPTO INT, NIVELUS INT, DIAINI INT, DIAFIN INT, DIAS NVARCHAR(7), HORAINI NVARCHAR(8), HORAFIN NVARCHAR(8), CVECIA NVARCHAR(50), " &
-            "cveJefe INT, useEmail INT, groupId INT, GroupCode NVARCHAR(20), PositionCode NVARCHAR(20)); " &
-            "CREATE TABLE SISTEMA (ID_SIST INT, CLAVE_SISTEMA NVARCHAR(20))")
-        SqlHelperInsertUser(connectionString)
-        Return connectionString
+        Return Database(Name, "Pass", "INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN, PASS, NIVELUS) VALUES ('AR', 'Ana Ruiz', 'ana', @PASS, 1)",
+                        New SqlParameter("@PASS", Funciones.Codifica_("s3creto")))
     End Function
-
-    Private Shared Sub SqlHelperInsertUser(ByVal ConnectionString As String)
-        Using connection As New SqlConnection(ConnectionString)
-            connection.Open()
-            Using insert As New SqlCommand("INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN, PASS, NIVELUS) VALUES ('AR', 'Ana Ruiz', 'ana', @PASS, 1)", connection)
-                insert.Parameters.AddWithValue("@PASS", Funciones.Codifica_("s3creto"))
-                insert.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
 
     <Fact>
     Public Sub TheRightPasswordSignsTheUserIn()
@@ -115,12 +102,39 @@ Public Class WinFormsFrameworkDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub TheFirstUserIsCreatedAsAdministratorAndCanSignIn()
+        Dim previousConfig = [GLOBAL].CONFIG
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = Database("SuperUser", "Pass", "SELECT 1")}
+            Using host As New Form
+                Dim superUser As New DORVOVIK.Controls.BasicCreateSuperUserUserControl With {.License = "SERIE-1"}
+                host.Controls.Add(superUser)
+                Dialogs.Type(superUser, "InitialsTextEdit", "LR")
+                Dialogs.Type(superUser, "NameTextEdit", "Luis Ramos")
+                Dialogs.Type(superUser, "UserNameTextEdit", "luis")
+                Dialogs.Type(superUser, "EmailTextEdit", "luis@")
+                Assert.False(superUser.ControlConfigurationIsValid())
+
+                Dialogs.Type(superUser, "EmailTextEdit", "luis@example.org")
+                Dialogs.Type(superUser, "PasswordTextEdit", "clave")
+                Assert.True(superUser.ControlConfigurationIsValid())
+                Assert.True(superUser.CreateUser() > 0)
+            End Using
+
+            Assert.True(LORVAVEX.EVRERA.Classes.CLS_USUARIO.ExistUsuario_("luis", "clave", [GLOBAL].CONFIG.PassConnectionString))
+            Dim created = LORVAVEX.EVRERA.Classes.CLS_USUARIO.GetUsuaurioByLogin_("luis")
+            Assert.Equal(1, created.Nivel)
+            Assert.Equal("LR", created.Iniciales)
+        Finally
+            [GLOBAL].CONFIG = previousConfig
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AFormOptionOpensItsFormInsideTheMainWindow()
         Dim previousConfig = [GLOBAL].CONFIG
         Try
-            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = Database("FormOption",
-                "CREATE TABLE EXEC02 (Id INT IDENTITY(1,1) PRIMARY KEY, tipo02 NVARCHAR(50), ruta02 NVARCHAR(255), icon02 NVARCHAR(255)); " &
-                "INSERT INTO EXEC02 (tipo02, ruta02, icon02) VALUES ('ASSEMBLY', '', '')")}
+            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = Database("FormOption", "Welravia", "INSERT INTO EXEC02 (tipo02, ruta02, icon02) VALUES ('ASSEMBLY', '', '')")}
             Using main As New MinetraMainMenuRibbonMDIForm
                 main.Show()
                 Dim saveAs As New CLS_MenuOptionInfo With {.ItemType = 1, .ShortDescription = "Guardar como",
@@ -143,9 +157,7 @@ Public Class WinFormsFrameworkDatabaseTests
     Public Sub AnOptionOfATypeThatCannotRunIsRefused()
         Dim previousConfig = [GLOBAL].CONFIG
         Try
-            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = Database("ReportOption",
-                "CREATE TABLE EXEC02 (Id INT IDENTITY(1,1) PRIMARY KEY, tipo02 NVARCHAR(50), ruta02 NVARCHAR(255), icon02 NVARCHAR(255)); " &
-                "INSERT INTO EXEC02 (tipo02, ruta02, icon02) VALUES ('REPORTE', '', '')")}
+            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = Database("ReportOption", "Welravia", "INSERT INTO EXEC02 (tipo02, ruta02, icon02) VALUES ('REPORTE', '', '')")}
             Dim report As New CLS_MenuOptionInfo With {.ItemType = 1, .ShortDescription = "Ventas del mes"}
 
             Dim refused = Assert.Throws(Of NotSupportedException)(Sub() Call New CLS_EXEC_MENU_OPTIONS().ExecuteOptionMenu(report, 1, 0))
@@ -228,7 +240,7 @@ Friend Module Dialogs
         timer.Start()
     End Sub
 
-    Public Sub Type(ByVal Owner As Form, ByVal ControlName As String, ByVal Text As String)
+    Public Sub Type(ByVal Owner As Control, ByVal ControlName As String, ByVal Text As String)
         Owner.Controls.Find(ControlName, True).Single().Text = Text
     End Sub
 
