@@ -114,30 +114,17 @@ Public Class EBookDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' A database with the book registry, the templates, the helps and the password tables.
+    ''' A database made by the eBook script that CoreFoundation applies to a project's system
+    ''' database, with one password table listed.
     ''' </summary>
     Private Function CreateBookDatabase(ByVal Name As String) As String
         Dim ConnectionString As String = _sql.CreateDatabase(Name)
-        Using connection As New SqlConnection(ConnectionString)
-            connection.Open()
-            Using create As New SqlCommand(
-                "CREATE TABLE CONF_BLOQ (CVE_BLOQ INT IDENTITY(1,1) PRIMARY KEY, NOMBRE NVARCHAR(100), DES_BLOQ NVARCHAR(255), CVE_DOC INT, FECHA_CREA DATETIME, FECHA_CIERRE DATETIME, " &
-                "FOLIO_INI INT, FOLIO_ACT INT, ESTATUS INT, ULT_USUARIO NVARCHAR(50), FECHA_MOD DATETIME, REPORTE1 NVARCHAR(255), REPORTE2 NVARCHAR(255), POSICION INT, MENSUAL BIT, " &
-                "PROC_OPCIONAL NVARCHAR(255), PARAM_OPCIONAL NVARCHAR(255), PROC_OBLIGATORIO NVARCHAR(255), PARAM_OBLIGATORIO NVARCHAR(255), BOOKVIRTUAL BIT, WORKSPACE BIT, INTERNO BIT, " &
-                "EXCEL BIT, NOMBRE_PARCIAL1 NVARCHAR(100), NOMBRE_PARCIAL2 NVARCHAR(100), NOMBRE_PARCIAL3 NVARCHAR(100), NOMBRE_PARCIAL4 NVARCHAR(100), NOMBRE_PARCIAL5 NVARCHAR(100), " &
-                "LISTA_TAREAS1 INT, LISTA_TAREAS2 INT, CARPETA NVARCHAR(255), TAB_ENC NVARCHAR(128), TAB_DET NVARCHAR(128), IsForModule BIT, ModuleName NVARCHAR(100), " &
-                "IdObjetoObligatorio INT, PROJECT_ID INT, SOBRENOMBRE NVARCHAR(100)); " &
-                "CREATE TABLE PLANTILLA (CVE_DOC INT IDENTITY(1,1) PRIMARY KEY, DESC_DOC NVARCHAR(100), VERSION NVARCHAR(50), TIPO INT, ULT_USUARIO NVARCHAR(50), FECHA_MOD DATETIME); " &
-                "CREATE TABLE PLANTILLA_CAMPOS (ID INT IDENTITY(1,1) PRIMARY KEY, CVE_DOC INT, NOMBRE_CAMPO NVARCHAR(128), DESCRIPCION NVARCHAR(255), SECCION NVARCHAR(1), " &
-                "TIPO_CAMPO NVARCHAR(50), LONGITUD INT, OBLIGATORIO BIT, INDICE INT, COORD_X INT, COORD_Y INT, ANCHO INT, ID_AYUDA INT, LETRA NVARCHAR(50), " &
-                "VALOR_DEFAULT NVARCHAR(255), SOLO_LECTURA BIT, UNICO BIT, CAMPO_BASE INT); " &
-                "CREATE TABLE TABEST (ID INT IDENTITY(1,1) PRIMARY KEY, CODIGO NVARCHAR(50), DESCRIPCION NVARCHAR(255), TABLA NVARCHAR(128), CAMPO1 NVARCHAR(128), " &
-                "CAMPO2 NVARCHAR(128), CAMPO3 NVARCHAR(128), ENCABEZADO1 NVARCHAR(100), ENCABEZADO2 NVARCHAR(100), ENCABEZADO3 NVARCHAR(100)); " &
-                "CREATE TABLE TABPASS (CODIGO NVARCHAR(20), DESCRIPCION NVARCHAR(100), TABLA NVARCHAR(100)); " &
-                "INSERT INTO TABPASS (CODIGO, DESCRIPCION, TABLA) VALUES ('USR', 'Usuarios', 'USUARIO')", connection)
-                create.ExecuteNonQuery()
-            End Using
+        Dim Assembly = GetType(CLS_MAESTRA).Assembly
+        Dim Resource As String = Assembly.GetManifestResourceNames().First(Function(Item) Item.EndsWith(".eBook.sql", StringComparison.OrdinalIgnoreCase))
+        Using Reader As New IO.StreamReader(Assembly.GetManifestResourceStream(Resource))
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(Reader.ReadToEnd(), ConnectionString)
         End Using
+        LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery("INSERT INTO TABPASS (CODIGO, DESCRIPCION, TABLA) VALUES ('USR', 'Usuarios', 'USUARIO')", ConnectionString)
         Return ConnectionString
     End Function
 End Class
