@@ -6,7 +6,16 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.DataLayer
 Imports BusinessLayer = LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports Xunit
 
-<Collection("SQL Server")>
+''' <summary>
+''' The system-book verification pumps window messages (Application.DoEvents), so these tests run
+''' alone, never beside tests that show forms.
+''' </summary>
+<CollectionDefinition("eBook database", DisableParallelization:=True)>
+Public Class EBookDatabaseCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+<Collection("eBook database")>
 Public Class EBookDatabaseTests
 
     Private ReadOnly _sql As SqlServerFixture
