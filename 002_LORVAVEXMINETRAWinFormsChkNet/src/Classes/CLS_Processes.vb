@@ -19,7 +19,6 @@ Partial Public Class CLS_SatelliteInstaller
         Private KillProcState As Boolean = False
         Private _wasingUnZip As Boolean = False
         Private _unzipResetEvent As New ManualResetEventSlim(False)
-        Private pathFiles As CLS_PathFiles
 
 
 #Region "New 3.1"

@@ -522,7 +522,7 @@ Partial Public Class CLS_ProductsProcess
                 lstArchCurrent.AddRange(newArchivos)
             End If
 
-            For Each program As CLS_SatelliteInfo In New CLS_SatelliteBAL().GetSatellites()
+            For Each program As CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo In New CLS_SatelliteBAL().GetSatellites()
                 If program.ProgramCode = programCode Then
                     ' The product being removed must not protect its own files, so it is left out
                     ' of the keep list.

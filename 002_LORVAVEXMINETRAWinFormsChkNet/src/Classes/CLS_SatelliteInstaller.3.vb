@@ -19,10 +19,6 @@ Namespace Classes
     Partial Public Class CLS_SatelliteInstaller
         Partial Public Class CLS_Processes
 
-            Private gi_NumTries As Integer
-            Private WaitingKillProcess As Boolean
-            Private threadEvent As Threading.ManualResetEventSlim
-            Private objPathFiles As CLS_PathFiles
             Private RequerimientosValidos As Boolean
 
             Public Function CheckRulesDependencia(ByVal SatelliteName As String, ByVal NewVersion As String) As Boolean
@@ -41,10 +37,10 @@ Namespace Classes
                         RequerimientoCompleto = True
                         mensajeRegla = "Las Dependencias han sido identificadas correctamente..."
                         If Not InstalacionInfo Is Nothing AndAlso Not InstalacionInfo.Reglas Is Nothing AndAlso InstalacionInfo.Reglas.Any Then
-                            Dim listSatellites As List(Of CLS_SatelliteInfo) = (New BusinessLayer.CLS_SatelliteBAL).GetSatellites()
+                            Dim listSatellites As List(Of CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo) = (New BusinessLayer.CLS_SatelliteBAL).GetSatellites()
                             For i As Integer = 0 To InstalacionInfo.Reglas.Length - 1
                                 If InstalacionInfo.Reglas(i).Accion = 1 AndAlso Not String.IsNullOrEmpty(InstalacionInfo.Reglas(i).Parametros) Then
-                                    If listSatellites.Find(Function(x) x.Name = InstalacionInfo.Reglas(i).Parametros.Trim) Is Nothing Then
+                                    If listSatellites.Find(Function(x) x.ProgramCode = InstalacionInfo.Reglas(i).Parametros.Trim) Is Nothing Then
                                         RequerimientoCompleto = False
                                         mensajeRegla = String.Format("El satélite {0} debe estar instalado; se ha hecho modificaciones al proyecto. El satélite a instalar es: {1}.{2}", SatelliteName, InstalacionInfo.Reglas(i).Parametros.Trim, labelMessages.SolicitarSoporte)
                                         product = InstalacionInfo.Reglas(i).Parametros.Trim

@@ -14,9 +14,6 @@ Namespace Classes
         Partial Public Class CLS_Processes
 
 
-            Private dp As List(Of String)
-            Private dt As Boolean
-            Private dv As CLS_PathFiles
 
             ''' <summary>
             ''' Zips the backup folder into the backup file, then deletes the folder. Returns False

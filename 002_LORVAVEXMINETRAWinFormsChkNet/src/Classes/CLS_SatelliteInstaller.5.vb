@@ -21,7 +21,6 @@ Partial Public Class CLS_SatelliteInstaller
         ''' running.
         ''' </summary>
         Private _CancelProcess As Boolean
-        Private _Path As CLS_PathFiles
 
 
 #End Region

@@ -17,7 +17,6 @@ Namespace Classes
 
 #Region "LOCAL VARIABLES"
 
-            Private arrValidFiles As List(Of String)
             Private executedProcess As Boolean
             Private PathFile As CLS_PathFiles
 
