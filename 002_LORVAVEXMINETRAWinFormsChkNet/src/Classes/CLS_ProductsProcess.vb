@@ -200,6 +200,12 @@ Partial Public Class CLS_ProductsProcess
             dt.Columns.Add("Versión de la actualización", GetType(String))
             dt.Columns.Add("Release_Date", GetType(String))
             dt.Columns.Add("Version", GetType(String))
+            ' The satellites list (DownloadSatellitesXtraUserControl) numbers, marks and licenses
+            ' the rows in these columns.
+            dt.Columns.Add("N°", GetType(Integer))
+            dt.Columns.Add("IsExpirated", GetType(Boolean))
+            dt.Columns.Add("License", GetType(String))
+            dt.Columns.Add("ExpirationDate", GetType(String))
 
             Dim lList As List(Of CLS_ProductoSatelliteInfo) = New CLS_ProductoSatelliteBAL() With {.ConnectionString = CONFIG.SystemConnectionString}.GetProductos()
 
@@ -217,6 +223,7 @@ Partial Public Class CLS_ProductsProcess
                         dr.Item("Icon") = GetImage(item.Icon)
                         dr.Item("URL") = item.URL
                         dr.Item("Release_Date") = item.Version
+                        dr.Item("IsExpirated") = False
 
                         dt.Rows.Add(dr)
                     Next
@@ -233,6 +240,9 @@ Partial Public Class CLS_ProductsProcess
                     If dtOrdered IsNot Nothing Then
                         dt = dtOrdered
                     End If
+                    For i As Integer = 0 To dt.Rows.Count - 1
+                        dt.Rows(i).Item("N°") = i + 1
+                    Next
                 End If
             End If
 

@@ -297,6 +297,11 @@ Public Class Funciones
         ''' Actualización disponible.
         ''' </summary>
         UpdateAvailable = 4
+
+        ''' <summary>
+        ''' Versión nueva por agregar: la misma celda que UpdateAvailable.
+        ''' </summary>
+        Add = UpdateAvailable
     End Enum
 #End Region
 End Class

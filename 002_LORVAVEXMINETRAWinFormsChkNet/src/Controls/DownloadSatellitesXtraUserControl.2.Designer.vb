@@ -3,42 +3,46 @@ Partial Class DownloadSatellitesXtraUserControl
     Inherits DevExpress.XtraEditors.XtraUserControl
 
 #Region "Controles"
-    Friend WithEvents SatellitesGridControl As DevExpress.XtraGrid.GridControl
-    Friend WithEvents SatellitesLayoutView As DevExpress.XtraGrid.Views.Layout.LayoutView
-    Friend WithEvents LayoutViewColumn1 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn2 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn3 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn4 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
-    Friend WithEvents LayoutViewColumn5 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents RepositoryItemHyperLinkEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
-    Friend WithEvents LayoutViewColumn6 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents RepositoryItemPictureEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+    Friend WithEvents GridControl_prodotti_downl As DevExpress.XtraGrid.GridControl
+    Friend WithEvents LayoutView_prodotti_downl As DevExpress.XtraGrid.Views.Layout.LayoutView
+    Friend WithEvents LayoutViewColumn_miniatura As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_miniatura As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_short_name As DevExpress.XtraGrid.Columns.LayoutViewColumn
     Friend WithEvents RepositoryItemMemoEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
-    Friend WithEvents LayoutViewColumn7 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents RepositoryItemHyperLinkEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
-    Friend WithEvents LayoutViewColumn8 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn9 As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_short_name As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_editKey As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_editKey As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_selezione As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents RepositoryItemCheckEdit7 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Friend WithEvents LayoutViewField_selezione As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_documento As DevExpress.XtraGrid.Columns.LayoutViewColumn
     Friend WithEvents RepositoryItemHyperLinkEdit3 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
-    Friend WithEvents LayoutViewColumn10 As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_documento As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_cartaOrdine As DevExpress.XtraGrid.Columns.LayoutViewColumn
     Friend WithEvents RepositoryItemHyperLinkEdit4 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
-    Friend WithEvents LayoutViewColumn11 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn12 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn13 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn14 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewColumn15 As DevExpress.XtraGrid.Columns.LayoutViewColumn
-    Friend WithEvents LayoutViewField1 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField2 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField3 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField4 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField5 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField6 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField7 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField8 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField9 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField10 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField11 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-    Friend WithEvents LayoutViewField12 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewField_cartaOrdine As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_imgPreview As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents RepositoryItemPictureEdit8 As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+    Friend WithEvents LayoutViewField_imgPreview As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_nome_da_visualizzare As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents RepositoryItemHyperLinkEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
+    Friend WithEvents LayoutViewField_nome_da_visualizzare As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_tool_tip As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_tool_tip As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_downloadable As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents RepositoryItemHyperLinkEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit
+    Friend WithEvents LayoutViewField_downloadable As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_estensione As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_estensione As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_dimensione As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_dimensione As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_contenuto As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_contenuto As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_data As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_data As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewColumn_descrizione As DevExpress.XtraGrid.Columns.LayoutViewColumn
+    Friend WithEvents LayoutViewField_descrizione As DevExpress.XtraGrid.Views.Layout.LayoutViewField
+    Friend WithEvents LayoutViewField_posizione As DevExpress.XtraGrid.Views.Layout.LayoutViewCard
 #End Region
 End Class
 End Namespace

@@ -16,7 +16,6 @@ Partial Public Class DownloadSatellitesXtraUserControl
 
 #Region "Controles"
 
-    Friend WithEvents LayoutViewCard1 As LayoutViewCard
 
 #End Region
 

@@ -119,7 +119,7 @@ Partial Class DownloadSatellitesXtraUserControl
         Me.LayoutViewColumn_miniatura.AppearanceCell.Font = New System.Drawing.Font("Verdana", 14.25!)
         Me.LayoutViewColumn_miniatura.AppearanceCell.Options.UseFont = True
         Me.LayoutViewColumn_miniatura.Caption = "LayoutViewColumn_miniatura"
-        Me.LayoutViewColumn_miniatura.FieldName = "LayoutViewColumn_miniatura"
+        Me.LayoutViewColumn_miniatura.FieldName = "N°"
         Me.LayoutViewColumn_miniatura.LayoutViewField = Me.LayoutViewField_miniatura
         Me.LayoutViewColumn_miniatura.Name = "LayoutViewColumn_miniatura"
         Me.LayoutViewColumn_miniatura.OptionsColumn.AllowEdit = False
@@ -136,7 +136,7 @@ Partial Class DownloadSatellitesXtraUserControl
         '
         Me.LayoutViewColumn_short_name.Caption = "nome"
         Me.LayoutViewColumn_short_name.ColumnEdit = Me.RepositoryItemMemoEdit1
-        Me.LayoutViewColumn_short_name.FieldName = "LayoutViewColumn_short_name"
+        Me.LayoutViewColumn_short_name.FieldName = "Name"
         Me.LayoutViewColumn_short_name.LayoutViewField = Me.LayoutViewField_short_name
         Me.LayoutViewColumn_short_name.Name = "LayoutViewColumn_short_name"
         Me.LayoutViewColumn_short_name.OptionsColumn.AllowEdit = False
@@ -168,7 +168,7 @@ Partial Class DownloadSatellitesXtraUserControl
         'LayoutViewColumn_editKey
         '
         Me.LayoutViewColumn_editKey.Caption = "LayoutViewColumn_editKey"
-        Me.LayoutViewColumn_editKey.FieldName = "LayoutViewColumn_editKey"
+        Me.LayoutViewColumn_editKey.FieldName = "License"
         Me.LayoutViewColumn_editKey.LayoutViewField = Me.LayoutViewField_editKey
         Me.LayoutViewColumn_editKey.Name = "LayoutViewColumn_editKey"
         Me.LayoutViewColumn_editKey.OptionsColumn.ReadOnly = True
@@ -182,7 +182,7 @@ Partial Class DownloadSatellitesXtraUserControl
         '
         Me.LayoutViewColumn_selezione.Caption = "LayoutViewColumn_selezione"
         Me.LayoutViewColumn_selezione.ColumnEdit = Me.RepositoryItemCheckEdit7
-        Me.LayoutViewColumn_selezione.FieldName = "LayoutViewColumn_selezione"
+        Me.LayoutViewColumn_selezione.FieldName = "IsExpirated"
         Me.LayoutViewColumn_selezione.LayoutViewField = Me.LayoutViewField_selezione
         Me.LayoutViewColumn_selezione.Name = "LayoutViewColumn_selezione"
         Me.LayoutViewColumn_selezione.OptionsColumn.ReadOnly = True
@@ -231,7 +231,7 @@ Partial Class DownloadSatellitesXtraUserControl
         Me.LayoutViewColumn_cartaOrdine.AppearanceCell.Options.UseFont = True
         Me.LayoutViewColumn_cartaOrdine.Caption = "Cart. Ordine"
         Me.LayoutViewColumn_cartaOrdine.ColumnEdit = Me.RepositoryItemHyperLinkEdit4
-        Me.LayoutViewColumn_cartaOrdine.FieldName = "LayoutViewColumn_cartaOrdine"
+        Me.LayoutViewColumn_cartaOrdine.FieldName = "URL"
         Me.LayoutViewColumn_cartaOrdine.LayoutViewField = Me.LayoutViewField_cartaOrdine
         Me.LayoutViewColumn_cartaOrdine.Name = "LayoutViewColumn_cartaOrdine"
         Me.LayoutViewColumn_cartaOrdine.OptionsColumn.ReadOnly = True
@@ -255,7 +255,7 @@ Partial Class DownloadSatellitesXtraUserControl
         '
         Me.LayoutViewColumn_imgPreview.Caption = "thumbnail"
         Me.LayoutViewColumn_imgPreview.ColumnEdit = Me.RepositoryItemPictureEdit8
-        Me.LayoutViewColumn_imgPreview.FieldName = "LayoutViewColumn_imgPreview"
+        Me.LayoutViewColumn_imgPreview.FieldName = "Icon"
         Me.LayoutViewColumn_imgPreview.LayoutViewField = Me.LayoutViewField_imgPreview
         Me.LayoutViewColumn_imgPreview.Name = "LayoutViewColumn_imgPreview"
         Me.LayoutViewColumn_imgPreview.OptionsColumn.AllowEdit = False
@@ -281,7 +281,7 @@ Partial Class DownloadSatellitesXtraUserControl
         '
         Me.LayoutViewColumn_nome_da_visualizzare.Caption = "nome file/cartart./err."
         Me.LayoutViewColumn_nome_da_visualizzare.ColumnEdit = Me.RepositoryItemHyperLinkEdit1
-        Me.LayoutViewColumn_nome_da_visualizzare.FieldName = "LayoutViewColumn_nome_da_visualizzare"
+        Me.LayoutViewColumn_nome_da_visualizzare.FieldName = "Version-Disponible"
         Me.LayoutViewColumn_nome_da_visualizzare.LayoutViewField = Me.LayoutViewField_nome_da_visualizzare
         Me.LayoutViewColumn_nome_da_visualizzare.Name = "LayoutViewColumn_nome_da_visualizzare"
         Me.LayoutViewColumn_nome_da_visualizzare.OptionsColumn.AllowGroup = DevExpress.Utils.DefaultBoolean.[False]
@@ -308,7 +308,7 @@ Partial Class DownloadSatellitesXtraUserControl
         Me.LayoutViewColumn_tool_tip.AppearanceCell.Options.UseTextOptions = True
         Me.LayoutViewColumn_tool_tip.AppearanceCell.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
         Me.LayoutViewColumn_tool_tip.Caption = "Descrizione"
-        Me.LayoutViewColumn_tool_tip.FieldName = "LayoutViewColumn_tool_tip"
+        Me.LayoutViewColumn_tool_tip.FieldName = "Description"
         Me.LayoutViewColumn_tool_tip.LayoutViewField = Me.LayoutViewField_tool_tip
         Me.LayoutViewColumn_tool_tip.Name = "LayoutViewColumn_tool_tip"
         Me.LayoutViewColumn_tool_tip.OptionsColumn.AllowEdit = False
@@ -356,7 +356,7 @@ Partial Class DownloadSatellitesXtraUserControl
         'LayoutViewColumn_estensione
         '
         Me.LayoutViewColumn_estensione.Caption = "LayoutViewColumn_estensione"
-        Me.LayoutViewColumn_estensione.FieldName = "LayoutViewColumn_estensione"
+        Me.LayoutViewColumn_estensione.FieldName = "Versión de la actualización"
         Me.LayoutViewColumn_estensione.LayoutViewField = Me.LayoutViewField_estensione
         Me.LayoutViewColumn_estensione.Name = "LayoutViewColumn_estensione"
         Me.LayoutViewColumn_estensione.OptionsColumn.AllowEdit = False
@@ -375,7 +375,7 @@ Partial Class DownloadSatellitesXtraUserControl
         'LayoutViewColumn_dimensione
         '
         Me.LayoutViewColumn_dimensione.Caption = "LayoutViewColumn_dimensione"
-        Me.LayoutViewColumn_dimensione.FieldName = "LayoutViewColumn_dimensione"
+        Me.LayoutViewColumn_dimensione.FieldName = "ExpirationDate"
         Me.LayoutViewColumn_dimensione.LayoutViewField = Me.LayoutViewField_dimensione
         Me.LayoutViewColumn_dimensione.Name = "LayoutViewColumn_dimensione"
         Me.LayoutViewColumn_dimensione.OptionsColumn.ReadOnly = True
@@ -389,7 +389,7 @@ Partial Class DownloadSatellitesXtraUserControl
         '
         Me.LayoutViewColumn_contenuto.Caption = "Contenuto"
         Me.LayoutViewColumn_contenuto.CustomizationCaption = "LayoutViewColumn_contenuto"
-        Me.LayoutViewColumn_contenuto.FieldName = "LayoutViewColumn_contenuto"
+        Me.LayoutViewColumn_contenuto.FieldName = "Version"
         Me.LayoutViewColumn_contenuto.LayoutViewField = Me.LayoutViewField_contenuto
         Me.LayoutViewColumn_contenuto.Name = "LayoutViewColumn_contenuto"
         Me.LayoutViewColumn_contenuto.OptionsColumn.AllowEdit = False
@@ -403,7 +403,7 @@ Partial Class DownloadSatellitesXtraUserControl
         'LayoutViewColumn_data
         '
         Me.LayoutViewColumn_data.Caption = "data"
-        Me.LayoutViewColumn_data.FieldName = "LayoutViewColumn_data"
+        Me.LayoutViewColumn_data.FieldName = "Release_Date"
         Me.LayoutViewColumn_data.LayoutViewField = Me.LayoutViewField_data
         Me.LayoutViewColumn_data.Name = "LayoutViewColumn_data"
         Me.LayoutViewColumn_data.OptionsColumn.AllowEdit = False
@@ -417,7 +417,7 @@ Partial Class DownloadSatellitesXtraUserControl
         'LayoutViewColumn_descrizione
         '
         Me.LayoutViewColumn_descrizione.Caption = "Motivazione"
-        Me.LayoutViewColumn_descrizione.FieldName = "LayoutViewColumn_descrizione"
+        Me.LayoutViewColumn_descrizione.FieldName = "Instalado"
         Me.LayoutViewColumn_descrizione.LayoutViewField = Me.LayoutViewField_descrizione
         Me.LayoutViewColumn_descrizione.Name = "LayoutViewColumn_descrizione"
         Me.LayoutViewField_descrizione.EditorPreferredWidth = 164

@@ -14,11 +14,6 @@ Namespace Controls
         Inherits DevExpress.XtraEditors.XtraUserControl
 
         Private components As System.ComponentModel.IContainer
-        Private GridControl1 As DevExpress.XtraGrid.GridControl
-        Private LayoutView1 As DevExpress.XtraGrid.Views.Layout.LayoutView
-        Private LayoutViewField13 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-        Private LayoutViewField14 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
-        Private LayoutViewField15 As DevExpress.XtraGrid.Views.Layout.LayoutViewField
 
         ''' <summary>
         ''' Starts True for every new instance, so the first build and first load of each control
