@@ -91,7 +91,15 @@ Namespace DevExpress.XtraEditors
 
     Public Class XtraUserControl
         Inherits UserControl
+        Implements ISupportInitialize
+
         Public ReadOnly Property LookAndFeel As New UserLookAndFeel
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     Public Class XtraScrollableControl
@@ -105,6 +113,7 @@ Namespace DevExpress.XtraEditors
 
     Public Class PanelControl
         Inherits Panel
+        Implements ISupportInitialize
 
         Private _borderStyle As BorderStyles = BorderStyles.Default
 
@@ -124,10 +133,23 @@ Namespace DevExpress.XtraEditors
                 MyBase.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
             End Set
         End Property
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     Public Class GroupControl
         Inherits GroupBox
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     ''' <summary>A label; with AllowHtmlString its tags are not shown and a click on it opens its first href.</summary>
@@ -482,7 +504,7 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         ''' <summary>The text that a cell holding value shows.</summary>
-        Public Overridable Function GetDisplayText(value As Object) As String
+        Friend Overridable Function GetDisplayText(value As Object) As String
             Return If(value Is Nothing OrElse IsDBNull(value), String.Empty, value.ToString())
         End Function
     End Class
@@ -614,7 +636,7 @@ Namespace DevExpress.XtraEditors.Repository
             Return Items.FirstOrDefault(Function(i) Object.Equals(i.Value, value) OrElse (i.Value IsNot Nothing AndAlso value IsNot Nothing AndAlso i.Value.ToString() = value.ToString()))
         End Function
 
-        Public Overrides Function GetDisplayText(value As Object) As String
+        Friend Overrides Function GetDisplayText(value As Object) As String
             Dim item = FindItem(value)
             Return If(item Is Nothing, MyBase.GetDisplayText(value), item.Description)
         End Function
@@ -641,10 +663,6 @@ Namespace DevExpress.XtraEditors.Repository
             Select Case editorName
                 Case "MemoEdit" : item = New RepositoryItemMemoEdit()
                 Case "HyperLinkEdit" : item = New RepositoryItemHyperLinkEdit()
-                Case "CheckEdit" : item = New RepositoryItemCheckEdit()
-                Case "PictureEdit" : item = New RepositoryItemPictureEdit()
-                Case "ProgressBar" : item = New RepositoryItemProgressBar()
-                Case "ImageComboBoxEdit" : item = New RepositoryItemImageComboBox()
                 Case Else : item = New RepositoryItemTextEdit()
             End Select
             Add(item)
