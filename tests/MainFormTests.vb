@@ -62,6 +62,24 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub TheUsersSessionOnAnotherComputerIsReportedAndThisOneOpened()
+        Using project As New Project(_sql, "Sessions"), boxes As New MessageBoxes(), main As New MainForm()
+            project.Execute(project.Pass, "INSERT INTO SESIONES (ID_SESION, ID_USUA, EQUIPO, INICIO) VALUES ('otra', 1, 'OTRO-EQUIPO', GETDATE())")
+            Dim reported As String = Nothing
+            Dialogs.WhenShown(Of ErrorDialog)(Function(d) True, Sub(d)
+                                                                  reported = d.Controls.Find("xVerifyDuplicityForm", True).Single().Text
+                                                                  Dialogs.Click(d, "AcceptButtonControl")
+                                                              End Sub)
+            main.InitData()
+
+            Assert.Equal("El sistema detectó que el programa está iniciando desde otro punto.", reported)
+            Assert.Equal(1, project.Count(project.Pass, "SELECT COUNT(*) FROM SESIONES WHERE ID_SESION = @Id", New SqlParameter("@Id", [GLOBAL].gUsuario.IniSesion)))
+            Assert.Equal(2, project.Count(project.Pass, "SELECT COUNT(*) FROM SESIONES WHERE ID_USUA = 1"))
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ASatelliteExpiredTenDaysAgoLosesItsMenusAndOneAboutToExpireIsAnnounced()
         Using project As New Project(_sql, "Satellites"), boxes As New MessageBoxes(), main As New MainForm()
             project.Execute("INSERT INTO SATELLITES (ProgramCode, IsActive, ExpirationDate) VALUES ('VTA', 1, @Expired), ('CMP', 1, @Expiring)",
@@ -89,16 +107,17 @@ Public Class MainFormTests
         Implements IDisposable
 
         Public ReadOnly Ids As New Dictionary(Of String, Integer)
+        Public ReadOnly Pass As String
         Private ReadOnly _database As String
         Private ReadOnly _previousConfig As CLS_Config99 = [GLOBAL].CONFIG
         Private ReadOnly _previousUser As CLS_USUARIO = [GLOBAL].gUsuario
 
         Public Sub New(ByVal sql As SqlServerFixture, ByVal Name As String)
-            Dim pass As String = sql.CreateProjectDatabase(Name & "Pass", "Pass")
+            Pass = sql.CreateProjectDatabase(Name & "Pass", "Pass")
             _database = sql.CreateProjectDatabase(Name, "Welravia")
             SqlServerFixture.RunScript(_database, "eBook")
-            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = pass, .WelraviaConnectionString = _database, .SystemConnectionString = _database, .ProjectName = Name}
-            [GLOBAL].CONFIG.CONN_STRING_PASS = pass
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = Pass, .WelraviaConnectionString = _database, .SystemConnectionString = _database, .ProjectName = Name}
+            [GLOBAL].CONFIG.CONN_STRING_PASS = Pass
             [GLOBAL].CONFIG.CONN_STRING_SIST = _database
             [GLOBAL].CONFIG.CONN_STRING_BOOK = _database
             [GLOBAL].gUsuario = New CLS_USUARIO With {.ID = 1, .Iniciales = "AR", .Login = "ana", .Nombre = "Ana Ruiz", .Nivel = 1}
@@ -115,12 +134,24 @@ Public Class MainFormTests
         End Sub
 
         Public Sub Execute(ByVal Sql As String, ByVal ParamArray Parameters As SqlParameter())
-            Using connection As New SqlConnection(_database), command As New SqlCommand(Sql, connection)
+            Execute(_database, Sql, Parameters)
+        End Sub
+
+        Public Sub Execute(ByVal Database As String, ByVal Sql As String, ByVal ParamArray Parameters As SqlParameter())
+            Using connection As New SqlConnection(Database), command As New SqlCommand(Sql, connection)
                 command.Parameters.AddRange(Parameters)
                 connection.Open()
                 command.ExecuteNonQuery()
             End Using
         End Sub
+
+        Public Function Count(ByVal Database As String, ByVal Sql As String, ByVal ParamArray Parameters As SqlParameter()) As Integer
+            Using connection As New SqlConnection(Database), command As New SqlCommand(Sql, connection)
+                command.Parameters.AddRange(Parameters)
+                connection.Open()
+                Return CInt(command.ExecuteScalar())
+            End Using
+        End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
             [GLOBAL].CONFIG = _previousConfig
