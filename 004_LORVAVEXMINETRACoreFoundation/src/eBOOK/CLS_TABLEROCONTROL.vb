@@ -31,7 +31,7 @@ Public Class CLS_TABLEROCONTROL
         WorkSpace = New WorkSpaceInfo With {.Id = WorkSpaceId}
         If LoadBook Then
             Dim Book As EntityObjects.CLS_BookInfo = New DataLayer.CLS_Conf_Bloq(SystemConnection).GetBook(WorkSpaceId)
-            If Book IsNot Nothing Then WorkSpace.Book = New BookTables With {.TAB_ENC = DataLayer.CLS_MAESTRA.HeaderTableOf(Book), .TAB_DET = DataLayer.CLS_MAESTRA.DetailTableOf(Book)}
+            If Book.Id > 0 Then WorkSpace.Book = New BookTables With {.TAB_ENC = DataLayer.CLS_MAESTRA.HeaderTableOf(Book), .TAB_DET = DataLayer.CLS_MAESTRA.DetailTableOf(Book)}
         End If
     End Sub
 

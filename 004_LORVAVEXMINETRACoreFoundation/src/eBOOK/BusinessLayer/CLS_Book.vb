@@ -45,14 +45,12 @@ Public Class CLS_Book
     ''' <remarks></remarks>
     Public Function GetBook(ByVal BookId As Integer) As CLS_BookInfo
 
-        ' A book that is not registered gives an empty CLS_BookInfo (Id 0, blank table names): callers
-        ' test those fields, not Nothing.
-        Return If(_Bloq_DAL.GetBook(BookId), New CLS_BookInfo)
+        Return _Bloq_DAL.GetBook(BookId)
 
     End Function
     Public Function GetBook(ByVal BookName As String) As CLS_BookInfo
 
-        Return If(_Bloq_DAL.GetBook(BookName), New CLS_BookInfo)
+        Return _Bloq_DAL.GetBook(BookName)
 
     End Function
     ''' <summary>

@@ -27,13 +27,13 @@ Public NotInheritable Class CLS_Book
     ''' </summary>
     Public Shared Function DocumentExistsInBook(ByVal BookId As Integer, ByVal DocumentId As Integer) As Boolean
         Dim Book As CLS_BookInfo = New CLS_Conf_Bloq(SystemConnection).GetBook(BookId)
-        If Book Is Nothing Then Return False
+        If Book.Id <= 0 Then Return False
         Return CInt(SqlHelper.ExecuteScalar(String.Format("SELECT COUNT(*) FROM {0} WHERE {1} = @doc", CLS_MAESTRA.QuoteName(CLS_MAESTRA.HeaderTableOf(Book)), CLS_MAESTRA.KEY_COLUMN),
                                             SystemConnection, New SqlParameter("@doc", DocumentId))) > 0
     End Function
 
     Private Shared Function LastDocument(ByVal Book As CLS_BookInfo) As Integer
-        If Book Is Nothing Then Return -1
+        If Book.Id <= 0 Then Return -1
         Dim Value As Object = SqlHelper.ExecuteScalar(String.Format("SELECT MAX({0}) FROM {1}", CLS_MAESTRA.KEY_COLUMN, CLS_MAESTRA.QuoteName(CLS_MAESTRA.HeaderTableOf(Book))), SystemConnection)
         If Value Is Nothing OrElse IsDBNull(Value) Then Return 0
         Return CInt(Value)

@@ -158,7 +158,7 @@ Public Class CLS_Conf_Bloq
     ''' </summary>
     Public Function GetNumDocFromFilter(ByVal BookId As Integer, ByVal FilterString As String) As Integer
         Dim Book As CLS_BookInfo = GetBook(BookId)
-        If Book Is Nothing Then Return 0
+        If Book.Id <= 0 Then Return 0
         Dim Header As String = CLS_MAESTRA.HeaderTableOf(Book)
         Dim Sql As String = String.Format("SELECT TOP 1 {0} FROM {1}", CLS_MAESTRA.KEY_COLUMN, CLS_MAESTRA.QuoteName(Header))
         If Not String.IsNullOrWhiteSpace(FilterString) Then Sql &= " WHERE " & FilterString
@@ -170,7 +170,7 @@ Public Class CLS_Conf_Bloq
     Private Function Search(ByVal Book As CLS_BookInfo, ByVal OnlyActive As Boolean) As List(Of CLS_BookInfo)
         Dim Conditions As New List(Of String)
         Dim Values As New List(Of SqlParameter)
-        If Book IsNot Nothing Then
+        If Book.Id > 0 Then
             If Book.Id > 0 Then Conditions.Add(FieldName.Id & " = @id") : Values.Add(New SqlParameter("@id", Book.Id))
             If Not String.IsNullOrWhiteSpace(Book.Name) Then Conditions.Add(FieldName.Name & " LIKE @name") : Values.Add(New SqlParameter("@name", "%" & Book.Name.Trim & "%"))
             If Not String.IsNullOrWhiteSpace(Book.Description) Then Conditions.Add(FieldName.Description & " LIKE @desc") : Values.Add(New SqlParameter("@desc", "%" & Book.Description.Trim & "%"))
@@ -190,8 +190,12 @@ Public Class CLS_Conf_Bloq
         Return Result
     End Function
 
+    ''' <summary>
+    ''' The book of the first row; an empty CLS_BookInfo (Id 0, no table names) when there is none,
+    ''' as the callers of GetBook test the Id.
+    ''' </summary>
     Private Shared Function FirstBook(ByVal Table As DataTable) As CLS_BookInfo
-        If Table Is Nothing OrElse Table.Rows.Count = 0 Then Return Nothing
+        If Table Is Nothing OrElse Table.Rows.Count = 0 Then Return New CLS_BookInfo With {.HeaderTableName = String.Empty, .DetailTableName = String.Empty}
         Return ToBook(Table.Rows(0))
     End Function
 

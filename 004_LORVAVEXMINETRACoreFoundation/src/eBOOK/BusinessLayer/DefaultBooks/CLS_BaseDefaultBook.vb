@@ -26,7 +26,7 @@ Public MustInherit Class CLS_BaseDefaultBook
     ''' </summary>
     Public Overridable Function Verify_DefaultBook() As Integer
         Dim Book As CLS_BookInfo = New DataLayer.CLS_Conf_Bloq(ConnectionString).GetBook(BookInfo.Name)
-        If Book Is Nothing Then Return 0
+        If Book.Id <= 0 Then Return 0
         Dim Help As New CLS_HELP With {.ConnectionString = ConnectionString}
         Dim Found As List(Of CLS_TabEstInfo) = Help.FindBy(New CLS_TabEstInfo With {.Code = Book.Name})
         If Found.Count > 0 Then Return Found(0).Id

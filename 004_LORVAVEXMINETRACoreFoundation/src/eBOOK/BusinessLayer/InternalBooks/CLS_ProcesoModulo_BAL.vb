@@ -48,7 +48,7 @@ Public Class CLS_ProcesoModulo_BAL
     ''' </summary>
     Public Shared Function GetorCreateHelpProcessCode() As Integer
         Dim Book As CLS_BookInfo = New DataLayer.CLS_Conf_Bloq().GetBook(m_BookName)
-        If Book Is Nothing OrElse Book.Id <= 0 Then Return 0
+        If Book.Id <= 0 Then Return 0
         Dim Help As New CLS_HELP
         Dim Found As List(Of CLS_TabEstInfo) = Help.FindBy(New CLS_TabEstInfo With {.Description = HELP_DESCRIPTION})
         If Found.Count > 0 Then Return Found(0).Id

@@ -44,7 +44,7 @@ Public Class CLS_iDigitalizador_DoctosBAL
     ''' </summary>
     Public Function AlterTable_iDigitalizador() As Integer
         Dim Book As EntityObjects.CLS_BookInfo = New DataLayer.CLS_Conf_Bloq(ConnectionString).GetBook(m_BookName)
-        If Book Is Nothing OrElse Book.TemplateId <= 0 Then Return 0
+        If Book.Id <= 0 OrElse Book.TemplateId <= 0 Then Return 0
         Return New DataLayer.CLS_MAESTRA With {.ConnectionString = ConnectionString}.CreateTabEnc(DataLayer.CLS_MAESTRA.HeaderTableOf(Book), Book.TemplateId)
     End Function
 End Class

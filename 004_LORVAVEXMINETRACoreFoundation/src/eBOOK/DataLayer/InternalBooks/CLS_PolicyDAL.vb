@@ -61,7 +61,7 @@ Public Class CLS_PolicyDAL
         Dim Group As CLS_PolicyFieldConfigInfo = Fields.Find(Function(f) f.IsGroup)
         If Group Is Nothing Then Return Nothing
         Dim Book As CLS_BookInfo = New CLS_Conf_Bloq(ConnectionString).GetBook(Policy.BookId)
-        If Book Is Nothing Then Return Nothing
+        If Book.Id <= 0 Then Return Nothing
         Dim Table As String = If(String.Equals(Group.SectionType, "D", StringComparison.OrdinalIgnoreCase), CLS_MAESTRA.DetailTableOf(Book), CLS_MAESTRA.HeaderTableOf(Book))
         Dim Column As String = CLS_MAESTRA.QuoteName(Group.FieldName)
         Return SqlHelper.ExecuteDatatable(String.Format("SELECT DISTINCT {0} FROM {1} WHERE {0} IS NOT NULL ORDER BY {0}", Column, CLS_MAESTRA.QuoteName(Table)), ConnectionString)
