@@ -44,6 +44,23 @@ Namespace Chk_Net.BusinessLayer
         End Function
 
         ''' <summary>
+        ''' The licence with that serial key; Nothing when the service knows none.
+        ''' </summary>
+        Public Function GetLicense(ByVal SerialKey As String) As CLS_LicenseInfo
+            Dim License As LicenseService.CLS_LicenseInfo = Ask(Function(Service) Service.GetLicense(SerialKey), Nothing)
+            If License Is Nothing Then Return Nothing
+            Return New CLS_LicenseInfo With {
+                .Id = License.Id, .SerialKey = If(License.SerialKey, String.Empty), .ClientId = License.ClientId, .CreationDate = License.CreationDate,
+                .ExpirationDate = License.ExpirationDate, .MaximumProjects = License.MaximumProjects, .MaximumUsers = License.MaximumUsers,
+                .Status = CType(CInt(License.Status), CLS_LicenseInfo.eStatus), .VerificationDate = License.VerificationDate,
+                .LicenseType = CType(CInt(License.LicenseType), CLS_LicenseInfo.eType), .LicenseKey = If(License.LicenseKey, String.Empty),
+                .Initial = License.HasNeverBeenUsed, .SecurityCode = If(License.SecurityCode, String.Empty), .Email = If(License.Email, String.Empty),
+                .SecretQuestion = If(License.SecretQuestion, String.Empty), .SecretAnswer = If(License.SecretAnswer, String.Empty),
+                .IsLibrary = License.IsLibrary, .LibraryName = If(License.LibraryName, String.Empty), .Comment = If(License.Comment, String.Empty),
+                .IsMaster = License.IsMaster, .ClientType = CType(CInt(License.ClientType), CLS_ClientInfo.eClientType)}
+        End Function
+
+        ''' <summary>
         ''' The projects of the licence; an empty list when the service knows none.
         ''' </summary>
         Public Function GetProjects(ByVal SerialKey As String) As List(Of CLS_ProjectInfo)
