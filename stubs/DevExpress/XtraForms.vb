@@ -1,7 +1,6 @@
 ' Stand-in for the DevExpress WinForms controls, written from this project's callers.
-' The ribbon form that the framework's main windows derive from, the progress bar editor of its
-' progress dialog, and the ISupportInitialize of PanelControl that the designers of the
-' framework's forms call.
+' The ribbon form that the framework's main windows derive from and the progress bar editor of its
+' progress dialog.
 Imports System.ComponentModel
 Imports DevExpress.XtraEditors.Repository
 
@@ -40,16 +39,6 @@ Namespace DevExpress.XtraBars.Ribbon
 End Namespace
 
 Namespace DevExpress.XtraEditors
-
-    Partial Public Class PanelControl
-        Implements ISupportInitialize
-
-        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-        End Sub
-
-        Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
-    End Class
 
     ''' <summary>A progress bar; Properties give its range, Position its value (kept within the range).</summary>
     Public Class ProgressBarControl
