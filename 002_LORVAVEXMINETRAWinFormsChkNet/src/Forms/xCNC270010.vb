@@ -455,13 +455,15 @@ Namespace Forms
             Dim ind As Integer
 
             Try
+                ' StepCustom is text: this form posts its steps by number, the installer's processes
+                ' by name (VERIFY_REQUIREMENTS_INSTALL, STEP_CUSTOM.VerifyRequirementstInstall).
                 Select Case e.Response.StepCustom
-                    Case CLS_BackgroundResponseInfo.StepType.Start
+                    Case CStr(CLS_BackgroundResponseInfo.StepType.Start)
                         ' bEnableEvents is off from Start until a Completed or Cancel event
                         ' arrives.
                         bEnableEvents = False
                         Exit Select
-                    Case CLS_BackgroundResponseInfo.StepType.CheckDownload
+                    Case CStr(CLS_BackgroundResponseInfo.StepType.CheckDownload), VERIFY_REQUIREMENTS_INSTALL
                         If e.Response.Obj Is Nothing Then
                             Exit Select
                         End If
@@ -492,7 +494,7 @@ Namespace Forms
                         End If
                         ExecuteStatusAction(statusStep)
                         Exit Select
-                    Case CLS_BackgroundResponseInfo.StepType.CheckVerify
+                    Case CStr(CLS_BackgroundResponseInfo.StepType.CheckVerify), STEP_CUSTOM.VerifyRequirementstInstall
                         statusVS = TryCast(e.Response.Obj, CLS_SatelliteInstaller.StatusVerifyStep)
                         If statusVS Is Nothing Then
                             Exit Select
@@ -539,7 +541,7 @@ Namespace Forms
                         End If
 
                         Exit Select
-                    Case CLS_BackgroundResponseInfo.StepType.Completed
+                    Case CStr(CLS_BackgroundResponseInfo.StepType.Completed)
                         bEnableEvents = True
                         'el es el caso que se abro un proceso externo, no se tuvo explicitamente un error concreto ya que el metodo callback recibe ese evento, pero la consola no ha acabado
                         If Not e.Response.StrValue.Contains(My.Resources.ConsoleWaitProcess) AndAlso Not _AbortRequested Then
@@ -551,7 +553,7 @@ Namespace Forms
                         ' changed.
                         _downloadForm.Hide()
                         Exit Select
-                    Case CLS_BackgroundResponseInfo.StepType.Cancel
+                    Case CStr(CLS_BackgroundResponseInfo.StepType.Cancel)
                         bEnableEvents = True
                         Me.wzpProcess.AllowNext = True
                         _downloadForm.Hide()
