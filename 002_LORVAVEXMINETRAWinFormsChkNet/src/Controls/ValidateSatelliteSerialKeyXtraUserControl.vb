@@ -105,12 +105,12 @@ Public Class ValidateSatelliteSerialKeyXtraUserControl
     End Function
 
     ''' <summary>
-    ''' Registers the key for the project with the licence service and then on this computer. A
-    ''' key not yet checked is checked first; an invalid key registers nothing.
+    ''' Registers the key for the project with the licence service and then on this computer. The
+    ''' key is checked again first, whatever IsValid says; an invalid key registers nothing.
     ''' </summary>
     Public Function RegisterSerialKey(ByVal ProjectId As Integer) As Boolean
         Try
-            If Not Me.IsValid AndAlso Not Me.ValidateSerialKey() Then
+            If Not Me.ValidateSerialKey() Then
                 MessageBox.Show("El serial no es válido para este satélite.", "Licencias", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
             End If
