@@ -201,11 +201,12 @@ Partial Public Class CLS_ProductsProcess
             dt.Columns.Add("Release_Date", GetType(String))
             dt.Columns.Add("Version", GetType(String))
             ' The satellites list (DownloadSatellitesXtraUserControl) numbers, marks and licenses
-            ' the rows in these columns.
+            ' the rows in these columns; FSel marks the updates chosen for processing.
             dt.Columns.Add("N°", GetType(Integer))
             dt.Columns.Add("IsExpirated", GetType(Boolean))
             dt.Columns.Add("License", GetType(String))
             dt.Columns.Add("ExpirationDate", GetType(String))
+            dt.Columns.Add("FSel", GetType(Integer))
 
             Dim lList As List(Of CLS_ProductoSatelliteInfo) = New CLS_ProductoSatelliteBAL() With {.ConnectionString = CONFIG.SystemConnectionString}.GetProductos()
 

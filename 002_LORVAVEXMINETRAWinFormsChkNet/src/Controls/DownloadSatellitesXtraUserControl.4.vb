@@ -8,7 +8,6 @@ Namespace Controls
         Inherits DevExpress.XtraEditors.XtraUserControl
 
 #Region "VARIABLES"
-        Dim W As System.Windows.Forms.Timer
         Dim X As Boolean
 #End Region
         Private Sub GridView1_RowStyle(sender As Object, e As DevExpress.XtraGrid.Views.Layout.Events.LayoutViewCardStyleEventArgs)

@@ -25,11 +25,17 @@ Namespace Controls
         End Property
 
         ''' <summary>
-        ''' The grid whose DataSource (a DataTable) lists the satellites.
+        ''' The satellites list the grid shows, as a DataTable; before it is loaded, an empty list
+        ''' (FSel marks the updates chosen for processing).
         ''' </summary>
-        Public ReadOnly Property DataBindRepository As GridControl
+        Public ReadOnly Property DataBindRepository As BindingSource
             Get
-                Return Me.GridControl_prodotti_downl
+                Dim table As DataTable = TryCast(Me.GridControl_prodotti_downl.DataSource, DataTable)
+                If table Is Nothing Then
+                    table = New DataTable("Products")
+                    table.Columns.Add("FSel", GetType(Integer))
+                End If
+                Return New BindingSource With {.DataSource = table}
             End Get
         End Property
 
@@ -48,6 +54,15 @@ Namespace Controls
         Private ReadOnly Property grvProducts As LayoutView
             Get
                 Return Me.LayoutView_prodotti_downl
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The timer that makes the cards of satellites with an update flash.
+        ''' </summary>
+        Private ReadOnly Property W As System.Windows.Forms.Timer
+            Get
+                Return Me._timerWait
             End Get
         End Property
 
