@@ -42,7 +42,7 @@ Public Class clsOption
         End If
 
         Dim Book As CLS_BookInfo = New CLS_Conf_Bloq().GetBook(Name)
-        If Book Is Nothing Then Throw New Exception(String.Format("No existe el libro {0}.", Name))
+        If Book Is Nothing OrElse Book.Id <= 0 Then Throw New Exception(String.Format("No existe el libro {0}.", Name))
         Show(New LORVAVEX.MINETRA.WinForms.eBook.Forms.xEBC100013(Book.TemplateId) With {.esVirtual = Book.IsVirtualBook, .Text = Book.Name})
     End Sub
 
