@@ -9,7 +9,7 @@ Imports Xunit
 ''' <summary>
 ''' CoreFoundation's CLS_Project and CLS_SatelliteDAL: the projects list, the connection strings
 ''' of a project, and, against the SQL Server stand-in, its databases, the copy kept in DbMinetra
-''' and the satellites' evaluation.
+''' and the satellites' evaluation and licences.
 ''' </summary>
 <Collection("SQL Server")>
 Public Class ChkNetProjectTests
@@ -133,7 +133,7 @@ Public Class ChkNetProjectTests
 
     <Fact>
     Public Sub UnregisteringASatelliteDoesNotRestartItsEvaluation()
-        Dim satellites As New CLS_SatelliteDAL With {.ConnectionString = _sql.CreateProjectDatabase("SatellitesE", "Welravia")}
+        Dim satellites As New CLS_SatelliteDAL With {.ConnectionString = _sql.CreateProjectDatabase("SatellitesB", "eBook")}
         Assert.True(satellites.RegisterSatellite("Nomina", "1.0"))
         Assert.Equal(Date.Today, satellites.GetSatellite("NOMINA").ExpirationDate)
 
@@ -148,6 +148,35 @@ Public Class ChkNetProjectTests
         Assert.Equal(expired, again.ExpirationDate)
         Assert.Equal("1.1", again.Version)
         Assert.False(again.LicenseEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub ASatelliteTenDaysPastItsEvaluationWithoutKeyIsRefusedOnTheFourthWarning()
+        Dim previousConfig = [GLOBAL].CONFIG, previousCorp = [GLOBAL].CONFIG_CORP, previousUser = [GLOBAL].gUsuario
+        Try
+            [GLOBAL].CONFIG = New LORVAVEX.EVRERA.BusinessLayer.CLS_Config99 With {.SystemConnectionString = _sql.CreateProjectDatabase("LicencesB", "eBook"),
+                                                                                  .WelraviaConnectionString = _sql.CreateProjectDatabase("LicencesE", "Welravia")}
+            [GLOBAL].CONFIG_CORP = New LORVAVEX.EVRERA.BusinessLayer.CLS_ConfigCorp("ConfigCorp")
+            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.ID = 7, .Login = "ana"}
+            Dim satellites As New CLS_SatelliteBAL
+            satellites.RegisterSatellite("Nomina", "1.0", Date.Today.AddDays(-11))
+            satellites.RegisterSatellite("Almacen", "1.0", Date.Today.AddDays(-30))
+            satellites.RegisterSatelliteSerialKey("ALMACEN", "SERIE-1")
+            Dim warning = "Su licencia de la aplicacion NOMINA ha vencido, por favor actualice la licencia."
+            Dim log As New LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer.CLS_Bitacora
+            For attempt = 1 To 3
+                log.PushBitacora([GLOBAL].gUsuario, LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects.CLS_BitacoraInfo.eType.Warning, warning)
+            Next
+
+            Assert.False(satellites.VerifyProductExpiration("NOMINA"))
+            Assert.Equal(4, log.GetBitacora(Date.Today.AddDays(-11), Now, LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects.CLS_BitacoraInfo.eType.Warning, warning).Count)
+            ' A satellite with a serial key is not stopped here, however old its evaluation.
+            Assert.True(satellites.VerifyProductExpiration("Almacen"))
+        Finally
+            [GLOBAL].CONFIG = previousConfig
+            [GLOBAL].CONFIG_CORP = previousCorp
+            [GLOBAL].gUsuario = previousUser
+        End Try
     End Sub
 
 End Class

@@ -120,4 +120,20 @@ Public Class DorvovikNetUserTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AUserHoldsHisOwnPermissionsAndThoseOfHisPositionAndGroupInHisSystemOnly()
+        InProject("UserPermits", Sub(Pass, System)
+                                     Dim Id As Integer = NewUser("ana", 3).Insert()
+                                     Dim Own As New Classes.CLS_PERMISOS : Own(4) = True : Own.Save(Id, "1")
+                                     Dim OtherSystem As New Classes.CLS_PERMISOS : OtherSystem(6) = True : OtherSystem.Save(Id, "2")
+                                     Dim OfPosition As New Classes.CLS_PERMISOS With {.Sistema = "1"} : OfPosition(7) = True : OfPosition.SetPermisosPuesto_(5)
+                                     Dim OfGroup As New Classes.CLS_PERMISOS With {.Sistema = "1"} : OfGroup(9) = True : OfGroup.SetPermGroup_(3)
+                                     Own(4) = False : Own(8) = True : Own.Save(Id, "1")
+
+                                     Dim Granted As Classes.CLS_PERMISOS = Classes.CLS_PERMISOS.GetAllPerms_(1, Id, 5, 0)
+                                     Assert.Equal({7, 8, 9}, Enumerable.Range(0, 100).Where(Function(i) Granted(i)).ToArray())
+                                     Assert.True(Classes.CLS_PERMISOS.GetPermisosByUserAndSystem_(2, Id)(6))
+                                 End Sub)
+    End Sub
+
 End Class

@@ -60,4 +60,30 @@ Public Class MenuDatabaseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AUserIsGrantedTheMenusOfHisInitialsHisPositionAndHisGroupsOnly()
+        Dim Welravia As String = _sql.CreateProjectDatabase("MenuPermits", "Welravia")
+        Dim Pass As String = _sql.CreateProjectDatabase("MenuPermitsPass", "Pass")
+        LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
+            "INSERT INTO EST_MENUS (SCR_ID, ITEM_ID) VALUES (1, 11), (2, 12), (3, 13), (4, 14), (5, 15) " &
+            "INSERT INTO EST_MENUS_VISTA_HIJOS (SCR_ID, SCRCON_PADRE, TIENE_PERMISOS, PADRE_ID) VALUES " &
+            "(1, 'AR', 1, 0), (2, 'CAJ', 1, 0), (3, 'VTA', 1, 0), (4, 'CMP', 1, 0), (5, 'AR', 0, 0)", Welravia)
+        LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery("INSERT INTO CG_USUARIOS_GRUPO (INICPW, GRP_CVE) VALUES ('AR', 'VTA'), ('AR', 'ADM'), ('LU', 'CMP')", Pass)
+
+        Dim Previous As CLS_Config99 = [GLOBAL].CONFIG
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = Welravia, .PassConnectionString = Pass, .CONN_STRING_PASS = Pass}
+            ' Granted by his initials (11), his position (12) and his group VTA (13); 14 belongs to
+            ' another group and 15 is denied to him.
+            Dim Permits As DataTable = New CLS_MenuPermitions().GetAllUserPermitionsV2("AR", "CAJ", String.Empty)
+            Assert.Equal({11, 12, 13}, Permits.Select("TIENE_PERMISOS > 0", "ITEM_ID").Select(Function(r) CInt(r("ITEM_ID"))).ToArray())
+            Assert.Equal(0, CInt(Permits.Select("ITEM_ID = 15").Single()("TIENE_PERMISOS")))
+            ' Without initials the group given is asked for instead.
+            Permits = New CLS_MenuPermitions().GetAllUserPermitionsV2(String.Empty, "CAJ", "CMP")
+            Assert.Equal({12, 14}, Permits.Select("TIENE_PERMISOS > 0", "ITEM_ID").Select(Function(r) CInt(r("ITEM_ID"))).ToArray())
+        Finally
+            [GLOBAL].CONFIG = Previous
+        End Try
+    End Sub
+
 End Class

@@ -65,9 +65,9 @@ Public Class SqlServerTests
     <Fact>
     Public Sub SchemaScriptsMakeEachProjectDatabaseAndCanRunAgain()
         Dim expected As New Dictionary(Of String, String()) From {
-            {"eBook", {"CONF_BLOQ", "PLANTILLA", "PLANTILLA_CAMPOS"}},
+            {"eBook", {"CONF_BLOQ", "PLANTILLA", "PLANTILLA_CAMPOS", "SATELLITES"}},
             {"Pass", {"USUARIO", "GRUPO", "GRUPO_USUARIO", "PERMISOS_USUARIO", "CG_USUARIOS"}},
-            {"Welravia", {"NIVMEN00", "FILE01", "BITACORA", "SATELLITES"}},
+            {"Welravia", {"NIVMEN00", "FILE01", "BITACORA"}},
             {"DbMinetra", {"ARK_PROYECTOS", "ciNotificaciones", "RESULTADOPROCESO"}}}
         For Each database In expected
             Dim connectionString = _sql.CreateProjectDatabase("Schema" & database.Key, database.Key)

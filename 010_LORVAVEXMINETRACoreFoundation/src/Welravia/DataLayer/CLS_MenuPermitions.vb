@@ -268,16 +268,14 @@ END;")
         Dim strGroups As String
         'Valida si se busca por grupo o por usuario.
         If String.IsNullOrWhiteSpace(Initials) Then
-            qry.AppendLine(String.Format(", '{0}'", Replace(GroupCode, "'", "''")))
+            qry.AppendLine(String.Format(", '{0}')", Replace(GroupCode, "'", "''")))
         Else
             tblGrupos = GetGroupUser(Initials)
-            strGroups = "("
+            strGroups = String.Empty
             For Each dr As DataRow In tblGrupos.Rows
-                strGroups &= String.Format("'{0}',", dr("GRP_CVE"))
+                strGroups &= String.Format(", '{0}'", Replace(dr("GRP_CVE"), "'", "''"))
             Next
-            strGroups = strGroups.TrimEnd(","c)
-            strGroups &= ")"
-            qry.AppendLine(String.Format(", '{0}')", strGroups))
+            qry.AppendLine(strGroups & ")")
 
         End If
         qry.AppendLine(" GROUP BY A.ITEM_ID, H.PADRE_ID")

@@ -245,6 +245,11 @@ CREATE TABLE ciNotificaciones_log (
     Notificaciones_CampoGrupoDetalle NVARCHAR(255) NULL
 )
 
+-- The DbMinetra reads of 010 CLS_Notificacion_DAL by code (GetId, GetAllNotificacion) name the
+-- notifications by their book name.
+IF OBJECT_ID(N'Notificaciones') IS NULL
+EXEC (N'CREATE VIEW Notificaciones AS SELECT * FROM ciNotificaciones')
+
 IF OBJECT_ID(N'ciNotificaciones_log_Crear') IS NULL
 EXEC (N'CREATE PROCEDURE ciNotificaciones_log_Crear @Notificaciones_Id INT AS
 BEGIN

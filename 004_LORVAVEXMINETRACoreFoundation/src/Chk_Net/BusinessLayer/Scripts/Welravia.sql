@@ -1,5 +1,5 @@
--- Welravia database (menus, options, ribbon, client configuration, messages, bitácora,
--- satellites): CONFIG.WelraviaConnectionString, CONN_STRING_SIST. One batch, safe to run again:
+-- Welravia database (menus, options, ribbon, client configuration, messages, bitácora):
+-- CONFIG.WelraviaConnectionString, CONN_STRING_SIST. One batch, safe to run again:
 -- each object is created only when missing.
 
 -- Menus (CLS_MenuInfo) and their options (CLS_MenuOptionInfo) and option types (CLS_OptionTypeInfo).
@@ -165,19 +165,6 @@ IF OBJECT_ID(N'WELRAVIA_PRODUCT_INFO') IS NULL
 CREATE TABLE WELRAVIA_PRODUCT_INFO (
     Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     WelraviaVersion NVARCHAR(50) NULL
-)
-
--- Satellites registered on this machine (CLS_SatelliteInfo).
-IF OBJECT_ID(N'SATELLITES') IS NULL
-CREATE TABLE SATELLITES (
-    ProgramCode NVARCHAR(50) NOT NULL PRIMARY KEY,
-    SerialKey NVARCHAR(100) NULL,
-    CreationDate DATETIME NULL,
-    IsActive BIT NULL,
-    ExpirationDate DATETIME NULL,
-    Version NVARCHAR(50) NULL,
-    FIELD06 DATETIME NULL,
-    FIELD07 BIT NULL
 )
 
 -- 002 CLS_ProductsProcess reads the database's size from the second result set's BackupSize.

@@ -254,6 +254,20 @@ CREATE TABLE TABLERO_NIVELES (
     cadena_validar NVARCHAR(50) NULL
 )
 
+-- Satellites installed in the project (CLS_SatelliteInfo; CLS_SatelliteDAL reads them through
+-- CONFIG.SystemConnectionString).
+IF OBJECT_ID(N'SATELLITES') IS NULL
+CREATE TABLE SATELLITES (
+    ProgramCode NVARCHAR(50) NOT NULL PRIMARY KEY,
+    SerialKey NVARCHAR(100) NULL,
+    CreationDate DATETIME NULL,
+    IsActive BIT NULL,
+    ExpirationDate DATETIME NULL,
+    Version NVARCHAR(50) NULL,
+    FIELD06 DATETIME NULL,
+    FIELD07 BIT NULL
+)
+
 -- 002 CLS_ProductsProcess reads the database's size from the second result set's BackupSize.
 IF OBJECT_ID(N'sp_CheckSizeBackupDB') IS NULL
 EXEC (N'CREATE PROCEDURE sp_CheckSizeBackupDB @DatabaseProgram NVARCHAR(128) AS
