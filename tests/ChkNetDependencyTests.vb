@@ -39,7 +39,7 @@ Public Class ChkNetDependencyTests
                 "<Version Numero=""2.0.0.0"" Fecha=""2024-01-31"" UrlDescarga=""http://127.0.0.1/GISOIL.zip""><Regla Accion=""1"" Parametros="" AINS ""/></Version></Producto>")
             server.Start()
             settings(ProductsUrlSetting) = String.Format("http://127.0.0.1:{0}/ProductsService.asmx", port)
-            Dim connectionString As String = _sql.CreateProjectDatabase("Deps" & Guid.NewGuid().ToString("N").Substring(0, 8), "Welravia")
+            Dim connectionString As String = _sql.CreateProjectDatabase("Deps" & Guid.NewGuid().ToString("N").Substring(0, 8), "eBook")
             [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = connectionString}
 
             Dim missing = DependencyStep("GISOIL", "2.0.0.0")
