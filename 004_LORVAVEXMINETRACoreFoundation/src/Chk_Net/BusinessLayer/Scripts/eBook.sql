@@ -255,6 +255,20 @@ CREATE TABLE TABLERO_NIVELES (
     cadena_validar NVARCHAR(50) NULL
 )
 
+-- Satellites installed in the project (CLS_SatelliteInfo; CLS_SatelliteDAL reads them through
+-- CONFIG.SystemConnectionString).
+IF OBJECT_ID(N'SATELLITES') IS NULL
+CREATE TABLE SATELLITES (
+    ProgramCode NVARCHAR(50) NOT NULL PRIMARY KEY,
+    SerialKey NVARCHAR(100) NULL,
+    CreationDate DATETIME NULL,
+    IsActive BIT NULL,
+    ExpirationDate DATETIME NULL,
+    Version NVARCHAR(50) NULL,
+    FIELD06 DATETIME NULL,
+    FIELD07 BIT NULL
+)
+
 -- 001's saved import mappings (the header table of the internal book CONFIGIMPORTEXCEL), the
 -- templates its imports share, and the variables a session hands to it.
 IF OBJECT_ID(N'CONF_IMPORT_EXCEL') IS NULL
