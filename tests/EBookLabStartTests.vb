@@ -21,6 +21,7 @@ Public Class EBookLabStartTests
     <Fact>
     Public Sub TheMainWindowLoadsOnTheProjectsDatabases()
         Dim previous As CLS_Config99 = [GLOBAL].CONFIG
+        Dim previousDesignMode As Boolean = LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode
         Try
             [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = _sql.CreateProjectDatabase("LabWelravia", "Welravia"),
                                                      .SystemConnectionString = _sql.CreateProjectDatabase("LabSystem", "eBook")}
@@ -38,6 +39,8 @@ Public Class EBookLabStartTests
             End Using
         Finally
             [GLOBAL].CONFIG = previous
+            ' Load sets this process-wide flag; the other tests run without it.
+            LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode = previousDesignMode
         End Try
     End Sub
 
