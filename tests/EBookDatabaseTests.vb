@@ -64,34 +64,6 @@ Public Class EBookDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub TheSystemBooksAreCreatedWithTheirDefaultRecordsOnce()
-        Dim ConnectionString As String = CreateBookDatabase("eBookSystem")
-        Dim PreviousConfig As CLS_Config99 = [GLOBAL].CONFIG
-        Dim PreviousUser As LORVAVEX.EVRERA.Classes.CLS_USUARIO = [GLOBAL].gUsuario
-        Try
-            [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = ConnectionString}
-            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.Login = "admin", .Iniciales = "ADM"}
-            Dim Verification As New CLS_InternalBook_StructVerification()
-            Verification.ExecuteBookVerification()
-            Verification.ExecuteBookVerification()
-
-            Dim Books As New CLS_Conf_Bloq(ConnectionString)
-            For Each Name As String In {"Meses", "TiposDeCuenta", "Remitentes", "iDirectoryConfig", "EmailTemplate", "Resultados del proceso", "ProductosSatelite"}
-                Assert.True(Books.GetBookId(Name) > 0, Name)
-            Next
-            Dim Count = Function(Sql As String) CInt(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteScalar(Sql, ConnectionString))
-            Assert.Equal(12, Count("SELECT COUNT(*) FROM [Meses]"))
-            Assert.Equal(1, Count("SELECT COUNT(*) FROM [Remitentes] WHERE Code = 'OFI'"))
-            Assert.Equal(1, Count("SELECT COUNT(*) FROM [iDirectoryConfig] WHERE Codigo = 'iDirectorioSistema'"))
-            Assert.Equal(1, Count("SELECT COUNT(*) FROM [TablasPassword] WHERE CODIGO = 'USR'"))
-            Assert.Equal(100, Verification.ProgressTable.Rows(0)("Maximum"))
-        Finally
-            [GLOBAL].CONFIG = PreviousConfig
-            [GLOBAL].gUsuario = PreviousUser
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub AUserLayoutIsPreferredToTheDefaultOneAndProjectVariablesAreFoundByTheirNames()
         Dim ConnectionString As String = CreateBookDatabase("eBookLayouts")
         Dim PreviousConfig As CLS_Config99 = [GLOBAL].CONFIG

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports Xunit
 

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer

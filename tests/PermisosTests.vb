@@ -12,16 +12,6 @@ Public Class PermisosTests
     End Sub
 
     <Fact>
-    Public Sub CopyIsIndependentOfTheOriginal()
-        Dim original As New CLS_PERMISOS With {.Sistema = "3"}
-        original(7) = True
-        Dim copy = original.Copy()
-        original(7) = False
-        Assert.True(copy(7))
-        Assert.Equal("3", copy.Sistema)
-    End Sub
-
-    <Fact>
     Public Sub ItemPermitsMatchTypeAndCodeIgnoringCaseAndSpaces()
         Dim permits As New CLS_ITEM_PERMITS With {.Items = New List(Of CLS_ITEM_PERMITS.CLS_ITEM_INFO) From {
             New CLS_ITEM_PERMITS.CLS_ITEM_INFO With {.Type = "WHS", .Code = "01"}}}

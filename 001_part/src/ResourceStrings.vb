@@ -1,6 +1,5 @@
-' The hidden-string holder of this program (shared/PLAN.md, "Hidden strings"), written from its
-' callers: the obfuscated build's string table, whose data is not in the source. Every lookup gives
-' String.Empty; nothing is decoded.
+' The hidden-string holder of this program, written from its callers: the obfuscated build's string
+' table, whose data is not in the source. Every lookup gives String.Empty; nothing is decoded.
 Public NotInheritable Class ResourceStrings
     Private Sub New()
     End Sub

@@ -1,5 +1,3 @@
-Imports System.Drawing
-
 ''' <summary>
 ''' Imágenes por omisión de la configuración del cliente.
 ''' </summary>

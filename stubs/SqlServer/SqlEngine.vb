@@ -35,12 +35,6 @@ Friend Class SqlEngine
         End Get
     End Property
 
-    Public ReadOnly Property TranCount As Integer
-        Get
-            Return _tranCount
-        End Get
-    End Property
-
     Public ReadOnly Property RowCount As Long
         Get
             Return _rowCount

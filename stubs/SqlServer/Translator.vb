@@ -1,7 +1,7 @@
 ' Stand-in for Microsoft SQL Server: turns the T-SQL forms of one statement into SQLite's:
 ' [bracketed] and dbo.-qualified names, N'' strings, TOP n, GETDATE(), ISNULL, LEN, CONVERT and
 ' CAST types, SCOPE_IDENTITY() and @@IDENTITY, @@ROWCOUNT, table hints, COLLATE, + between
-' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY, the system views sysfiles, sysobjects,
+' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY (the machine's name), the system views sysfiles, sysobjects,
 ' sys.databases, msdb's backupset and INFORMATION_SCHEMA.TABLES/COLUMNS, calls of the database's scalar functions (inlined), IDENTITY
 ' columns and the other table options of CREATE TABLE, CREATE INDEX and ALTER TABLE ADD.
 ' Variables become SQLite parameters.
@@ -315,7 +315,7 @@ Friend Module Translator
                     Dim name = QuoteString(argument.Split("."c).Last().Trim("["c, "]"c))
                     text = String.Format("(SELECT rowid FROM sqlite_master WHERE type IN ('table','view') AND name = {0} COLLATE NOCASE UNION ALL SELECT -rowid FROM __procedures WHERE name = {0})", name)
                 Case "SERVERPROPERTY"
-                    text = QuoteString(If(String.Equals(argument, "ProductVersion", StringComparison.OrdinalIgnoreCase), "14.0.1000.169", Environment.MachineName))
+                    text = QuoteString(Environment.MachineName)
             End Select
             If text Is Nothing Then Return Nothing
             i = close + 1
@@ -375,11 +375,6 @@ Friend Module Translator
         Select Case t.Text.ToUpperInvariant()
             Case "@@IDENTITY" : Return RawToken("last_insert_rowid()")
             Case "@@ROWCOUNT" : Return RawToken(NumberText(context.Engine.RowCount))
-            Case "@@ERROR" : Return RawToken("0")
-            Case "@@TRANCOUNT" : Return RawToken(NumberText(context.Engine.TranCount))
-            Case "@@SPID" : Return RawToken("51")
-            Case "@@SERVERNAME" : Return RawToken(QuoteString(Environment.MachineName))
-            Case "@@VERSION" : Return RawToken(QuoteString("Microsoft SQL Server stand-in on SQLite"))
         End Select
         If t.Text.StartsWith("@@") Then Throw New TSqlException(102, String.Format("The stand-in does not know {0}.", t.Text))
         Dim name As String = Nothing

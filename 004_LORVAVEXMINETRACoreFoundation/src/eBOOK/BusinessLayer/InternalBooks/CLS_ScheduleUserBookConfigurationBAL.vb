@@ -1,4 +1,3 @@
-Imports System.Drawing
 Imports F = LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks.CLS_ScheduleUserConfigurationInfo.FieldName
 
 Namespace eBook.BusinessLayer.InternalBooks
