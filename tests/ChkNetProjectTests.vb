@@ -151,7 +151,7 @@ Public Class ChkNetProjectTests
     End Sub
 
     <Fact>
-    Public Sub ASatelliteTenDaysPastItsEvaluationWithoutKeyIsRefusedOnTheFourthWarning()
+    Public Sub ASatelliteTenDaysPastItsEvaluationWithoutKeyCountsItsWarningsAndIsRefusedOnTheFourth()
         Dim previousConfig = [GLOBAL].CONFIG, previousCorp = [GLOBAL].CONFIG_CORP, previousUser = [GLOBAL].gUsuario
         Try
             [GLOBAL].CONFIG = New LORVAVEX.EVRERA.BusinessLayer.CLS_Config99 With {.SystemConnectionString = _sql.CreateProjectDatabase("LicencesB", "eBook"),
@@ -164,10 +164,15 @@ Public Class ChkNetProjectTests
             satellites.RegisterSatelliteSerialKey("ALMACEN", "SERIE-1")
             Dim warning = "Su licencia de la aplicacion NOMINA ha vencido, por favor actualice la licencia."
             Dim log As New LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer.CLS_Bitacora
-            For attempt = 1 To 3
+            For attempt = 1 To 2
                 log.PushBitacora([GLOBAL].gUsuario, LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects.CLS_BitacoraInfo.eType.Warning, warning)
             Next
 
+            Using boxes As New MessageBoxes()
+                ' The third warning still passes, and tells the user which attempt it is.
+                Assert.True(satellites.VerifyProductExpiration("NOMINA"))
+                Assert.Equal({"Su 3 intento(s) de 3 em uso."}, boxes.Texts)
+            End Using
             Assert.False(satellites.VerifyProductExpiration("NOMINA"))
             Assert.Equal(4, log.GetBitacora(Date.Today.AddDays(-11), Now, LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects.CLS_BitacoraInfo.eType.Warning, warning).Count)
             ' A satellite with a serial key is not stopped here, however old its evaluation.

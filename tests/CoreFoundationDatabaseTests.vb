@@ -35,21 +35,27 @@ Public Class CoreFoundationDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub ANotificationSavedInDbMinetraIsLoggedAndReadBackByItsCode()
+    Public Sub ANotificationSavedInDbMinetraIsLoggedReadBackByItsIdAndRenamed()
         Dim DbMinetra As String = _sql.CreateProjectDatabase("NotificationsM", "DbMinetra")
         WithDbMinetra(Sub()
                           Dim Notifications As New CLS_Notificacion_BAL
-                          Notifications.Save(New CLS_Notificacion_Info With {.NotificationCode = "CIERRE", .ProcessCode = "NOM01", .Name = "Cierre de O'Neil",
+                          SqlHelper.ExecuteNonQuery("INSERT INTO ciNotificaciones (Notificaciones_Codigo) VALUES ('A'), ('B'), ('C')", DbMinetra)
+                          Dim Id As Integer = Notifications.Save(New CLS_Notificacion_Info With {.NotificationCode = "CIERRE", .ProcessCode = "NOM01", .Name = "Cierre de O'Neil",
                                                                              .SendingMethod = CLS_Notificacion_Info.eSendingMethod.Smtp, .AttachResult = True,
                                                                              .NumberFieldsToDisplay = 5}, DbMinetra)
 
-                          Dim Read = Notifications.GetEntityObject(Notifications.GetId("CIERRE", DbMinetra), DbMinetra)
+                          Assert.Equal(Notifications.GetId("CIERRE", DbMinetra), Id)
+                          Dim Read = Notifications.GetEntityObject(Id, DbMinetra)
                           Assert.Equal("Cierre de O'Neil", Read.Name)
                           Assert.Equal(CLS_Notificacion_Info.eSendingMethod.Smtp, Read.SendingMethod)
                           Assert.True(Read.AttachResult)
                           Assert.Equal(5, Read.NumberFieldsToDisplay)
                           ' The log keeps the row as created, with the company part of the user's initials.
                           Assert.Equal("MX", CStr(SqlHelper.ExecuteScalar("SELECT Notificaciones_CodigoEmpresa FROM ciNotificaciones_log WHERE Notificaciones_Id = " & Read.Id, DbMinetra)))
+                          ' Renamed, the same row takes the new name.
+                          Read.Name = "Cierre mensual"
+                          Assert.Equal(Id, Notifications.Save(Read, DbMinetra))
+                          Assert.Equal("Cierre mensual", Notifications.GetEntityObject(Id, DbMinetra).Name)
 
                           ' Until the DbMinetra connection is checked nothing is read from it.
                           [GLOBAL].ConnectionExistsDbMinetra = CLS_ENUMERATORS.eBoolean.NO

@@ -1,10 +1,12 @@
+Imports System.IO
 Imports System.Windows.Forms
+Imports DevExpress.XtraWizard
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports Xunit
 
 ''' <summary>
-''' Rules of 001's windows that need no server: the header page editor's moves and the import's
-''' check of the mapped columns.
+''' Rules of 001's windows that need no server: the header page editor's moves, the import's
+''' chosen workbook and its check of the mapped columns.
 ''' </summary>
 Public Class EBookLabFormTests
 
@@ -60,6 +62,37 @@ Public Class EBookLabFormTests
         Dim monoFlag = GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         If monoFlag IsNot Nothing Then monoFlag.SetValue(grid, False)
         grid.CurrentCell = New DataGridCell(row, 0)
+    End Sub
+
+    <Fact>
+    Public Sub TheChosenWorkbookIsMeasuredAndTheImportGoesOnToItsSheets()
+        Dim book As String = Path.Combine(Path.GetTempPath(), "libro-" & Guid.NewGuid().ToString("N") & ".xls")
+        SpreadsheetHelperTests.WriteWorkbook(book)
+        Try
+            Using boxes As New MessageBoxes(), importer As New ExcelImportForm()
+                importer.Show()
+                Application.DoEvents()
+                Dim wizard = CType(importer.Controls.Find("ImportWizard", True)(0), WizardControl)
+                Dim nextButton = wizard.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "&Próximo")
+                nextButton.PerformClick()
+                importer.Controls.Find("FileNameTextBox", True)(0).Text = book
+                nextButton.PerformClick()
+
+                Assert.Equal("SheetPage", wizard.SelectedPage.Name)
+                Assert.Equal({"Hoja1"}, CType(importer.Controls.Find("SheetList", True)(0), ListBox).Items.Cast(Of String)())
+                Assert.True(importer.Controls.Find("HeaderCheckBox", True)(0).Enabled)
+                Assert.Empty(boxes.Texts)
+
+                ' ExcelImportForm2 holds the name in a TextEdit.
+                Dim size As Long
+                Assert.True(SpreadsheetHelper.TryGetFileLength(New DevExpress.XtraEditors.TextEdit With {.Text = book}, size))
+                Assert.Equal(New FileInfo(book).Length, size)
+                Assert.False(SpreadsheetHelper.TryGetFileLength(New DevExpress.XtraEditors.TextEdit With {.Text = book & ".no"}, size))
+                Assert.Equal({"No existe el archivo a Importar"}, boxes.Texts)
+            End Using
+        Finally
+            File.Delete(book)
+        End Try
     End Sub
 
     <Fact>

@@ -8,6 +8,7 @@ Imports DevExpress.XtraNavBar
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.EVRERA.Classes
+Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
 Imports WebServicesStandIn
@@ -80,10 +81,10 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub ASatelliteExpiredTenDaysAgoLosesItsMenusAndOneAboutToExpireIsAnnounced()
+    Public Sub ASatelliteExpiredTenDaysAgoLosesItsMenusAndTheAlertsCountTheDaysToAndSinceExpiry()
         Using project As New Project(_sql, "Satellites"), boxes As New MessageBoxes(), main As New MainForm()
-            project.Execute("INSERT INTO SATELLITES (ProgramCode, IsActive, ExpirationDate) VALUES ('VTA', 1, @Expired), ('CMP', 1, @Expiring)",
-                            New SqlParameter("@Expired", Date.Today.AddDays(-20)), New SqlParameter("@Expiring", Date.Today.AddDays(5)))
+            project.Execute("INSERT INTO SATELLITES (ProgramCode, IsActive, ExpirationDate) VALUES ('VTA', 1, @Expired), ('CMP', 1, @Expiring), ('NOM', 1, @Lapsed)",
+                            New SqlParameter("@Expired", Date.Today.AddDays(-20)), New SqlParameter("@Expiring", Date.Today.AddDays(5)), New SqlParameter("@Lapsed", Date.Today.AddDays(-3)))
             main.InitData()
             boxes.Texts.Clear()
 
@@ -93,9 +94,26 @@ Public Class MainFormTests
             Assert.False(menu.ItemLinks(0).Item.Enabled)
             Assert.True(menu.ItemLinks(1).Item.Enabled)
             Assert.Equal({"Pulse el botón CHK_NET para configurar su tarjeta de acceso de cliente y poder usar el producto de la tienda virtual: VTA"}, boxes.Texts)
-            Dim alert As AlertForm = Assert.Single(Application.OpenForms.OfType(Of AlertForm)().Where(Function(f) f.Owner Is main).ToList())
-            Assert.Equal("Período de evaluación", alert.Info.Caption)
-            Assert.Contains("CMP", alert.Info.Text)
+            Dim alerts = Application.OpenForms.OfType(Of AlertForm)().Where(Function(f) f.Owner Is main).Select(Function(f) f.Info).ToList()
+            Assert.All(alerts, Sub(a) Assert.Equal("Período de evaluación", a.Caption))
+            Assert.Equal({"Su periodo de evaluación de CMP expirará en 4 días, precione este mensaje para realizar la adquisición.",
+                          "Su periodo de evaluación de NOM expiró hace 3 días, precione este mensaje para activar el producto."}, alerts.Select(Function(a) a.Text).OrderBy(Function(t) t))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingToAProjectWithAnOlderDatabaseOffersToBringItFromItsVersionToTheCurrentOne()
+        Using project As New Project(_sql, "Switch"), boxes As New MessageBoxes(), main As New MainForm()
+            [GLOBAL].gUsuario.Password = "clave"
+            project.Execute(project.Pass, "INSERT INTO USUARIO (CVEUSU, LOGIN, PASS) VALUES ('AR', 'ana', @Pass)", New SqlParameter("@Pass", Funciones.Codifica_("clave")))
+            project.Execute("INSERT INTO WELRAVIA_PRODUCT_INFO (WelraviaVersion) VALUES ('3.1.0.0')")
+            Dim server As String = "127.0.0.1," & _sql.Server.Port
+            main.ChangeToProject(New CLS_ProjectInfo With {.Id = 41, .ConfigurationName = "Switch",
+                                 .PasswordServer = server, .PasswordUser = "sa", .PasswordPassword = "sa", .PasswordDatabase = "SwitchPass",
+                                 .WelraviaServer = server, .WelraviaUser = "sa", .WelraviaPassword = "sa", .WelraviaDatabase = "Switch",
+                                 .EbookServer = server, .EbookUser = "sa", .EbookPassword = "sa", .EbookDatabase = "Switch"})
+
+            Assert.Equal("Usted está entrando a una base de datos no actualizada (3.1.0.0), desea hacer la actualización automática de la BD destino a la versión actual (4.0.0.0)?", boxes.Texts.First())
         End Using
     End Sub
 

@@ -1,4 +1,7 @@
+Imports LORVAVEX.EVRERA
+Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.EVRERA.Classes
+Imports LORVAVEX.EVRERA.DataAccess
 Imports Xunit
 
 Public Class PermisosTests
@@ -36,4 +39,53 @@ Public Class PermisosTests
         ' The connection string is never used: a blank group returns before any statement runs.
         Assert.Equal(-1, permits.SavePermissions("  ", "Data Source=127.0.0.1,1;Connect Timeout=1"))
     End Sub
+End Class
+
+''' <summary>CLS_PERMISOS against a password database of the SQL Server stand-in.</summary>
+<Collection("SQL Server")>
+Public Class PermisosDatabaseTests
+
+    Private ReadOnly _sql As SqlServerFixture
+
+    Public Sub New(ByVal sql As SqlServerFixture)
+        _sql = sql
+    End Sub
+
+    <Fact>
+    Public Sub AUsersSystemPermissionsAreReadGrantedOrNot()
+        Dim pass As String = _sql.CreateProjectDatabase("PermisosUsuario", "Pass")
+        SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, LOGIN) VALUES ('AR', 'ana'); INSERT INTO SISTEMA (CLAVE_SISTEMA) VALUES ('VTA'); " &
+                                  "INSERT INTO PERMISOS (SISTEMA_ID, ID_PERM) VALUES (1, 3), (1, 5); INSERT INTO PERMISOS_USUARIO (ID_USUA, NM_SIST, ID_PERM) VALUES (1, 1, 5)", pass)
+
+        Dim permissions = CLS_PERMISOS.GetPermissions("ana", "VTA", pass)
+        Assert.True(permissions(5))
+        Assert.False(permissions(3))
+    End Sub
+
+    <Fact>
+    Public Sub AGroupsPermissionsOnAMenuOptionReplaceItsFormerOnesAndClearTheUsersOnes()
+        Dim pass As String = _sql.CreateProjectDatabase("PermisosOpcion", "Pass")
+        SqlHelper.ExecuteNonQuery("INSERT INTO SISTEMA (CLAVE_SISTEMA) VALUES ('VTA'); " &
+                                  "INSERT INTO PERMISOS_GRUPOS_MENU_OPCIONES (GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM) VALUES ('CAJA', 1, 'VTA_CLIENTES', 9), ('CAJA', 1, 'VTA_PRECIOS', 4); " &
+                                  "INSERT INTO PERMISOS_MENU_OPCIONES_USUARIO (CLAVE_SISTEMA, OPTION_KEY, USER_CODE, ID_PERM) VALUES ('VTA', 'VTA_CLIENTES', 'ana', 9), ('VTA', 'VTA_PRECIOS', 'ana', 4)", pass)
+        Dim previous = [GLOBAL].CONFIG
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = pass}
+            [GLOBAL].CONFIG.CONN_STRING_PASS = pass
+            Dim permissions As New CLS_PERMISOS With {.Sistema = "1"}
+            permissions(2) = True
+            permissions(7) = True
+            permissions.SaveMenuOptionPermission("VTA_CLIENTES", "CAJA")
+
+            Assert.Equal({"CAJA 1 VTA_CLIENTES 2", "CAJA 1 VTA_CLIENTES 7", "CAJA 1 VTA_PRECIOS 4"},
+                         Rows("SELECT GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM FROM PERMISOS_GRUPOS_MENU_OPCIONES ORDER BY OPTION_KEY, ID_PERM", pass))
+            Assert.Equal({"VTA VTA_PRECIOS ana 4"}, Rows("SELECT * FROM PERMISOS_MENU_OPCIONES_USUARIO", pass))
+        Finally
+            [GLOBAL].CONFIG = previous
+        End Try
+    End Sub
+
+    Private Shared Function Rows(ByVal Sql As String, ByVal ConnectionString As String) As String()
+        Return SqlHelper.ExecuteDatatable(Sql, ConnectionString).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray()
+    End Function
 End Class

@@ -77,17 +77,16 @@ Public Module SpreadsheetHelper
             Dim fi As System.IO.FileInfo
             ' The size is reset first, so every path except a found file leaves it at 0.
             ByRef_tamaño = 0
-            If ByVal_File.Properties.ActiveFile <> String.Empty Then
-                fi = New System.IO.FileInfo(CStr(ByVal_File.Source.ActiveFile))
+            If ByVal_File.Text.Trim <> String.Empty Then
+                fi = New System.IO.FileInfo(CStr(ByVal_File.Text.Trim))
                 If Not fi.Exists Then
                     MessageBox.Show("No existe el archivo a Importar", "Advertencia", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    ByVal_File.Reload()
                     Return False
                 Else
                     ByRef_tamaño = fi.Length
                 End If
             End If
-            ' With no active file the result is True with size 0. After an exception the function
+            ' With no file name the result is True with size 0. After an exception the function
             ' falls through and returns False.
             Return True
         Catch err As Exception

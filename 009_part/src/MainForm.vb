@@ -891,7 +891,7 @@ Public NotInheritable Class MainForm
                                                                                         .ConnectionString = ConfigTo99.WelraviaConnectionString
                                                                                        }).GetEntityObject()
                     If currentProduct.WelraviaVersion < "4.0.0.0" Then
-                        If (MessageBox.Show(String.Format("Usted está entrando a una base de datos no actualizada ({0}), desea hacer la actualización automática de la BD destino a la versión actual ({1})?", "4.0.0.0", currentProduct.WelraviaVersion, vbCrLf), "Actualización de Base de Datos", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then
+                        If (MessageBox.Show(String.Format("Usted está entrando a una base de datos no actualizada ({0}), desea hacer la actualización automática de la BD destino a la versión actual ({1})?", currentProduct.WelraviaVersion, "4.0.0.0", vbCrLf), "Actualización de Base de Datos", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then
                             With New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project()
                                 Using xProgressForm As New LORVAVEX.MINETRA.WinForms.xFrmProgress(.ProgressTable)
                                     xProgressForm.ProgressBarControl1.Properties.Maximum = 11
@@ -1119,12 +1119,12 @@ Public NotInheritable Class MainForm
                     Me.DisableSatellite(satellite.ProgramCode)
                     Continue For
                 End If
-                If dtExpirationDays >= -10 AndAlso dtExpirationDays < 0 Then
+                If dtExpirationDays >= 0 AndAlso dtExpirationDays <= 10 Then
                     Dim avertAlert As DevExpress.XtraBars.Alerter.AlertInfo = New DevExpress.XtraBars.Alerter.AlertInfo("Período de evaluación", String.Format("Su periodo de evaluación de {0} expiró hace {1} días, precione este mensaje para activar el producto.", satellite.ProgramCode.ToUpper, dtExpirationDays))
                     avertAlert.Tag = LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects.CLS_BitacoraInfo.eType.Error
                     MainAlertControl.Show(Me, avertAlert)
                 End If
-                If dtExpirationDays >= 0 AndAlso dtExpirationDays <= 10 Then
+                If dtExpirationDays >= -10 AndAlso dtExpirationDays < 0 Then
                     Dim avertAlert As DevExpress.XtraBars.Alerter.AlertInfo = New DevExpress.XtraBars.Alerter.AlertInfo("Período de evaluación", String.Format("Su periodo de evaluación de {0} expirará en {1} días, precione este mensaje para realizar la adquisición.", satellite.ProgramCode.ToUpper, Math.Abs(dtExpirationDays), IIf(dtExpirationDays > -10, "proximamente", "hace 10 días")))
                     avertAlert.Tag = LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects.CLS_BitacoraInfo.eType.Error
                     MainAlertControl.Show(Me, avertAlert)

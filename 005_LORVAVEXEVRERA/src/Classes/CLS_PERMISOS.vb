@@ -151,16 +151,16 @@ Public Class CLS_PERMISOS
                 Return 0
             End If
             Dim sb As New StringBuilder
-            sb.AppendFormat("DELETE FROM PERMISOS_GRUPOS_MENU_OPCIONES WHERE GROUP_CODE = '{0}' AND NM_SIST = '{1}'{2}", SqlValue(OptionKey), SqlValue(GroupCode), Environment.NewLine)
-            sb.AppendFormat("DELETE FROM PERMISOS_MENU_OPCIONES_USUARIO WHERE CLAVE_SISTEMA = '{0}' AND OPTION_KEY = '{1}' AND USER_CODE NOT IN (SELECT PERMISOS_GRUPOS.GROUP_CODE FROM SISTEMA INNER JOIN PERMISOS_GRUPOS ON SISTEMA.ID_SIST = PERMISOS_GRUPOS.ID_SIST INNER JOIN GRUPO ON PERMISOS_GRUPOS.ID_GRUP = GRUPO.ID_GRUP WHERE CLAVE_SISTEMA = '{1}' AND GRUPO.GROUP_CODE = '{0}'){2}", SqlValue(GroupCode), SqlValue(SistemaClave), Environment.NewLine)
-            sb.AppendFormat("INSERT INTO PERMISOS_GRUPOS_MENU_OPCIONES (GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM){0}", SqlValue(OptionKey), SqlValue(GroupCode), Environment.NewLine)
+            sb.AppendFormat("DELETE FROM PERMISOS_GRUPOS_MENU_OPCIONES WHERE GROUP_CODE = '{0}' AND OPTION_KEY = '{1}'{2}", SqlValue(GroupCode), SqlValue(OptionKey), Environment.NewLine)
+            sb.AppendFormat("DELETE FROM PERMISOS_MENU_OPCIONES_USUARIO WHERE CLAVE_SISTEMA = '{1}' AND OPTION_KEY = '{3}' AND USER_CODE NOT IN (SELECT PERMISOS_GRUPOS.GROUP_CODE FROM SISTEMA INNER JOIN PERMISOS_GRUPOS ON SISTEMA.ID_SIST = PERMISOS_GRUPOS.ID_SIST INNER JOIN GRUPO ON PERMISOS_GRUPOS.ID_GRUP = GRUPO.ID_GRUP WHERE CLAVE_SISTEMA = '{1}' AND GRUPO.GROUP_CODE = '{0}'){2}", SqlValue(GroupCode), SqlValue(SistemaClave), Environment.NewLine, SqlValue(OptionKey))
+            sb.AppendFormat("INSERT INTO PERMISOS_GRUPOS_MENU_OPCIONES (GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM){2}", SqlValue(OptionKey), SqlValue(GroupCode), Environment.NewLine)
             Dim sbValues As New StringBuilder
             For i As Integer = 0 To 99
                 If Me(i) = True Then
                     If Not String.IsNullOrWhiteSpace(sbValues.ToString()) Then
                         sbValues.AppendFormat(",{0}", Environment.NewLine)
                     End If
-                    sbValues.AppendFormat("('{0}', '{1}', {2}, {3})", SqlValue(GroupCode), SqlValue(SistemaClave), i.ToString())
+                    sbValues.AppendFormat("('{0}', '{1}', '{2}', {3})", SqlValue(GroupCode), SqlValue(Me.Sistema), SqlValue(OptionKey), i.ToString())
                 End If
             Next
             If Not String.IsNullOrWhiteSpace(sbValues.ToString()) Then
@@ -304,7 +304,7 @@ Public Class CLS_PERMISOS
 
         If Not dt Is Nothing Then
             For Each DR As DataRow In dt.Rows
-                Permissions.Item(DR.Item("ID_PERM")) = DR.Item("PERMITIDO")
+                Permissions.Item(DR.Item("PERMISO_ID")) = DR.Item("Permitido")
             Next
         End If
 

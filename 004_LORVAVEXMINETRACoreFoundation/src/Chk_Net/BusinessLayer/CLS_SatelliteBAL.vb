@@ -153,7 +153,7 @@ Namespace Chk_Net.BusinessLayer
 
             bitacora.PushBitacora(gUsuario, Welravia.EntityObjects.CLS_BitacoraInfo.eType.Warning, Message)
             If Attempts <= 3 Then
-                MessageBox.Show(String.Format("Su {0} intento(s) de 3 em uso.", ProgramCode, Attempts))
+                MessageBox.Show(String.Format("Su {0} intento(s) de 3 em uso.", Attempts))
             End If
             Return True
 

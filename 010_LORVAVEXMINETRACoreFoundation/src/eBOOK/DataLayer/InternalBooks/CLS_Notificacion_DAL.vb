@@ -288,13 +288,11 @@ Namespace eBOOK.DataLayer.InternalBooks
                         ' string to receive the new row's Id.
                         .AppendLine("SET @Notificaciones_Id = SCOPE_IDENTITY() ")
                         .AppendLine("EXEC ciNotificaciones_log_Crear @Notificaciones_Id")
+                        .AppendLine("SELECT @Notificaciones_Id")
 
                     End With
 
-                    ' This returns the count that ExecuteNonQuery reports, not the new
-                    ' Notificaciones_Id; callers that need the Id must look it up with GetId by
-                    ' code.
-                    Return SqlHelper.ExecuteNonQuery(sql.ToString, ConnectionString)
+                    Return SqlHelper.ExecuteScalar(sql.ToString, ConnectionString)
                 Else
                     Throw New Exception("No se ha cargado un objeto de entidad valido")
                 End If
@@ -346,10 +344,11 @@ Namespace eBOOK.DataLayer.InternalBooks
                         .AppendLine("DECLARE @Notificaciones_Id INT")
                         .AppendLine("SET @Notificaciones_Id = SCOPE_IDENTITY() ")
                         .AppendLine("EXEC ciNotificaciones_log_Crear @Notificaciones_Id")
+                        .AppendLine("SELECT @Notificaciones_Id")
 
                     End With
 
-                    Return SqlHelper.ExecuteNonQuery(sql.ToString, Transact.Connection, Transact, 0)
+                    Return SqlHelper.ExecuteDatatable(sql.ToString, Transact.Connection, Transact).Rows(0)(0)
                 Else
                     Throw New Exception("No se ha cargado un objeto de entidad valido")
                 End If
@@ -382,16 +381,16 @@ Namespace eBOOK.DataLayer.InternalBooks
                     Dim sql As New Text.StringBuilder()
 
                     With sql
-                        ' The row must match both the Id and a company code whose third dotted
-                        ' part equals the current user's Iniciales; if either differs, nothing is
-                        ' updated, the result is 0 and no exception is raised. The company code
-                        ' column itself is never changed here.
+                        ' The row must match both the Id and the company code Insert stores, the
+                        ' third dotted part of the current user's Iniciales; if either differs,
+                        ' nothing is updated, the result is 0 and no exception is raised. The
+                        ' company code column itself is never changed here.
                         .AppendFormat("UPDATE ciNotificaciones SET Notificaciones_Codigo = '{0}', Notificaciones_CodigoProceso = '{1}', Notificaciones_Nombre = '{2}'," &
                                       "Notificaciones_Descripcion = '{3}', Notificaciones_MetodoEnvio = '{4}', Notificaciones_NombrePlantillaEmail = '{5}', " &
                                       "Notificaciones_RemitenteEmail = '{6}', Notificaciones_ReglaEnvio = '{7}',Notificaciones_VariableId = {8}," &
                                       "Notificaciones_AdjuntarResultado = {9}, Notificaciones_CampoTablaBd = '{10}', Notificaciones_NumeroCamposMostrar = {11}," &
                                       "Notificaciones_CampoTablaBdDetalle = '{12}', Notificaciones_CampoGrupoDetalle = '{13}' " &
-                                      "WHERE PARSENAME(Notificaciones_CodigoEmpresa, 3) = '{14}' AND Notificaciones_Id = {15}",
+                                      "WHERE Notificaciones_CodigoEmpresa = PARSENAME('{14}', 3) AND Notificaciones_Id = {15}",
                                       SqlText(EntityObject.NotificationCode), SqlText(EntityObject.ProcessCode), SqlText(EntityObject.Name),
                                       SqlText(EntityObject.Description), EntityObject.SendingMethod.ToString, SqlText(EntityObject.EmailTemplateName),
                                       SqlText(EntityObject.Sender), SqlText(EntityObject.SendingRule), EntityObject.VariableId,
@@ -440,7 +439,7 @@ Namespace eBOOK.DataLayer.InternalBooks
                                       "Notificaciones_RemitenteEmail = '{6}', Notificaciones_ReglaEnvio = '{7}',Notificaciones_VariableId = {8}," &
                                       "Notificaciones_AdjuntarResultado = {9}, Notificaciones_CampoTablaBd = '{10}', Notificaciones_NumeroCamposMostrar = {11}," &
                                       "Notificaciones_CampoTablaBdDetalle = '{12}', Notificaciones_CampoGrupoDetalle = '{13}' " &
-                                      "WHERE PARSENAME(Notificaciones_CodigoEmpresa, 3) = '{14}' AND Notificaciones_Id = {15}",
+                                      "WHERE Notificaciones_CodigoEmpresa = PARSENAME('{14}', 3) AND Notificaciones_Id = {15}",
                                       SqlText(EntityObject.NotificationCode), SqlText(EntityObject.ProcessCode), SqlText(EntityObject.Name),
                                       SqlText(EntityObject.Description), EntityObject.SendingMethod.ToString, SqlText(EntityObject.EmailTemplateName),
                                       SqlText(EntityObject.Sender), SqlText(EntityObject.SendingRule), EntityObject.VariableId,
