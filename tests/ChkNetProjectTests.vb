@@ -99,6 +99,43 @@ Public Class ChkNetProjectTests
     End Sub
 
     <Fact>
+    Public Sub ANewProjectHasItsInternalBooksAndTakesTheStoresProducts()
+        Dim server As New WebServicesStandIn.StandInServer(ChkNetDependencyTests.FreePort(), Path.Combine(Path.GetTempPath(), "chknet-new-" & Guid.NewGuid().ToString("N")))
+        Dim settings = CType(GetType(LORVAVEX.MINETRA.WinForms.Chk_Net.ProductsService.Service).Assembly.GetType("LORVAVEX.MINETRA.WinForms.Chk_Net.My.MySettings").GetField("defaultInstance", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+        Dim previousUrl = settings("CHK_NETWinForms_v5_1_ProductsService_Service"), previousConfig = [GLOBAL].CONFIG, previousUser = [GLOBAL].gUsuario
+        Try
+            File.WriteAllText(Path.Combine(server.DataFolder, "products", "GISOIL.xml"), "<Producto Nombre=""GISOIL"" Descripcion=""Campos"" Exe=""GISOIL.exe""><Version Numero=""2.0.0.0"" Fecha=""2024-01-31""/></Producto>")
+            server.Start()
+            settings("CHK_NETWinForms_v5_1_ProductsService_Service") = String.Format("http://127.0.0.1:{0}/ProductsService.asmx", server.Port)
+            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.ID = 1, .Login = "ana"}
+            Dim open As New LORVAVEX.EVRERA.BusinessLayer.CLS_Config99
+            [GLOBAL].CONFIG = open
+            ' CreateProject behind the licence gate: the databases are made, then brought up to this version.
+            Dim info = Project("Nuevo")
+            For Each database In {info.EbookDatabase, info.PasswordDatabase, info.WelraviaDatabase}
+                _sql.CreateDatabase(database)
+            Next
+            Dim bal As New CLS_Project
+            bal.VerifyProjectDatabases(info)
+            Assert.Same(open, [GLOBAL].CONFIG)
+
+            Dim books As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_Conf_Bloq(_sql.Server.ConnectionString(info.EbookDatabase))
+            Assert.True(books.GetBookId("ProductosSatelite") > 0)
+            Assert.True(books.GetBookId("EmailTemplate") > 0)
+            ' xCNC100014 on the project: the store's products are taken into it and listed.
+            [GLOBAL].CONFIG = bal.GetConnectionStringsObject(info)
+            Assert.True(LORVAVEX.MINETRA.WinForms.Chk_Net.Classes.CLS_ProductsProcess.UpdateTableProducts(info))
+            Assert.Equal({"GISOIL|Campos"}, LORVAVEX.MINETRA.WinForms.Chk_Net.Classes.CLS_ProductsProcess.getProductos().Rows.Cast(Of DataRow).Select(Function(r) r("Name") & "|" & r("Description")))
+        Finally
+            [GLOBAL].CONFIG = previousConfig
+            [GLOBAL].gUsuario = previousUser
+            settings("CHK_NETWinForms_v5_1_ProductsService_Service") = previousUrl
+            server.Stop()
+            Directory.Delete(server.DataFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MissingDatabaseIsNamedWhenTheConnectionsAreChecked()
         Dim info = Project("Falta")
         _sql.CreateDatabase(info.EbookDatabase)

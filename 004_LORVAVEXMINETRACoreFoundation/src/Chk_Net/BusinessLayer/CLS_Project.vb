@@ -112,7 +112,8 @@ Namespace Chk_Net.BusinessLayer
 
         ''' <summary>
         ''' Brings the project's databases up to this version: the objects each one needs are
-        ''' created where missing, and the project's version (Exe_Version) is recorded in Welravia.
+        ''' created where missing, the internal books verified, and the project's version
+        ''' (Exe_Version) is recorded in Welravia.
         ''' </summary>
         Public Function VerifyProjectDatabases(ByVal Project As CLS_ProjectInfo) As Boolean
             Progress(5, "Verificando la conexión con las bases de datos del proyecto")
@@ -123,6 +124,15 @@ Namespace Chk_Net.BusinessLayer
             ApplyScript("Pass", PassConnectionString(Project))
             Progress(75, "Verificando la base de datos de Welravia")
             ApplyScript("Welravia", WelraviaConnectionString(Project))
+            ' The internal books' tables and default rows, on the project's system database: their
+            ' classes read the open project (GLOBAL.CONFIG), so it is this one while they run.
+            Dim OpenProject As CLS_Config99 = [GLOBAL].CONFIG
+            Try
+                [GLOBAL].CONFIG = GetConnectionStringsObject(Project)
+                Call New eBOOK.BusinessLayer.CLS_InternalBook_StructVerification With {.ProgressTable = ProgressTable}.ExecuteBookVerification()
+            Finally
+                [GLOBAL].CONFIG = OpenProject
+            End Try
             If Not String.IsNullOrWhiteSpace(Project.Exe_Version) Then
                 Progress(90, "Registrando la versión del proyecto")
                 Dim ProductData As New Welravia.DataLayer.CLS_ProductInfo With {.ConnectionString = WelraviaConnectionString(Project)}
