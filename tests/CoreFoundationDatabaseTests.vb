@@ -58,6 +58,33 @@ Public Class CoreFoundationDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub WithConfigCorpNamingDbMinetraTheStartSetsItsFlagAndANotificationIsReadBack()
+        _sql.CreateProjectDatabase("StartM", "DbMinetra")
+        Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "ConfigCorp-" & Guid.NewGuid().ToString("N"))
+        Call New CLS_ConfigCorp(File) With {.DbMinetraServer = "127.0.0.1," & _sql.Server.Port, .DbMinetraUser = "sa", .DbMinetraPassword = "sa", .DbMinetraDataBase = "StartM"}.Save()
+        Dim PreviousCorp = [GLOBAL].CONFIG_CORP, PreviousFlag = [GLOBAL].ConnectionExistsDbMinetra, PreviousUser = [GLOBAL].gUsuario
+        Try
+            [GLOBAL].CONFIG_CORP = New CLS_ConfigCorp(File)
+            [GLOBAL].ConnectionExistsDbMinetra = CLS_ENUMERATORS.eBoolean.NO
+            ' The steps of Sub Main (009 and 001) after the configuration is read.
+            [GLOBAL].CONFIG_CORP.Read()
+            [GLOBAL].ConnectionExistsDbMinetra = If(LORVAVEX.MINETRA.CoreFoundation.Corp.BusinessLayer.CLS_MinetraCorpWebService_BAL.HasConnectionDbMinetra(), CLS_ENUMERATORS.eBoolean.SI, CLS_ENUMERATORS.eBoolean.NO)
+            Assert.Equal(CLS_ENUMERATORS.eBoolean.SI, [GLOBAL].ConnectionExistsDbMinetra)
+
+            [GLOBAL].gUsuario = New Classes.CLS_USUARIO With {.ID = 7, .Login = "ana", .Iniciales = "MX.NTE.AR"}
+            Dim DbMinetra As String = [GLOBAL].CONFIG_CORP.DbMinetraConnectionString
+            Dim Notifications As New CLS_Notificacion_BAL
+            Notifications.Save(New CLS_Notificacion_Info With {.NotificationCode = "ALTA", .ProcessCode = "VTA01", .Name = "Alta de cliente"}, DbMinetra)
+            Assert.Equal("Alta de cliente", Notifications.GetEntityObject(Notifications.GetId("ALTA", DbMinetra), DbMinetra).Name)
+        Finally
+            [GLOBAL].CONFIG_CORP = PreviousCorp
+            [GLOBAL].ConnectionExistsDbMinetra = PreviousFlag
+            [GLOBAL].gUsuario = PreviousUser
+            IO.File.Delete(File & ".cfg")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AProcessResultSavedInDbMinetraIsReadBackWithItsOwnDetailRows()
         Dim DbMinetra As String = _sql.CreateProjectDatabase("ResultsM", "DbMinetra")
         WithDbMinetra(Sub()

@@ -348,11 +348,12 @@ Public Partial Class xCNC300010
                 chkProject.CreateDbMinetraDatabase(projectInfo)
 
                 ' These values are published to the global configuration only after the database
-                ' was created.
+                ' was created, and the DbMinetra flag follows them.
                 PROCNASA.GLOBAL.CONFIG_CORP.DbMinetraServer = projectInfo.MinetraServer
                 PROCNASA.GLOBAL.CONFIG_CORP.DbMinetraUser = projectInfo.MinetraUser
                 PROCNASA.GLOBAL.CONFIG_CORP.DbMinetraPassword = projectInfo.MinetraPassword
                 PROCNASA.GLOBAL.CONFIG_CORP.DbMinetraDataBase = projectInfo.MinetraDatabase
+                PROCNASA.GLOBAL.ConnectionExistsDbMinetra = If(CoreFoundation.Corp.BusinessLayer.CLS_MinetraCorpWebService_BAL.HasConnectionDbMinetra(), LORVAVEX.CLS_ENUMERATORS.eBoolean.SI, LORVAVEX.CLS_ENUMERATORS.eBoolean.NO)
 
 
                 With minetraLicense
