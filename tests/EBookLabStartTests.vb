@@ -1,12 +1,15 @@
+Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
+Imports LORVAVEX.MINETRA.WinForms.DORVOVIK.Classes
+Imports LORVAVEX.MINETRA.WinForms.DORVOVIK.Forms
 Imports Xunit
 
 ''' <summary>
-''' 001 behind its configuration file (whose layout is a hidden string): the main window on a
+''' 001 behind its configuration file (whose layout is a hidden string): the sign-in and the main window on a
 ''' project's databases, its options, and the saved import mappings, through the SQL Server stand-in.
 ''' </summary>
 <Collection("SQL Server")>
@@ -19,15 +22,32 @@ Public Class EBookLabStartTests
     End Sub
 
     <Fact>
-    Public Sub TheMainWindowLoadsOnTheProjectsDatabases()
-        Dim previous As CLS_Config99 = [GLOBAL].CONFIG
+    Public Sub TheStartSignsTheUserInAndTheMainWindowLoadsOnTheProjectsDatabases()
+        Dim previous As CLS_Config99 = [GLOBAL].CONFIG, previousCorp As CLS_ConfigCorp = [GLOBAL].CONFIG_CORP, previousUser = [GLOBAL].gUsuario
         Dim previousDesignMode As Boolean = LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode
+        Dim corp As String = IO.Path.Combine(IO.Path.GetTempPath(), "ConfigCorp-" & Guid.NewGuid().ToString("N"))
         Try
-            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = _sql.CreateProjectDatabase("LabWelravia", "Welravia"),
+            Dim pass As String = _sql.CreateProjectDatabase("LabPass", "Pass")
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN, PASS, NIVELUS) VALUES ('AR', 'Ana Ruiz', 'ana', @PASS, 1)", pass,
+                                                                 New SqlParameter("@PASS", Funciones.Codifica_("s3creto")))
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = pass, .ProjectName = "Laboratorio",
+                                                     .WelraviaConnectionString = _sql.CreateProjectDatabase("LabWelravia", "Welravia"),
                                                      .SystemConnectionString = _sql.CreateProjectDatabase("LabSystem", "eBook")}
             Call New CLS_ClientConfiguration().Save(New CLS_WelraviaConfigurationInfo With {.ClientName = "Laboratorio Central"})
+            [GLOBAL].CONFIG_CORP = New CLS_ConfigCorp(corp)
+            [GLOBAL].gUsuario = Nothing
             LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode = False
+            Dim signIn As String = Nothing
+            Dialogs.WhenShown(Of xLogin)(Function(d) True, Sub(d)
+                                                              signIn = d.ProjectName
+                                                              Dialogs.Type(d, "UserTextBox", "ana")
+                                                              Dialogs.Type(d, "PasswordTextBox", "s3creto")
+                                                              Dialogs.Click(d, "AcceptButtonControl")
+                                                          End Sub)
             ' The steps of Sub Main after the configuration is read.
+            [GLOBAL].CONFIG_CORP.Read()
+            [GLOBAL].ConnectionExistsDbMinetra = If(LORVAVEX.MINETRA.CoreFoundation.Corp.BusinessLayer.CLS_MinetraCorpWebService_BAL.HasConnectionDbMinetra(), LORVAVEX.CLS_ENUMERATORS.eBoolean.SI, LORVAVEX.CLS_ENUMERATORS.eBoolean.NO)
+            Assert.True(New CLS_User().Login([GLOBAL].gUsuario, Nothing, False, Nothing, String.Empty))
             Using main As New MainRibbonForm()
                 main.ReloadConfiguration()
                 main.Show()
@@ -36,9 +56,14 @@ Public Class EBookLabStartTests
                 Assert.True(main.Visible)
                 Assert.True(LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode)
                 Assert.Equal([GLOBAL].CONFIG.SystemConnectionString, [GLOBAL].CONFIG.CONN_STRING_BOOK)
+                Assert.Equal("Laboratorio", signIn)
+                Assert.Equal("AR", AppContext.UserProfile.Iniciales)
             End Using
         Finally
             [GLOBAL].CONFIG = previous
+            [GLOBAL].CONFIG_CORP = previousCorp
+            [GLOBAL].gUsuario = previousUser
+            IO.File.Delete(corp & ".cfg")
             ' Load sets this process-wide flag; the other tests run without it.
             LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode = previousDesignMode
         End Try
