@@ -83,23 +83,7 @@ Public Class ChkNetProjectTests
     End Sub
 
     <Fact>
-    Public Sub VerifyingTheDatabasesCreatesTheirObjectsAndRecordsTheVersion()
-        Dim info = Project("Verif")
-        _sql.CreateDatabase(info.EbookDatabase)
-        _sql.CreateDatabase(info.PasswordDatabase)
-        _sql.CreateDatabase(info.WelraviaDatabase)
-
-        Dim bal As New CLS_Project
-        Assert.True(bal.VerifyProjectDatabases(info))
-
-        Dim welravia = _sql.Server.ConnectionString(info.WelraviaDatabase)
-        Assert.Equal("5.2.3", CStr(DataAccess.SqlHelper.ExecuteScalar("SELECT WelraviaVersion FROM WELRAVIA_PRODUCT_INFO", welravia)))
-        Assert.True(DataAccess.SQL.SQLDisconectedSchema.TableExists("CONF_BLOQ", _sql.Server.ConnectionString(info.EbookDatabase)))
-        Assert.Equal(100, bal.ProgressTable(0).Value)
-    End Sub
-
-    <Fact>
-    Public Sub ANewProjectHasItsInternalBooksAndTakesTheStoresProducts()
+    Public Sub ANewProjectsDatabasesGetTheirObjectsBooksAndVersionAndTakeTheStoresProducts()
         Dim server As New WebServicesStandIn.StandInServer(ChkNetDependencyTests.FreePort(), Path.Combine(Path.GetTempPath(), "chknet-new-" & Guid.NewGuid().ToString("N")))
         Dim settings = CType(GetType(LORVAVEX.MINETRA.WinForms.Chk_Net.ProductsService.Service).Assembly.GetType("LORVAVEX.MINETRA.WinForms.Chk_Net.My.MySettings").GetField("defaultInstance", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
         Dim previousUrl = settings("CHK_NETWinForms_v5_1_ProductsService_Service"), previousConfig = [GLOBAL].CONFIG, previousUser = [GLOBAL].gUsuario
@@ -116,12 +100,14 @@ Public Class ChkNetProjectTests
                 _sql.CreateDatabase(database)
             Next
             Dim bal As New CLS_Project
-            bal.VerifyProjectDatabases(info)
-            Assert.Same(open, [GLOBAL].CONFIG)
+            Assert.True(bal.VerifyProjectDatabases(info))
 
+            Assert.Equal("5.2.3", CStr(DataAccess.SqlHelper.ExecuteScalar("SELECT WelraviaVersion FROM WELRAVIA_PRODUCT_INFO", _sql.Server.ConnectionString(info.WelraviaDatabase))))
             Dim books As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_Conf_Bloq(_sql.Server.ConnectionString(info.EbookDatabase))
             Assert.True(books.GetBookId("ProductosSatelite") > 0)
             Assert.True(books.GetBookId("EmailTemplate") > 0)
+            Assert.Equal(100, bal.ProgressTable(0).Value)
+            Assert.Same(open, [GLOBAL].CONFIG)
             ' xCNC100014 on the project: the store's products are taken into it and listed.
             [GLOBAL].CONFIG = bal.GetConnectionStringsObject(info)
             Assert.True(LORVAVEX.MINETRA.WinForms.Chk_Net.Classes.CLS_ProductsProcess.UpdateTableProducts(info))
