@@ -99,6 +99,45 @@ Public Class ChkNetProjectTests
     End Sub
 
     <Fact>
+    Public Sub TheProjectsBackupWritesAFileForEachOfItsThreeDatabases()
+        Dim info = Project("Respaldo")
+        For Each database In {info.EbookDatabase, info.PasswordDatabase, info.WelraviaDatabase}
+            _sql.CreateDatabase(database)
+        Next
+        Dim previous = [GLOBAL].CONFIG
+        Try
+            ' The steps of CHK_NET's backup button (and of F11, over GLOBAL.CONFIG).
+            Dim bal As New CLS_Project
+            Assert.True(bal.BackupCanBeDone(Server(), "sa", "sa", info.EbookDatabase, info.PasswordDatabase, info.WelraviaDatabase))
+            [GLOBAL].CONFIG = bal.GetConnectionStringsObject(info)
+            bal.BackupProject([GLOBAL].CONFIG)
+
+            For Each database In {info.EbookDatabase, info.PasswordDatabase, info.WelraviaDatabase}
+                Assert.Single(Directory.GetFiles(_sql.Server.DataFolder, database & "_*.bak"))
+            Next
+            Assert.Equal(Date.Today, DataAccess.SqlHelper.VerifyLastBackup(info.EbookDatabase).Date)
+        Finally
+            [GLOBAL].CONFIG = previous
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACopiedProjectsDatabasesHoldTheSourceProjectsRows()
+        Dim source = Project("Origen")
+        Dim copy = Project("Copia")
+        ' CopyProject first asks the licence service for one more project, which it refuses; the
+        ' test begins behind that gate, with the copy CopyProject then makes of each database.
+        Dim copyDatabase = GetType(CLS_Project).GetMethod("CopyDatabase", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        For Each part In {("eBook", source.EbookDatabase, copy.EbookDatabase, "INSERT INTO CONF_BLOQ (NOMBRE) VALUES ('Origen')", "SELECT NOMBRE FROM CONF_BLOQ"),
+                          ("Pass", source.PasswordDatabase, copy.PasswordDatabase, "INSERT INTO USUARIO (CVEUSU, LOGIN) VALUES ('OR', 'Origen')", "SELECT LOGIN FROM USUARIO"),
+                          ("Welravia", source.WelraviaDatabase, copy.WelraviaDatabase, "INSERT INTO CONFIG99 (ClientName) VALUES ('Origen')", "SELECT ClientName FROM CONFIG99")}
+            DataAccess.SqlHelper.ExecuteNonQuery(part.Item4, _sql.CreateProjectDatabase(part.Item2, part.Item1))
+            copyDatabase.Invoke(Nothing, {_sql.Server.ConnectionString(part.Item2), Server(), "sa", "sa", part.Item3})
+            Assert.Equal("Origen", CStr(DataAccess.SqlHelper.ExecuteScalar(part.Item5, _sql.Server.ConnectionString(part.Item3))))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MissingDatabaseIsNamedWhenTheConnectionsAreChecked()
         Dim info = Project("Falta")
         _sql.CreateDatabase(info.EbookDatabase)

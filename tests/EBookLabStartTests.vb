@@ -59,6 +59,59 @@ Public Class EBookLabStartTests
     End Sub
 
     <Fact>
+    Public Sub TheTableEditorSavesItsRowsRenumberedInStepsOfAHundred()
+        Dim previous As CLS_Config99 = [GLOBAL].CONFIG
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = _sql.CreateProjectDatabase("LabTableEditor", "eBook")}
+            ' Work area 1: the book Cuentas, one level, and the configuration table it edits.
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
+                "INSERT INTO CONF_BLOQ (NOMBRE, WORKSPACE, TAB_ENC) VALUES ('Cuentas', 1, 'CUENTAS'); CREATE TABLE CUENTAS (Id INT IDENTITY(1,1) PRIMARY KEY, REFERENCIA NVARCHAR(20), CUENTA NVARCHAR(20)); " &
+                "INSERT INTO TABLEROCONTROL (ID_AREA, ARCHIVO_CONFIGURACION) VALUES (1, 'REFERENCIAS'); INSERT INTO TABLERO_NIVELES (ID_AREA, ORDEN, nombre_campo, tipo) VALUES (1, 1, 'CUENTA', 'NIVEL'); " &
+                "CREATE TABLE REFERENCIAS (Id INT IDENTITY(1,1) PRIMARY KEY, lngRef INT, DESCRIPCION NVARCHAR(50), TABLERO NVARCHAR(100), MARCA NVARCHAR(1), STRREL BIT); " &
+                "INSERT INTO REFERENCIAS (lngRef, DESCRIPCION, STRREL) VALUES (900, 'Caja', 1), (100, 'Bancos', 1), (150, 'Clientes', 0)", [GLOBAL].CONFIG.SystemConnectionString)
+            Using boxes As New MessageBoxes(), editor As New TableEditorForm()
+                editor.SetAreaId(1)
+                editor.Show()
+                Application.DoEvents()
+                CType(GetType(TableEditorForm).GetProperty("RefreshItem", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(editor), DevExpress.XtraBars.BarItem).PerformClick()
+                Assert.Contains("Se guardó!!", boxes.Texts)
+            End Using
+            Dim saved = LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable("SELECT DESCRIPCION, lngRef FROM REFERENCIAS ORDER BY lngRef", [GLOBAL].CONFIG.SystemConnectionString)
+            Assert.Equal({"Bancos 100", "Clientes 200", "Caja 300"}, saved.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1)).ToArray())
+        Finally
+            [GLOBAL].CONFIG = previous
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheRecalculationFillsTheComputedCellsOfTheHeaderAndTheDetailRows()
+        Dim previous As CLS_Config99 = [GLOBAL].CONFIG
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = _sql.CreateProjectDatabase("LabLookup", "eBook")}
+            ' Template: the detail's Importe = Q*P, the header's Cantidad takes the detail's total
+            ' (a detail cell of that name) and the header's Doble = T*2.
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
+                "INSERT INTO PLANTILLA (DESC_DOC) VALUES ('Pedidos'); INSERT INTO CONF_BLOQ (NOMBRE, CVE_DOC, TAB_ENC, TAB_DET) VALUES ('Pedidos', 1, 'Pedidos', 'PedidosDet'); " &
+                "INSERT INTO PLANTILLA_CAMPOS (CVE_DOC, NOMBRE_CAMPO, SECCION, LETRA, VALOR_DEFAULT) VALUES (1, 'Cliente', 'E', NULL, NULL), (1, 'Cantidad', 'E', 'T', NULL), " &
+                "(1, 'Doble', 'E', 'W', 'T*2'), (1, 'Cantidad', 'D', 'Q', NULL), (1, 'Precio', 'D', 'P', NULL), (1, 'Importe', 'D', 'I', 'Q*P'); " &
+                "CREATE TABLE Pedidos (Id INT IDENTITY(1,1) PRIMARY KEY, Cliente NVARCHAR(50), Cantidad DECIMAL(18, 4), Doble DECIMAL(18, 4)); " &
+                "CREATE TABLE PedidosDet (Id INT IDENTITY(1,1) PRIMARY KEY, PedidosId INT NOT NULL, Cantidad DECIMAL(18, 4), Precio DECIMAL(18, 4), Importe DECIMAL(18, 4)); " &
+                "INSERT INTO Pedidos (Cliente) VALUES ('Ana'); INSERT INTO PedidosDet (PedidosId, Cantidad, Precio) VALUES (1, 2, 5), (1, 3, 10)", [GLOBAL].CONFIG.SystemConnectionString)
+            Using boxes As New MessageBoxes(), lookup As New BookLookupForm With {.BookIdParam = "1"}
+                lookup.Show()
+                Assert.Empty(boxes.Texts)
+            End Using
+            Dim value = Function(Sql As String) CDec(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteScalar(Sql, [GLOBAL].CONFIG.SystemConnectionString))
+            Assert.Equal(10D, value("SELECT Importe FROM PedidosDet WHERE Id = 1"))
+            Assert.Equal(30D, value("SELECT Importe FROM PedidosDet WHERE Id = 2"))
+            Assert.Equal(5D, value("SELECT Cantidad FROM Pedidos"))
+            Assert.Equal(10D, value("SELECT Doble FROM Pedidos"))
+        Finally
+            [GLOBAL].CONFIG = previous
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AVirtualBooksMappingIsSavedOverItsOldOneAndIsNoWorkbookImport()
         Dim previous As CLS_Config99 = [GLOBAL].CONFIG
         Try

@@ -25,6 +25,14 @@ Friend Class ResultRows
     ''' <summary>Each column's declared type in SQLite, "" for an expression.</summary>
     Public DeclaredTypes As String()
     Public ReadOnly Values As New List(Of Object())()
+    ''' <summary>
+    ''' In browse mode only: the base tables, and for each column its table (1-based, 0 for an
+    ''' expression), whether it is a key column, and its name in the table.
+    ''' </summary>
+    Public Tables As List(Of String)
+    Public TableNumbers As Integer()
+    Public Keys As Boolean()
+    Public BaseColumns As String()
 End Class
 
 ''' <summary>A T-SQL error: number, severity and message, as SQL Server reports it in an ERROR token.</summary>

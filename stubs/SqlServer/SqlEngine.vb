@@ -1,8 +1,9 @@
 ' Stand-in for Microsoft SQL Server: runs a session's T-SQL in SQLite through Mono.Data.Sqlite, one
 ' SQLite file per database name in the data folder. It runs the batch's control flow itself (IF,
 ' ELSE, BEGIN...END, WHILE, DECLARE, SET, SELECT @v =, EXEC, RETURN), keeps stored procedures
-' and scalar functions in a table of each database, and hands every other statement to SQLite
-' after Translator has turned its T-SQL forms into SQLite's.
+' and scalar functions in a table of each database, makes and restores backups (a copy of the
+' SQLite file, the history in master's file), and hands every other statement to SQLite after
+' Translator has turned its T-SQL forms into SQLite's.
 Imports System.Globalization
 Imports System.IO
 Imports Mono.Data.Sqlite
@@ -17,6 +18,8 @@ Friend Class SqlEngine
     Private _connection As SqliteConnection
     Private _database As String
     Private _noCount As Boolean
+    ''' <summary>SET NO_BROWSETABLE ON (SqlClient's KeyInfo): results carry their base tables and key columns.</summary>
+    Private _browseTable As Boolean
     Private _tranCount As Integer
     Private _rowCount As Long
 
@@ -83,6 +86,7 @@ Friend Class SqlEngine
         If _tranCount > 0 Then RunSqlite("ROLLBACK")
         _tranCount = 0
         _noCount = False
+        _browseTable = False
         If Not String.Equals(_database, database, StringComparison.OrdinalIgnoreCase) Then Open(database)
     End Sub
 
@@ -116,12 +120,18 @@ Friend Class SqlEngine
         Public Kind As String
     End Class
 
-    Public Sub Execute(ByVal sql As String, ByVal parameters As IDictionary(Of String, Object), ByVal results As List(Of Outcome))
+    ''' <summary>Runs a batch; as sp_executesql (ownScope), the browse mode it sets ends with it.</summary>
+    Public Sub Execute(ByVal sql As String, ByVal parameters As IDictionary(Of String, Object), ByVal results As List(Of Outcome), Optional ByVal ownScope As Boolean = False)
         Dim scope As New Scope()
         For Each p In parameters
             scope.Variables(p.Key) = New Variable With {.TypeName = "", .Value = p.Value}
         Next
-        RunBatch(sql, scope, results)
+        Dim browseTable = _browseTable
+        Try
+            RunBatch(sql, scope, results)
+        Finally
+            If ownScope Then _browseTable = browseTable
+        End Try
     End Sub
 
     Private Sub RunBatch(ByVal sql As String, ByVal scope As Scope, ByVal results As List(Of Outcome))
@@ -223,6 +233,10 @@ Friend Class SqlEngine
                 results.Add(New Outcome With {.Kind = OutcomeKind.Done})
             Case "EXEC", "EXECUTE"
                 Exec(t, scope, results)
+            Case "BACKUP"
+                Backup(t, scope, results)
+            Case "RESTORE"
+                Restore(t, scope, results)
             Case "BEGIN"
                 BeginTransaction(results)
             Case "COMMIT"
@@ -274,6 +288,7 @@ Friend Class SqlEngine
                     rows.Names(i) = ColumnName(reader.GetName(i))
                     rows.DeclaredTypes(i) = reader.GetDataTypeName(i)
                 Next
+                If _browseTable Then BaseColumns(reader, rows)
                 While Sqlite(Function() reader.Read())
                     Dim values(reader.FieldCount - 1) As Object
                     For i = 0 To reader.FieldCount - 1
@@ -289,6 +304,24 @@ Friend Class SqlEngine
         End Using
         Return rows
     End Function
+
+    ''' <summary>Each column's base table, key flag and name in its table, as SQLite's reader gives them.</summary>
+    Private Shared Sub BaseColumns(ByVal reader As SqliteDataReader, ByVal rows As ResultRows)
+        Dim schema = reader.GetSchemaTable()
+        rows.Tables = New List(Of String)()
+        rows.TableNumbers = New Integer(reader.FieldCount - 1) {}
+        rows.Keys = New Boolean(reader.FieldCount - 1) {}
+        rows.BaseColumns = New String(reader.FieldCount - 1) {}
+        For i = 0 To reader.FieldCount - 1
+            Dim column = schema.Rows(i)
+            Dim table = If(IsDBNull(column("BaseTableName")), "", CStr(column("BaseTableName")))
+            If table = "" Then Continue For
+            If Not rows.Tables.Contains(table) Then rows.Tables.Add(table)
+            rows.TableNumbers(i) = rows.Tables.IndexOf(table) + 1
+            rows.Keys(i) = CBool(column("IsKey"))
+            rows.BaseColumns(i) = CStr(column("BaseColumnName"))
+        Next
+    End Sub
 
     ''' <summary>SQL Server leaves an expression's column without a name; SQLite names it by its text.</summary>
     Private Shared Function ColumnName(ByVal name As String) As String
@@ -306,6 +339,7 @@ Friend Class SqlEngine
             tokens = New List(Of Token)(tokens)
             tokens.Insert(1, New Token(TokenKind.Word, "INTO"))
         End If
+        If tokens(0).Is("UPDATE") Then tokens = Translator.UpdateFromAlias(tokens)
         Dim parameters As New List(Of SqliteParameter)()
         Dim sql = Translator.Translate(Me, tokens, VariableValue(scope), parameters)
         Using command = NewCommand(sql, parameters)
@@ -367,6 +401,8 @@ Friend Class SqlEngine
             Assign(scope, tokens(1).Text, Evaluate(expression, scope))
         ElseIf tokens.Count > 2 AndAlso tokens(1).Is("NOCOUNT") Then
             _noCount = tokens(2).Is("ON")
+        ElseIf tokens.Count > 2 AndAlso tokens(1).Is("NO_BROWSETABLE") Then
+            _browseTable = tokens(2).Is("ON")
         End If
         ' Other SET options (ANSI_NULLS, QUOTED_IDENTIFIER, XACT_ABORT, DATEFORMAT, ...) change nothing here.
     End Sub
@@ -578,6 +614,105 @@ Friend Class SqlEngine
         _noCount = noCount
         outputValues = scope.Variables.ToDictionary(Function(v) v.Key, Function(v) v.Value.Value, StringComparer.OrdinalIgnoreCase)
         Return status
+    End Function
+
+#End Region
+
+#Region "Backups"
+
+    ''' <summary>msdb's backup history, a table of master's file: database_name, backup_finish_date, physical_device_name.</summary>
+    Private Const HistoryTable As String = "__backupset"
+
+    ''' <summary>
+    ''' BACKUP DATABASE name TO DISK = 'file' [WITH ...]: a copy of the database's file (VACUUM
+    ''' INTO) holding, in table __backup, the database's name; a file without a folder goes to the
+    ''' data folder, the server's backup folder. The file is always written anew (as WITH INIT);
+    ''' the other options change nothing here.
+    ''' </summary>
+    Private Sub Backup(ByVal t As List(Of Token), ByVal scope As Scope, ByVal results As List(Of Outcome))
+        If t.Count < 7 OrElse Not t(1).Is("DATABASE") OrElse Not t(3).Is("TO") OrElse Not t(4).Is("DISK") Then Throw New TSqlException(102, "Incorrect syntax near 'BACKUP'.")
+        Dim database = Argument(t(2), scope)
+        If Not DatabaseExists(database) Then Throw New TSqlException(911, String.Format("Database '{0}' does not exist. Make sure that the name is entered correctly.", database))
+        Dim file = BackupPath(Argument(t(6), scope))
+        Dim finished = Now.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture)
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        RunFile(DatabaseFile(database), "VACUUM INTO @p0", file)
+        RunFile(file, "CREATE TABLE __backup (database_name TEXT)")
+        RunFile(file, "INSERT INTO __backup VALUES (@p0)", database)
+        RunFile(DatabaseFile("master"), "CREATE TABLE IF NOT EXISTS " & HistoryTable & " (database_name TEXT, backup_finish_date TEXT, physical_device_name TEXT)")
+        RunFile(DatabaseFile("master"), "INSERT INTO " & HistoryTable & " VALUES (@p0, @p1, @p2)", database, finished, file)
+        results.Add(New Outcome With {.Kind = OutcomeKind.Done})
+    End Sub
+
+    ''' <summary>
+    ''' RESTORE FILELISTONLY FROM DISK = 'file': the backed-up database's one file (LogicalName,
+    ''' PhysicalName). RESTORE DATABASE name FROM DISK = 'file' [WITH ...]: the database made from
+    ''' the copy; another database of that name is replaced only WITH REPLACE. MOVE needs nothing
+    ''' here: each database is the file name.db of the data folder.
+    ''' </summary>
+    Private Sub Restore(ByVal t As List(Of Token), ByVal scope As Scope, ByVal results As List(Of Outcome))
+        Dim fromAt = t.FindIndex(Function(x) x.Is("FROM"))
+        If fromAt < 0 OrElse fromAt + 3 >= t.Count OrElse Not t(fromAt + 1).Is("DISK") Then Throw New TSqlException(102, "Incorrect syntax near 'RESTORE'.")
+        Dim file = BackupPath(Argument(t(fromAt + 3), scope))
+        If Not IO.File.Exists(file) Then Throw New TSqlException(3201, String.Format("Cannot open backup device '{0}'. Operating system error 2(The system cannot find the file specified.).", file))
+        Dim source = CStr(ReadFile(file, "SELECT database_name FROM __backup")(0)(0))
+        If t(1).Is("FILELISTONLY") Then
+            Dim rows As New ResultRows With {.Names = {"LogicalName", "PhysicalName"}, .DeclaredTypes = {"NVARCHAR", "NVARCHAR"}}
+            rows.Values.Add(New Object() {source, DatabaseFile(source)})
+            results.Add(New Outcome With {.Kind = OutcomeKind.Rows, .Rows = rows, .Count = 1})
+            Return
+        End If
+        If Not t(1).Is("DATABASE") Then Throw New TSqlException(102, "Incorrect syntax near 'RESTORE'.")
+        Dim database = Argument(t(2), scope)
+        If DatabaseExists(database) AndAlso Not String.Equals(database, source, StringComparison.OrdinalIgnoreCase) AndAlso Not t.Skip(fromAt).Any(Function(x) x.Is("REPLACE")) Then
+            Throw New TSqlException(3154, String.Format("The backup set holds a backup of a database other than the existing '{0}' database.", database))
+        End If
+        IO.File.Copy(file, DatabaseFile(database), True)
+        IO.File.Delete(DatabaseFile(database) & "-wal")
+        IO.File.Delete(DatabaseFile(database) & "-shm")
+        RunFile(DatabaseFile(database), "DROP TABLE __backup")
+        results.Add(New Outcome With {.Kind = OutcomeKind.Done})
+    End Sub
+
+    ''' <summary>msdb's backup history: the database and finish time of each backup made.</summary>
+    Public Function BackupHistory() As List(Of Object())
+        If Not IO.File.Exists(DatabaseFile("master")) Then Return New List(Of Object())()
+        RunFile(DatabaseFile("master"), "CREATE TABLE IF NOT EXISTS " & HistoryTable & " (database_name TEXT, backup_finish_date TEXT, physical_device_name TEXT)")
+        Return ReadFile(DatabaseFile("master"), "SELECT database_name, backup_finish_date FROM " & HistoryTable)
+    End Function
+
+    ''' <summary>A name or string as it stands, or the value of a variable.</summary>
+    Private Function Argument(ByVal token As Token, ByVal scope As Scope) As String
+        If token.Kind = TokenKind.Var Then Return Convert.ToString(VariableValue(scope)(token.Text), CultureInfo.InvariantCulture)
+        Return token.Text
+    End Function
+
+    Private Function BackupPath(ByVal file As String) As String
+        Return Path.Combine(_dataFolder, file)
+    End Function
+
+    ''' <summary>Runs one statement on another SQLite file than the session's.</summary>
+    Private Shared Sub RunFile(ByVal file As String, ByVal sql As String, ByVal ParamArray values As Object())
+        ReadFile(file, sql, values)
+    End Sub
+
+    Private Shared Function ReadFile(ByVal file As String, ByVal sql As String, ByVal ParamArray values As Object()) As List(Of Object())
+        Dim rows As New List(Of Object())()
+        Using connection As New SqliteConnection("Data Source=" & file & ";Version=3;BinaryGUID=False;Journal Mode=WAL"), command = connection.CreateCommand()
+            connection.Open()
+            command.CommandText = sql
+            For i = 0 To values.Length - 1
+                command.Parameters.Add(New SqliteParameter("@p" & i, values(i)))
+            Next
+            Using reader = Sqlite(Function() command.ExecuteReader())
+                While reader.Read()
+                    Dim row(reader.FieldCount - 1) As Object
+                    reader.GetValues(row)
+                    rows.Add(row)
+                End While
+            End Using
+        End Using
+        Return rows
     End Function
 
 #End Region

@@ -195,7 +195,7 @@ Friend Class TdsSession
                 For i = 2 To names.Count - 1
                     parameters(names(i)) = values(i)
                 Next
-                _engine.Execute(CStr(values(0)), parameters, results)
+                _engine.Execute(CStr(values(0)), parameters, results, True)
             ElseIf procedure.StartsWith("#") Then
                 Throw New TSqlException(2812, String.Format("The stand-in does not run system procedure {0}.", procedure.Substring(1)))
             Else
@@ -277,6 +277,25 @@ Friend Class TdsSession
             reply.TypeInfo(kinds(c), sizes(c), scales(c))
             reply.BVarChar(rows.Names(c))
         Next
+        If rows.Tables IsNot Nothing Then
+            ' Browse mode: TABNAME (each base table, a one-part name) and COLINFO (each column's
+            ' table, its flags expression 0x04, key 0x08, different name 0x20, and its base name).
+            Dim names As New TdsBuffer()
+            For Each table In rows.Tables
+                names.Byte(1)
+                names.UsVarChar(table)
+            Next
+            reply.Token(&HA4, names)
+            Dim info As New TdsBuffer()
+            For c = 0 To columns - 1
+                Dim renamed = rows.TableNumbers(c) > 0 AndAlso rows.BaseColumns(c) <> rows.Names(c)
+                info.Byte(c + 1)
+                info.Byte(rows.TableNumbers(c))
+                info.Byte(If(rows.TableNumbers(c) = 0, &H4, 0) Or If(rows.Keys(c), &H8, 0) Or If(renamed, &H20, 0))
+                If renamed Then info.BVarChar(rows.BaseColumns(c))
+            Next
+            reply.Token(&HA5, info)
+        End If
         For Each row In rows.Values
             reply.Byte(&HD1)
             For c = 0 To columns - 1

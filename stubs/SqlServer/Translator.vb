@@ -4,6 +4,7 @@
 ' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY, the system views sysfiles, sysobjects,
 ' sys.databases, msdb's backupset and INFORMATION_SCHEMA.TABLES/COLUMNS, calls of the database's scalar functions (inlined), IDENTITY
 ' columns and the other table options of CREATE TABLE, CREATE INDEX and ALTER TABLE ADD.
+' It also turns COL_LENGTH and UPDATE alias SET ... FROM table alias into SQLite's forms.
 ' Variables become SQLite parameters.
 Imports System.Globalization
 Imports Mono.Data.Sqlite
@@ -279,7 +280,64 @@ Friend Module Translator
             i = close + 1
             Return result
         End If
+        If tokens(i).Is("COL_LENGTH") AndAlso i + 1 < tokens.Count AndAlso tokens(i + 1).IsSym("(") Then
+            ' COL_LENGTH(table, column): the column's size in bytes as SQL Server keeps it (-1 for
+            ' a (MAX) text), NULL when the table has no such column.
+            Dim close = Closing(tokens, i + 1)
+            Dim args = SplitCommas(tokens.Skip(i + 2).Take(close - i - 2))
+            Dim result As New List(Of Token) From {RawToken(
+                "(SELECT CASE WHEN b IN ('NVARCHAR','NCHAR') THEN CASE n WHEN 0 THEN -1 ELSE 2 * n END WHEN b IN ('VARCHAR','CHAR','VARBINARY','BINARY') THEN CASE n WHEN 0 THEN -1 ELSE n END " &
+                "WHEN b IN ('BIGINT','DATETIME','DATETIME2','FLOAT','MONEY') THEN 8 WHEN b IN ('INT','INTEGER','REAL','SMALLDATETIME','SMALLMONEY') THEN 4 WHEN b = 'SMALLINT' THEN 2 " &
+                "WHEN b IN ('TINYINT','BIT') THEN 1 WHEN b IN ('DECIMAL','NUMERIC') THEN CASE WHEN n = 0 OR n BETWEEN 10 AND 19 THEN 9 WHEN n < 10 THEN 5 WHEN n < 29 THEN 13 ELSE 17 END ELSE 16 END " &
+                "FROM (SELECT upper(rtrim(substr(type, 1, instr(type || '(', '(') - 1))) AS b, CAST(substr(type, instr(type, '(') + 1) AS INTEGER) * (instr(type, '(') > 0) AS n FROM pragma_table_info(")}
+            result.AddRange(Pass(args(0), context))
+            result.Add(RawToken(") WHERE name = ("))
+            result.AddRange(Pass(args(1), context))
+            result.Add(RawToken(") COLLATE NOCASE))"))
+            i = close + 1
+            Return result
+        End If
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' T-SQL's UPDATE alias SET ... FROM table [AS] alias [WHERE ...] over one table, as SQLite's
+    ''' UPDATE table AS alias SET ... [WHERE ...]: SQLite's SET names its columns without the alias.
+    ''' </summary>
+    Public Function UpdateFromAlias(ByVal t As List(Of Token)) As List(Of Token)
+        If t.Count < 4 OrElse Not t(1).IsName OrElse Not t(2).Is("SET") Then Return t
+        Dim depth = 0
+        Dim fromAt = -1
+        Dim whereAt = t.Count
+        For i = 3 To t.Count - 1
+            If t(i).IsSym("(") Then depth += 1
+            If t(i).IsSym(")") Then depth -= 1
+            If depth = 0 AndAlso fromAt < 0 AndAlso t(i).Is("FROM") Then fromAt = i
+            If depth = 0 AndAlso fromAt >= 0 AndAlso t(i).Is("WHERE") Then
+                whereAt = i
+                Exit For
+            End If
+        Next
+        If fromAt < 0 Then Return t
+        Dim source = t.Skip(fromAt + 1).Take(whereAt - fromAt - 1).Where(Function(x) Not x.Is("AS")).ToList()
+        If source.Count < 2 OrElse source.Any(Function(x) x.IsSym(",") OrElse x.Is("JOIN")) OrElse Not String.Equals(source.Last().Text, t(1).Text, StringComparison.OrdinalIgnoreCase) Then Return t
+        Dim result As New List(Of Token) From {t(0)}
+        result.AddRange(source.Take(source.Count - 1))
+        result.Add(New Token(TokenKind.Word, "AS"))
+        result.Add(t(1))
+        result.Add(t(2))
+        depth = 0
+        For i = 3 To fromAt - 1
+            If t(i).IsSym("(") Then depth += 1
+            If t(i).IsSym(")") Then depth -= 1
+            If depth = 0 AndAlso (t(i - 1).Is("SET") OrElse t(i - 1).IsSym(",")) AndAlso t(i + 1).IsSym(".") AndAlso String.Equals(t(i).Text, t(1).Text, StringComparison.OrdinalIgnoreCase) Then
+                i += 1
+                Continue For
+            End If
+            result.Add(t(i))
+        Next
+        result.AddRange(t.Skip(whereAt))
+        Return result
     End Function
 
     Private Function Replacement(ByVal tokens As List(Of Token), ByRef i As Integer, ByVal context As Context, ByVal afterFrom As Boolean) As Token
@@ -344,8 +402,9 @@ Friend Module Translator
         Dim view As String = Nothing
         Dim width = 1
         If upper = "BACKUPSET" Then
-            ' msdb's backup history: the stand-in makes no backups.
-            view = "(SELECT NULL AS database_name, NULL AS backup_finish_date, NULL AS type WHERE 0)"
+            ' msdb's backup history: the backups the stand-in made, all full database backups.
+            view = "(SELECT NULL AS database_name, NULL AS backup_finish_date, NULL AS type WHERE 0" &
+                String.Concat(engine.BackupHistory().Select(Function(h) String.Format(" UNION ALL SELECT {0} COLLATE NOCASE, {1}, 'D'", QuoteString(CStr(h(0))), QuoteString(CStr(h(1)))))) & ")"
         ElseIf upper = "SYSFILES" Then
             Dim file = engine.DatabaseFile(engine.Database)
             view = String.Format("(SELECT {0} AS name, 1 AS fileid, {1} AS filename, 0 AS size UNION ALL SELECT {2}, 2, {3}, 0)",
