@@ -620,9 +620,6 @@ Friend Class SqlEngine
 
 #Region "Backups"
 
-    ''' <summary>msdb's backup history, a table of master's file: database_name, backup_finish_date, physical_device_name.</summary>
-    Private Const HistoryTable As String = "__backupset"
-
     ''' <summary>
     ''' BACKUP DATABASE name TO DISK = 'file' [WITH ...]: a copy of the database's file (VACUUM
     ''' INTO) holding, in table __backup, the database's name; a file without a folder goes to the
@@ -639,8 +636,7 @@ Friend Class SqlEngine
         RunFile(DatabaseFile(database), "VACUUM INTO @p0", file)
         RunFile(file, "CREATE TABLE __backup (database_name TEXT)")
         RunFile(file, "INSERT INTO __backup VALUES (@p0)", database)
-        RunFile(DatabaseFile("master"), "CREATE TABLE IF NOT EXISTS " & HistoryTable & " (database_name TEXT, backup_finish_date TEXT, physical_device_name TEXT)")
-        RunFile(DatabaseFile("master"), "INSERT INTO " & HistoryTable & " VALUES (@p0, @p1, @p2)", database, finished, file)
+        History("INSERT INTO __backupset VALUES (@p0, @p1)", database, finished)
         results.Add(New Outcome With {.Kind = OutcomeKind.Done})
     End Sub
 
@@ -676,9 +672,13 @@ Friend Class SqlEngine
 
     ''' <summary>msdb's backup history: the database and finish time of each backup made.</summary>
     Public Function BackupHistory() As List(Of Object())
-        If Not IO.File.Exists(DatabaseFile("master")) Then Return New List(Of Object())()
-        RunFile(DatabaseFile("master"), "CREATE TABLE IF NOT EXISTS " & HistoryTable & " (database_name TEXT, backup_finish_date TEXT, physical_device_name TEXT)")
-        Return ReadFile(DatabaseFile("master"), "SELECT database_name, backup_finish_date FROM " & HistoryTable)
+        Return History("SELECT database_name, backup_finish_date FROM __backupset")
+    End Function
+
+    ''' <summary>Runs a statement on the backup history, a table of master's file.</summary>
+    Private Function History(ByVal sql As String, ByVal ParamArray values As Object()) As List(Of Object())
+        RunFile(DatabaseFile("master"), "CREATE TABLE IF NOT EXISTS __backupset (database_name TEXT, backup_finish_date TEXT)")
+        Return ReadFile(DatabaseFile("master"), sql, values)
     End Function
 
     ''' <summary>A name or string as it stands, or the value of a variable.</summary>
