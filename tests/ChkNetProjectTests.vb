@@ -179,4 +179,26 @@ Public Class ChkNetProjectTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheUsersOfAProjectAreListedWithThoseOfNoActiveGroupBlocked()
+        Dim info = Project("Bloqueo")
+        Dim pass = _sql.CreateProjectDatabase(info.PasswordDatabase, "Pass")
+        Dim users As New LORVAVEX.MINETRA.CoreFoundation.DORVOVIK.BusinessLayer.CLS_User(pass)
+        users.CreateAdminUser("Ana Ruiz", "AR", "ana@example.org", "ana", "clave-1")
+        users.CreateAdminUser("Luis Pérez", "LP", "luis@example.org", "luis", "clave-2")
+        DataAccess.SqlHelper.ExecuteNonQuery("UPDATE CG_USUARIOS_GRUPO SET Status = 1 WHERE INICPW = 'LP'", pass)
+        Using boxes As New MessageBoxes(), form As New LORVAVEX.MINETRA.WinForms.Chk_Net.Forms.xCNC260010 With {
+            .LicenseInfo = New CLS_LicenseInfo With {.SerialKey = "SERIAL-1"}, .LicenseServiceProxy = New CLS_LicenseServiceProxy()}
+            form.Show()
+            ' The licence service stand-in gives no projects: the licence's project is put in the list as it would.
+            Dim projects = CType(form.Controls.Find("ProjectsGridControl", True).Single(), DevExpress.XtraGrid.GridControl)
+            projects.DataSource = New List(Of CLS_ProjectInfo) From {info}
+            CType(projects.MainView, DevExpress.XtraGrid.Views.Grid.GridView).FocusedRowHandle = 0
+            CType(form.Controls.Find("UsersSimpleButton", True).Single(), System.Windows.Forms.Button).PerformClick()
+
+            Dim listed = CType(CType(form.Controls.Find("UsersGridControl", True).Single(), DevExpress.XtraGrid.GridControl).DataSource, DataTable)
+            Assert.Equal({"AR ana False", "LP luis True"}, listed.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r("Initials"), r("Login"), r("Bloqueado"))))
+        End Using
+    End Sub
+
 End Class

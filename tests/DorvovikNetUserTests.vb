@@ -68,6 +68,22 @@ Public Class DorvovikNetUserTests
     End Sub
 
     <Fact>
+    Public Sub AUserIsReadBackByHisLoginInitialsAndIdWithHisGroupAndPosition()
+        InProject("UserRead", Sub(Pass, System)
+                                  SqlHelper.ExecuteNonQuery("INSERT INTO GRUPO (GROUP_CODE) VALUES ('ADM') INSERT INTO GRUPO (GROUP_CODE) VALUES ('VTA') " &
+                                                            "INSERT INTO PUESTO (CLAVE) VALUES ('GER')", Pass)
+                                  Dim Saved As Usuario = NewUser("ana", 2)
+                                  Saved.Puesto = 1
+                                  Dim Id As Integer = Saved.Insert()
+
+                                  For Each Read As Usuario In {Usuario.GetUser_ByLogin("ana"), Usuario.GetUser_ByInitials("AN"), Usuario.GetUser_ById(Id)}
+                                      Assert.Equal({CStr(Id), "Ana García", "O'Neil-7", "2", "VTA", "GER"},
+                                                   {CStr(Read.ID), Read.Nombre, Read.Password, CStr(Read.GroupId), Read.GroupCode, Read.PositionCode})
+                                  Next
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UpdatingAUserByItsInitialsReplacesItsGroup()
         InProject("UserUpdate", Sub(Pass, System)
                                     Dim Id As Integer = NewUser("luis", 3).Insert()

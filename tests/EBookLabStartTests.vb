@@ -1,8 +1,10 @@
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
+Imports LORVAVEX.MINETRA.WinForms.Welravia.Forms
 Imports Xunit
 
 ''' <summary>
@@ -41,6 +43,63 @@ Public Class EBookLabStartTests
             [GLOBAL].CONFIG = previous
             ' Load sets this process-wide flag; the other tests run without it.
             LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode = previousDesignMode
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewProjectsFirstStartAsksForTheClientAndSavesTheAnswer()
+        Dim previous As CLS_Config99 = [GLOBAL].CONFIG
+        Dim previousDesignMode As Boolean = LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode
+        Try
+            [GLOBAL].CONFIG = New CLS_Config99 With {.WelraviaConnectionString = _sql.CreateProjectDatabase("LabNewWelravia", "Welravia"),
+                                                     .SystemConnectionString = _sql.CreateProjectDatabase("LabNewSystem", "eBook")}
+            Dialogs.WhenShown(Of xESC320010)(Function(d) True, Sub(d)
+                                                                   Dialogs.Type(d, "ClientNameTextBox", "Laboratorio Norte")
+                                                                   Dialogs.Click(d, "AcceptButtonControl")
+                                                               End Sub)
+            Using main As New MainRibbonForm()
+                main.ReloadConfiguration()
+                main.Show()
+                Application.DoEvents()
+                Assert.True(main.Visible)
+            End Using
+            Assert.Equal("Laboratorio Norte", New CLS_ClientConfiguration().GetConfig().ClientName)
+        Finally
+            [GLOBAL].CONFIG = previous
+            LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode = previousDesignMode
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Work area 1: book CUENTAS (header table CTAS_ENC) with the levels CUENTA then SUBCUENTA, its
+    ''' sheet configuration table CONF_TAB and the references of its base file 5.
+    ''' </summary>
+    <Fact>
+    Public Sub TheTableEditorTitlesItsReferencesAndSortsItsBaseByItsLevelsOrder()
+        Dim previous As CLS_Config99 = [GLOBAL].CONFIG
+        Try
+            Dim system As String = _sql.CreateProjectDatabase("LabEditor", "eBook")
+            [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = system}
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
+                "INSERT INTO CONF_BLOQ (NOMBRE, ESTATUS, TAB_ENC, TAB_DET) VALUES ('CUENTAS', 0, 'CTAS_ENC', 'CTAS_DET'); " &
+                "CREATE TABLE CTAS_ENC (REFERENCIA NVARCHAR(20), CUENTA NVARCHAR(10), SUBCUENTA NVARCHAR(10)); " &
+                "INSERT INTO CTAS_ENC VALUES ('R1', '20', '1'), ('R2', '10', '3'), ('R3', '10', '2'); " &
+                "CREATE TABLE CONF_TAB (lngRef INT, TABLERO NVARCHAR(100), DESCRIPCION NVARCHAR(100)); " &
+                "INSERT INTO TABLEROCONTROL (ID_AREA, ARCHIVO_CONFIGURACION, ARCHIVO_BASE) VALUES (1, 'CONF_TAB', 5); " &
+                "INSERT INTO TABLERO_NIVELES (ID_AREA, ORDEN, nombre_campo, tipo) VALUES (1, 2, 'SUBCUENTA', 'NIVEL'), (1, 1, 'CUENTA', 'NIVEL'); " &
+                "INSERT INTO TALD015 (ARCHIVO_BASE, REFENCIA, TIPODATO, CUENTA, SUBCUENTA) VALUES (5, 'AB', 'TEXTO', '10', '2')", system)
+            Using boxes As New MessageBoxes(), editor As New TableEditorForm()
+                editor.SetAreaId(1)
+                editor.Show()
+                Application.DoEvents()
+
+                Assert.Equal("Referencias : 10.2.AB", editor.Controls.Find("TitleLabel", True).Single().Text)
+                Dim base = CType(GetType(TableEditorForm).GetField("dtAyudaGrid", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(editor), DataTable)
+                Assert.Equal({"R3", "R2", "R1"}, base.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("REFERENCIA"))))
+                Assert.Empty(boxes.Texts)
+            End Using
+        Finally
+            [GLOBAL].CONFIG = previous
         End Try
     End Sub
 

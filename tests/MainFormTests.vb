@@ -62,6 +62,21 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub ANewProjectAsksForTheClientWhenTheMenuStartsAndSavesTheAnswer()
+        Using project As New Project(_sql, "NewClient"), boxes As New MessageBoxes(), main As New MainForm()
+            project.Execute("DELETE FROM CONFIG99")
+            Dialogs.WhenShown(Of LORVAVEX.MINETRA.WinForms.Welravia.Forms.xESC320010)(Function(d) True, Sub(d)
+                                                                                                           Dialogs.Type(d, "ClientNameTextBox", "Laboratorio Norte")
+                                                                                                           Dialogs.Click(d, "AcceptButtonControl")
+                                                                                                       End Sub)
+            main.InitData()
+
+            Assert.Equal("Laboratorio Norte", New CLS_ClientConfiguration().GetConfig().ClientName)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheUsersSessionOnAnotherComputerIsReportedAndThisOneOpened()
         Using project As New Project(_sql, "Sessions"), boxes As New MessageBoxes(), main As New MainForm()
             project.Execute(project.Pass, "INSERT INTO SESIONES (ID_SESION, ID_USUA, EQUIPO, INICIO) VALUES ('otra', 1, 'OTRO-EQUIPO', GETDATE())")

@@ -966,6 +966,7 @@ Public NotInheritable Class MainForm
             If (String.IsNullOrEmpty(Me.m_WelraviaConfigurationInfo.ClientName) = True) Then
                 '  Launch Wizard To Migrate Client.
                 Dim xCons As New LORVAVEX.MINETRA.WinForms.Welravia.Forms.xESC320010()
+                xCons.ShowDialog()
             End If
         Catch ex As Exception
             Throw ex

@@ -401,8 +401,12 @@ Friend Class SqlEngine
                                        New List(Of SqliteParameter) From {New SqliteParameter("@p0", name), New SqliteParameter("@p1", kind), New SqliteParameter("@p2", s.Text())})
                 Sqlite(Function() command.ExecuteNonQuery())
             End Using
+        ElseIf what = "TRIGGER" AndAlso t(0).Is("CREATE") Then
+            For Each statement As String In Translator.CreateTrigger(Me, t, VariableValue(scope))
+                RunSqlite(statement)
+            Next
         ElseIf what = "TRIGGER" Then
-            Throw New TSqlException(102, "The stand-in does not run triggers.")
+            Throw New TSqlException(102, "The stand-in does not alter triggers.")
         ElseIf t(0).Is("ALTER") AndAlso what = "VIEW" Then
             RunSqlite("DROP VIEW IF EXISTS " & QuoteName(Translator.ObjectName(t, 2)))
             Dim parameters As New List(Of SqliteParameter)()

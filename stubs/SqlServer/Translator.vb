@@ -3,7 +3,8 @@
 ' CAST types, SCOPE_IDENTITY() and @@IDENTITY, @@ROWCOUNT, table hints, COLLATE, + between
 ' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY, the system views sysfiles, sysobjects,
 ' sys.databases, msdb's backupset and INFORMATION_SCHEMA.TABLES/COLUMNS, calls of the database's scalar functions (inlined), IDENTITY
-' columns and the other table options of CREATE TABLE, CREATE INDEX and ALTER TABLE ADD.
+' columns and the other table options of CREATE TABLE, CREATE INDEX and ALTER TABLE ADD, and
+' CREATE TRIGGER.
 ' Variables become SQLite parameters.
 Imports System.Globalization
 Imports Mono.Data.Sqlite
@@ -311,9 +312,9 @@ Friend Module Translator
                     text = QuoteString(engine.Database)
                 Case "OBJECT_ID"
                     If argument Is Nothing Then Return Nothing
-                    ' Tables and views, and the procedures and functions the stand-in keeps.
+                    ' Tables, views and triggers, and the procedures and functions the stand-in keeps.
                     Dim name = QuoteString(argument.Split("."c).Last().Trim("["c, "]"c))
-                    text = String.Format("(SELECT rowid FROM sqlite_master WHERE type IN ('table','view') AND name = {0} COLLATE NOCASE UNION ALL SELECT -rowid FROM __procedures WHERE name = {0})", name)
+                    text = String.Format("(SELECT rowid FROM sqlite_master WHERE type IN ('table','view','trigger') AND name = {0} COLLATE NOCASE UNION ALL SELECT -rowid FROM __procedures WHERE name = {0})", name)
                 Case "SERVERPROPERTY"
                     text = QuoteString(If(String.Equals(argument, "ProductVersion", StringComparison.OrdinalIgnoreCase), "14.0.1000.169", Environment.MachineName))
             End Select
@@ -431,6 +432,23 @@ Friend Module Translator
             last -= 1
         End If
         Return asIndex
+    End Function
+
+    ''' <summary>
+    ''' CREATE TRIGGER name ON table {AFTER|FOR} event[, event] AS statement: one SQLite trigger
+    ''' per event (the first one named as the T-SQL trigger) that runs the statement after each
+    ''' row changed, which gives SQL Server's result for a statement that reads no inserted or
+    ''' deleted rows.
+    ''' </summary>
+    Public Function CreateTrigger(ByVal engine As SqlEngine, ByVal source As List(Of Token), ByVal variables As Func(Of String, Object)) As List(Of String)
+        Dim t = StripSchemas(source)
+        Dim name = ObjectName(t, 2)
+        Dim onAt = t.FindIndex(Function(x) x.Is("ON"))
+        Dim asAt = t.FindIndex(onAt, Function(x) x.Is("AS"))
+        Dim body = Translate(engine, t.Skip(asAt + 1).ToList(), variables, New List(Of SqliteParameter)())
+        Dim events = t.Skip(onAt + 3).Take(asAt - onAt - 3).Where(Function(x) Not x.IsSym(",")).Select(Function(x) x.Upper).ToList()
+        Return events.Select(Function(e, n) String.Format("CREATE TRIGGER {0} AFTER {1} ON {2} BEGIN {3}; END",
+                                                          QuoteName(If(n = 0, name, name & "_" & e)), e, QuoteName(t(onAt + 1).Text), body)).ToList()
     End Function
 
     ''' <summary>CREATE TABLE, CREATE INDEX and CREATE VIEW in SQLite's SQL.</summary>
@@ -584,7 +602,11 @@ Friend Module Translator
         Return Translate(engine, output, Function(n) DBNull.Value, New List(Of SqliteParameter)())
     End Function
 
-    ''' <summary>ALTER TABLE: ADD columns and DROP COLUMN as SQLite statements; other changes need none.</summary>
+    ''' <summary>
+    ''' ALTER TABLE: ADD columns, DROP COLUMN and ALTER COLUMN as SQLite statements; other changes
+    ''' need none. SQLite adds no IDENTITY (key) column and changes no column's type, so for those
+    ''' the table is made again.
+    ''' </summary>
     Public Function AlterTable(ByVal engine As SqlEngine, ByVal source As List(Of Token)) As List(Of String)
         Dim t = StripSchemas(source)
         Dim table = QuoteName(t(2).Text)
@@ -594,14 +616,61 @@ Friend Module Translator
         If k < t.Count AndAlso t(k).Is("ADD") Then
             For Each definition In SplitCommas(t.Skip(k + 1))
                 If definition.Count = 0 OrElse IsTableConstraint(definition) Then Continue For
-                statements.Add("ALTER TABLE " & table & " ADD COLUMN " & ColumnDefinition(engine, definition, True))
+                If definition.Any(Function(x) x.Is("IDENTITY")) Then
+                    statements.AddRange(Rebuild(engine, t(2).Text, Sub(columns) columns.Insert(0, ColumnDefinition(engine, definition, False))))
+                Else
+                    statements.Add("ALTER TABLE " & table & " ADD COLUMN " & ColumnDefinition(engine, definition, True))
+                End If
             Next
         ElseIf k + 1 < t.Count AndAlso t(k).Is("DROP") AndAlso t(k + 1).Is("COLUMN") Then
             For Each column In SplitCommas(t.Skip(k + 2))
                 statements.Add("ALTER TABLE " & table & " DROP COLUMN " & QuoteName(column.Last().Text))
             Next
+        ElseIf k + 1 < t.Count AndAlso t(k).Is("ALTER") AndAlso t(k + 1).Is("COLUMN") Then
+            Dim definition = t.Skip(k + 2).ToList()
+            statements.AddRange(Rebuild(engine, t(2).Text, Sub(columns)
+                                                               Dim at = columns.FindIndex(Function(c) TSqlText.Tokenize(c)(0).Text.Equals(definition(0).Text, StringComparison.OrdinalIgnoreCase))
+                                                               columns(at) = ColumnDefinition(engine, definition, False)
+                                                           End Sub))
         End If
         Return statements
+    End Function
+
+    ''' <summary>
+    ''' Makes table again with the column definitions Change gives from its present ones, and
+    ''' copies its rows (but its computed columns) into it. Its indexes and triggers are not kept.
+    ''' </summary>
+    Private Function Rebuild(ByVal engine As SqlEngine, ByVal table As String, ByVal change As Action(Of List(Of String))) As List(Of String)
+        Dim create = CStr(engine.ScalarSqlite("SELECT sql FROM sqlite_master WHERE type = 'table' AND name = @p0 COLLATE NOCASE", table))
+        Dim columns As New List(Of String)()
+        Dim start = create.IndexOf("("c) + 1
+        Dim depth = 0
+        Dim quote As Char = Nothing
+        For i = start To create.Length - 1
+            Dim c = create(i)
+            If quote <> Nothing Then
+                If c = quote Then quote = Nothing
+            ElseIf c = "'"c OrElse c = """"c Then
+                quote = c
+            ElseIf c = "("c Then
+                depth += 1
+            ElseIf c = ")"c AndAlso depth > 0 Then
+                depth -= 1
+            ElseIf c = ","c OrElse c = ")"c Then
+                columns.Add(create.Substring(start, i - start).Trim())
+                start = i + 1
+            End If
+        Next
+        Dim copied = String.Join(", ", columns.Select(Function(c) TSqlText.Tokenize(c)).
+                                 Where(Function(c) Not IsTableConstraint(c) AndAlso Not c.Any(Function(x) x.Is("GENERATED"))).Select(Function(c) QuoteName(c(0).Text)))
+        change(columns)
+        Return New List(Of String) From {
+            "CREATE TABLE ""__rebuild"" (" & String.Join(", ", columns) & ")",
+            String.Format("INSERT INTO ""__rebuild"" ({0}) SELECT {0} FROM {1}", copied, QuoteName(table)),
+            "DROP TABLE " & QuoteName(table),
+            "PRAGMA legacy_alter_table = ON",
+            "ALTER TABLE ""__rebuild"" RENAME TO " & QuoteName(table),
+            "PRAGMA legacy_alter_table = OFF"}
     End Function
 
 #End Region

@@ -76,10 +76,10 @@ Public Class CLS_TABLEROCONTROL
 
     ''' <summary>
     ''' The levels of the area's reference structure, in order: nombre_campo, tipo (NIVEL for a
-    ''' level) and cadena_validar (the check string that follows a level).
+    ''' level), cadena_validar (the check string that follows a level) and prioridad (its ORDEN).
     ''' </summary>
     Public Function GetNiveles() As DataTable
-        Return SqlHelper.ExecuteDatatable(String.Format("SELECT nombre_campo, tipo, cadena_validar FROM {0} WHERE ID_AREA = @area ORDER BY ORDEN", TABLE_LEVELS), SystemConnection,
+        Return SqlHelper.ExecuteDatatable(String.Format("SELECT nombre_campo, tipo, cadena_validar, ORDEN AS prioridad FROM {0} WHERE ID_AREA = @area ORDER BY ORDEN", TABLE_LEVELS), SystemConnection,
                                           New SqlParameter("@area", m_WorkSpaceId))
     End Function
 

@@ -29,10 +29,10 @@ Namespace Welravia.DataLayer
         End Sub
 
         ''' <summary>
-        ''' El primer registro de la tabla; Nothing si está vacía.
+        ''' El primer registro de la tabla; una configuración vacía (Id 0) si la tabla no tiene ninguno.
         ''' </summary>
         Public Function GetConfig() As CLS_WelraviaConfigurationInfo
-            Return FirstConfig(ConnectionString, String.Empty)
+            Return If(FirstConfig(ConnectionString, String.Empty), New CLS_WelraviaConfigurationInfo)
         End Function
 
         ''' <summary>
