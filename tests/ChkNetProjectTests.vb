@@ -99,6 +99,22 @@ Public Class ChkNetProjectTests
     End Sub
 
     <Fact>
+    Public Sub VerifyingAnOlderProjectGivesItsGroupMembershipsTheirIds()
+        Dim info = Project("Antiguo")
+        _sql.CreateDatabase(info.EbookDatabase)
+        _sql.CreateDatabase(info.WelraviaDatabase)
+        Dim pass = _sql.CreateDatabase(info.PasswordDatabase)
+        DataAccess.SqlHelper.ExecuteNonQuery("CREATE TABLE CG_USUARIOS_GRUPO (Group_Id INT NULL, User_Id INT NULL, Status INT NULL, Create_Date DATETIME NULL, " &
+                                             "Create_User INT NULL, INICPW NVARCHAR(20) NULL, GRP_CVE NVARCHAR(50) NULL, LICENCIA NVARCHAR(100) NULL); " &
+                                             "INSERT INTO CG_USUARIOS_GRUPO (Group_Id, User_Id, Status) VALUES (3, 4, 0)", pass)
+
+        Assert.True(New CLS_Project().VerifyProjectDatabases(info))
+
+        Dim membership = Assert.Single(New LORVAVEX.MINETRA.CoreFoundation.DORVOVIK.BusinessLayer.CLS_User(pass).GetGroupsForUser(4))
+        Assert.Equal({1L, 3L}, {membership.Id, CLng(membership.GroupId)})
+    End Sub
+
+    <Fact>
     Public Sub MissingDatabaseIsNamedWhenTheConnectionsAreChecked()
         Dim info = Project("Falta")
         _sql.CreateDatabase(info.EbookDatabase)
