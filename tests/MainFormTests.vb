@@ -213,13 +213,14 @@ Friend NotInheritable Class MessageBoxes
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
+    Public Property Answer As DialogResult = DialogResult.OK
     Private ReadOnly _timer As New Timer With {.Interval = 50}
 
     Public Sub New()
         AddHandler _timer.Tick, Sub()
                                     For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
                                         Texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
-                                        box.DialogResult = DialogResult.OK
+                                        box.DialogResult = Answer
                                     Next
                                 End Sub
         _timer.Start()

@@ -19,6 +19,24 @@ Public Class StandInFixture
         Server.Start()
     End Sub
 
+    ''' <summary>
+    ''' Adds a version of a product to the store (products/NAME.xml), downloadable as a zip of its
+    ''' library Prod.NAME.dll.
+    ''' </summary>
+    Public Sub Store(ByVal product As String, ByVal version As String)
+        Dim folder As String = Path.Combine(Server.DataFolder, product & version)
+        If Not Directory.Exists(folder) Then
+            Directory.CreateDirectory(folder)
+            File.WriteAllText(Path.Combine(folder, "Prod." & product & ".dll"), version)
+            IO.Compression.ZipFile.CreateFromDirectory(folder, folder & ".zip")
+        End If
+        Dim catalog As String = Path.Combine(Server.DataFolder, "products", product & ".xml")
+        Dim entry As XElement = If(File.Exists(catalog), XElement.Load(catalog), New XElement("Producto", New XAttribute("Nombre", product), New XAttribute("Descripcion", product), New XAttribute("Exe", product & ".exe")))
+        entry.Add(New XElement("Version", New XAttribute("Numero", version), New XAttribute("Fecha", "2024-01-31"), New XAttribute("UrlDescarga", New Uri(folder & ".zip").AbsoluteUri),
+                               New XElement("Archivo", New XAttribute("Nombre", "Prod." & product & ".dll"), New XAttribute("Reemplazar", "true"))))
+        entry.Save(catalog)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Server.Stop()
         Directory.Delete(Server.DataFolder, True)

@@ -607,6 +607,15 @@ Namespace DevExpress.XtraEditors.Repository
 
     Public Class RepositoryItemHyperLinkEdit
         Inherits RepositoryItem
+
+        Public Event Click As EventHandler
+
+        ''' <summary>Raises Click for the editor of a clicked cell; False when nothing handles it.</summary>
+        Friend Function RaiseClick(editor As HyperLinkEdit) As Boolean
+            If ClickEvent Is Nothing Then Return False
+            RaiseEvent Click(editor, EventArgs.Empty)
+            Return True
+        End Function
     End Class
 
     Public Class RepositoryItemPictureEdit

@@ -173,6 +173,12 @@ Namespace DevExpress.XtraGrid
         End Function
 
         Private Sub Grid_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
+            ' An empty image cell shows no image.
+            If TypeOf _grid.Columns(e.ColumnIndex) Is DataGridViewImageColumn AndAlso IsDBNull(e.Value) Then
+                e.Value = Nothing
+                e.FormattingApplied = True
+                Return
+            End If
             Dim column = ColumnOf(e.ColumnIndex)
             If column Is Nothing Then Return
             Dim combo = TryCast(column.ColumnEdit, RepositoryItemImageComboBox)
@@ -180,16 +186,24 @@ Namespace DevExpress.XtraGrid
             If combo IsNot Nothing Then
                 e.Value = combo.GetDisplayText(e.Value)
                 e.FormattingApplied = True
+            ElseIf TypeOf column.ColumnEdit Is RepositoryItemHyperLinkEdit AndAlso column.UnboundType <> UnboundColumnType.Bound Then
+                ' An unbound link (a card's button) shows its caption; its expression is not evaluated here.
+                e.Value = column.Caption
+                e.FormattingApplied = True
             ElseIf progress IsNot Nothing AndAlso e.Value IsNot Nothing AndAlso Not IsDBNull(e.Value) Then
                 e.Value = String.Format("{0}%", e.Value)
                 e.FormattingApplied = True
             End If
         End Sub
 
+        ''' <summary>A click on a link cell focuses its row and raises the link editor's Click, whose sender is the
+        ''' editor holding the cell's value; a link editor without Click handlers opens the link.</summary>
         Private Sub Grid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
             Dim column = ColumnOf(e.ColumnIndex)
             If column Is Nothing OrElse e.RowIndex < 0 OrElse Not TypeOf column.ColumnEdit Is RepositoryItemHyperLinkEdit Then Return
-            Dim link = _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+            Dim link = _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).FormattedValue
+            CType(_mainView, ColumnView).FocusedRowHandle = e.RowIndex
+            If CType(column.ColumnEdit, RepositoryItemHyperLinkEdit).RaiseClick(New Global.DevExpress.XtraEditors.HyperLinkEdit() With {.EditValue = link}) Then Return
             If link IsNot Nothing AndAlso Not IsDBNull(link) Then Process.Start(link.ToString())
         End Sub
     End Class
@@ -313,6 +327,12 @@ Namespace DevExpress.XtraGrid.Columns
 
     Public Class LayoutViewColumn
         Inherits GridColumn
+
+        ''' <summary>A card view's column shows in its cards unless it is hidden.</summary>
+        Public Sub New()
+            Visible = True
+        End Sub
+
         Public Property LayoutViewField As Global.DevExpress.XtraGrid.Views.Layout.LayoutViewField
     End Class
 

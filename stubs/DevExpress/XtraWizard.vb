@@ -223,14 +223,15 @@ Namespace DevExpress.XtraWizard
             End Get
         End Property
 
-        ''' <summary>Shows a page; changing it raises SelectedPageChanging, which may cancel.</summary>
+        ''' <summary>Shows a page; changing it raises SelectedPageChanging, which may cancel, and a move forward commits the page left.</summary>
         Public Property SelectedPage As BaseWizardPage
             Get
                 Return _selectedPage
             End Get
             Set(value As BaseWizardPage)
                 If value Is _selectedPage OrElse Not Pages.Contains(value) Then Return
-                ChangePage(value, If(Pages.IndexOf(value) > SelectedPageIndex, Direction.Forward, Direction.Backward), False)
+                Dim forward = Pages.IndexOf(value) > SelectedPageIndex
+                ChangePage(value, If(forward, Direction.Forward, Direction.Backward), forward)
             End Set
         End Property
 

@@ -1,7 +1,7 @@
 ' Stand-in for Microsoft SQL Server: turns the T-SQL forms of one statement into SQLite's:
 ' [bracketed] and dbo.-qualified names, N'' strings, TOP n, GETDATE(), ISNULL, LEN, CONVERT and
 ' CAST types, SCOPE_IDENTITY() and @@IDENTITY, @@ROWCOUNT, table hints, COLLATE, + between
-' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY, the system views sysfiles, sysobjects,
+' strings, DB_ID, DB_NAME, OBJECT_ID, SERVERPROPERTY, fn_my_permissions, the system views sysfiles, sysobjects,
 ' sys.databases, msdb's backupset and INFORMATION_SCHEMA.TABLES/COLUMNS, calls of the database's scalar functions (inlined), IDENTITY
 ' columns and the other table options of CREATE TABLE, CREATE INDEX and ALTER TABLE ADD.
 ' Variables become SQLite parameters.
@@ -316,6 +316,9 @@ Friend Module Translator
                     text = String.Format("(SELECT rowid FROM sqlite_master WHERE type IN ('table','view') AND name = {0} COLLATE NOCASE UNION ALL SELECT -rowid FROM __procedures WHERE name = {0})", name)
                 Case "SERVERPROPERTY"
                     text = QuoteString(If(String.Equals(argument, "ProductVersion", StringComparison.OrdinalIgnoreCase), "14.0.1000.169", Environment.MachineName))
+                Case "FN_MY_PERMISSIONS"
+                    ' Every login signs in as the administrator here, so it holds the database permission the code asks for.
+                    text = "(SELECT 'BACKUP DATABASE' AS permission_name)"
             End Select
             If text Is Nothing Then Return Nothing
             i = close + 1

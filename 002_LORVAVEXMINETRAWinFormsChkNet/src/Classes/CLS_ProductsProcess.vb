@@ -219,7 +219,7 @@ Partial Public Class CLS_ProductsProcess
                         dr.Item("Name") = item.Name
                         dr.Item("Versión de la actualización") = GetAssemblyVersion(item.ExeFile)
                         dr.Item("Description") = item.Description
-                        dr.Item("Version-Disponible") = False
+                        dr.Item("Version-Disponible") = Not String.IsNullOrEmpty(item.Version)
                         dr.Item("Actualizar") = False
                         dr.Item("Icon") = GetImage(item.Icon)
                         dr.Item("URL") = item.URL

@@ -21,7 +21,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
 
 #Region "Variables"
 
-    Private BlnIsValid As Boolean
+    Private BlnIsValid As Boolean = True
     Private ClsBackgroundCallBack As CLS_BackgroundCallBack
     Private CtrlLoadingSplash As CTRL_LoadingSplash
     Private _mProyect As CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo
@@ -64,7 +64,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
 
 #Region "Eventos"
 
-    Private Sub ViewCardSatelitesDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ViewCardSatelitesDoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles LayoutView_prodotti_downl.DoubleClick
 
         ' The handler does nothing while BlnIsValid is False, which also blocks a second
         ' double-click during an install; this check sits outside the Try, so only runs that get

@@ -21,7 +21,7 @@ Namespace Controls
 Partial Public Class DownloadSatellitesXtraUserControl
     Inherits XtraUserControl
 
-    Private _isLoading As Boolean
+    Private _isLoading As Boolean = True
     Private _productUrl As String
     Private urldotnet As String
     Private nfoversion As String
@@ -321,7 +321,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
 
     End Function
 
-    Private Sub ProductLink_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProductLink_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RepositoryItemHyperLinkEdit4.Click
         If _isLoading Then
             _isLoading = False
             Try
@@ -344,7 +344,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
         End If
     End Sub
 
-    Private Sub ActivateLink_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ActivateLink_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RepositoryItemHyperLinkEdit2.Click
         If _isLoading Then
             _isLoading = False
             Try
@@ -391,7 +391,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
         End If
     End Sub
 
-    Private Sub UninstallLink_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub UninstallLink_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RepositoryItemHyperLinkEdit3.Click
         If _isLoading Then
             _isLoading = False
             Try

@@ -12,7 +12,9 @@ Namespace Controls
     ''' name below is one of the designer's columns, bound to a field of CLS_ProductsProcess.getProductos:
     ''' Name, Description, Icon, URL, IsExpirated (an update is waiting), the installed version
     ''' ("Versión de la actualización"), the latest version (Release_Date), the version registered
-    ''' for the project (Version), Instalado, License and ExpirationDate.
+    ''' for the project (Version), Instalado, License and ExpirationDate. A double click on a card
+    ''' installs or updates its satellite; the card's links open the product's page (URL), activate
+    ''' (the link of LayoutViewColumn_downloadable) and uninstall (of LayoutViewColumn_documento).
     ''' </summary>
     Partial Public Class DownloadSatellitesXtraUserControl
 

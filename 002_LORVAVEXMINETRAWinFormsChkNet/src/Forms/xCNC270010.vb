@@ -140,10 +140,10 @@ Namespace Forms
                 Classes.CLS_Process.PathFiles.DownloadFullFolderName = objPathFiles.DownloadFullFolderName
                 Classes.CLS_Process.PathFiles.DownloadFullFileName = objPathFiles.DownloadFullFileName
 
-                ' Keeps the path up to and including the last backslash. For example,
-                ' "C:\a\b\log.txt" gives "C:\a\b\".
-                If Not IO.Directory.Exists(objPathFiles.LogFullFileName.Substring(0, objPathFiles.LogFullFileName.LastIndexOf("\") + 1)) Then
-                    IO.Directory.CreateDirectory(objPathFiles.LogFullFileName.Substring(0, objPathFiles.LogFullFileName.LastIndexOf("\") + 1))
+                ' The folder of the log file (Path.Combine's, with the platform's separator). For
+                ' example, "C:\a\b\log.txt" gives "C:\a\b".
+                If Not IO.Directory.Exists(IO.Path.GetDirectoryName(objPathFiles.LogFullFileName)) Then
+                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(objPathFiles.LogFullFileName))
                 End If
 
                 _LogFile = objPathFiles.LogFullFileName

@@ -122,7 +122,7 @@ Namespace Forms
                 CLS_Process.StatusImageCollection = bImages
 
                 objProcess = New CLS_Process
-                dtVerifySteps = CLS_Process.FillDefaultStepsVerify()
+                dtVerifySteps = ShownSteps(CLS_Process.FillDefaultStepsVerify())
                 GridControl2.DataSource = dtVerifySteps
 
                 Dim objConfig = New CoreFoundation.Welravia.BusinessLayer.CLS_ClientConfiguration().GetConfig()
@@ -222,7 +222,7 @@ Namespace Forms
 
                 ' The update steps are built after the backup prompt, so a No answer above is
                 ' already reflected in doBackup when the step list is made.
-                dtUpdateSteps = CLS_Process.FillDefaultStepsUpdate(OnlyUpdateDlls, Me.objInstall.doBackup)
+                dtUpdateSteps = ShownSteps(CLS_Process.FillDefaultStepsUpdate(OnlyUpdateDlls, Me.objInstall.doBackup))
 
                 ' dtUpdateSteps must be bound before DownLoadFiles starts, because the
                 ' VERIFY_REQUIREMENTS_INSTALL callback selects rows from it. Before this page
@@ -645,11 +645,10 @@ Namespace Forms
                 CLS_Process.PathFiles.BackupFullFolderName = objPath.BackupFullFolderName
                 CLS_Process.PathFiles.BackupFullFileName = objPath.BackupFullFileName
 
-                ' The log folder is everything up to and including the last backslash, so
-                ' "C:\x\log\a.txt" gives "C:\x\log\". A path without a backslash yields an empty
-                ' folder name, and CreateDirectory then throws into the Catch below.
-                If Not IO.Directory.Exists(objPath.LogFullFileName.Substring(0, objPath.LogFullFileName.LastIndexOf("\") + 1)) Then
-                    IO.Directory.CreateDirectory(objPath.LogFullFileName.Substring(0, objPath.LogFullFileName.LastIndexOf("\") + 1))
+                ' The log folder is the folder of the log file, so "C:\x\log\a.txt" gives "C:\x\log"
+                ' (the path is built by Path.Combine, with the platform's separator).
+                If Not IO.Directory.Exists(IO.Path.GetDirectoryName(objPath.LogFullFileName)) Then
+                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(objPath.LogFullFileName))
                 End If
 
                 objInstall.KeepDownloadedFile = False
@@ -703,6 +702,20 @@ Namespace Forms
 #End Region
 
 #Region " Metodos Generales "
+
+        ''' <summary>
+        ''' A copy of a CLS_Process step table under the field names this wizard's grids and
+        ''' callbacks read (CurrentStep, StepDescription, Status, ProgressAmount, Message).
+        ''' </summary>
+        Private Shared Function ShownSteps(ByVal Steps As DataTable) As DataTable
+            Dim Shown As DataTable = Steps.Copy()
+            Shown.Columns(CLS_Process.ColumnNames.Tarea).ColumnName = "CurrentStep"
+            Shown.Columns(CLS_Process.ColumnNames.Proceso).ColumnName = "StepDescription"
+            Shown.Columns(CLS_Process.ColumnNames.Estatus).ColumnName = "Status"
+            Shown.Columns(CLS_Process.ColumnNames.Mensaje).ColumnName = "Message"
+            If Shown.Columns.Contains("Valor") Then Shown.Columns("Valor").ColumnName = "ProgressAmount"
+            Return Shown
+        End Function
 
         Private Sub ActualizarEstadoRegla(ByVal oProcess As StatusStep)
 

@@ -1,0 +1,177 @@
+Imports System.IO
+Imports System.Reflection
+Imports DevExpress.XtraGrid.Views.Layout
+Imports LORVAVEX.EVRERA
+Imports LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
+Imports LORVAVEX.MINETRA.WinForms.Chk_Net.Classes
+Imports LORVAVEX.MINETRA.WinForms.Chk_Net.Controls
+Imports LORVAVEX.MINETRA.WinForms.Chk_Net.Forms
+Imports Xunit
+
+''' <summary>
+''' CHK_NET's product windows over a project whose databases the schema scripts made, with the
+''' store of the web-services stand-in: the product information window (xCNC100014) the content
+''' check opens, its satellites store cards, and the update wizard.
+''' </summary>
+<Collection("SQL Server")>
+Public Class ChkNetManagerTests
+    Implements IClassFixture(Of StandInFixture)
+
+    Private ReadOnly _sql As SqlServerFixture
+    Private ReadOnly _web As StandInFixture
+
+    Public Sub New(ByVal sql As SqlServerFixture, ByVal web As StandInFixture)
+        _sql = sql
+        _web = web
+        For Each product In Directory.GetFiles(Path.Combine(web.Server.DataFolder, "products"), "*.xml")
+            File.Delete(product)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ANewVersionInTheStoreReachesItsCard()
+        Using project As New ChkNetProject(_sql, "Versions"), form As New xCNC100014 With {.Project = project.Info, .LicenseServiceProxy = New CLS_LicenseServiceProxy}
+            _web.Store("GISOIL", "2.0.0.0")
+            CLS_ProductsProcess.UpdateTableProducts(project.Info)
+            form.Show()
+            Dim store = Member(Of DownloadSatellitesXtraUserControl)(form, "DownloadSatellitesXtraUserControl1")
+            store.LoadData()
+            _web.Store("GISOIL", "2.1.0.0")
+
+            Assert.True(CLS_ProductsProcess.UpdateVersionsTableProducts(project.Info))
+            store.LoadData()
+            Dim cards = Member(Of LayoutView)(store, "LayoutView_prodotti_downl")
+            Assert.Equal("2.1.0.0", cards.GetRowCellValue(Assert.Single(Enumerable.Range(0, cards.RowCount)), "Release_Date"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheStoreShowsACardPerProductWhoseButtonsInstallActivateAndUninstall()
+        Using project As New ChkNetProject(_sql, "Store"), boxes As New MessageBoxes With {.Answer = DialogResult.Yes},
+              form As New xCNC100014 With {.Project = project.Info, .LicenseServiceProxy = New CLS_LicenseServiceProxy}
+            _web.Store("GISOIL", "2.0.0.0")
+            _web.Store("AINS", "1.0.0.0")
+            _web.Server.SetPaid("GISOIL")
+            CLS_ProductsProcess.UpdateTableProducts(project.Info)
+            form.Show()
+            GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {EventArgs.Empty})
+            Dim store = Member(Of DownloadSatellitesXtraUserControl)(form, "DownloadSatellitesXtraUserControl1")
+            store.LoadData()
+            Dim cards = Member(Of LayoutView)(store, "LayoutView_prodotti_downl")
+            Assert.Equal({"AINS", "GISOIL"}, Enumerable.Range(0, cards.RowCount).Select(Function(card) CStr(cards.GetRowCellValue(card, "Name"))))
+
+            ' Install: as an evaluation (no serial), the installer's pages follow one another to the end.
+            Dim installer = Function(d As xCNC270010) Member(Of DevExpress.XtraWizard.WizardControl)(d, "wzd")
+            Dim lastPage As Integer
+            Dialogs.WhenShown(Of xCNC250010)(Function(d) True, Sub(d) Dialogs.Click(d, "AcceptSimpleButton"))
+            Dialogs.WhenShown(Of xCNC270010)(Function(d) True, Sub(d) NextButton(installer(d)).PerformClick())
+            Dialogs.WhenShown(Of xCNC270010)(Function(d) installer(d).SelectedPageIndex = 3, Sub(d)
+                                                                                              lastPage = installer(d).SelectedPageIndex
+                                                                                              NextButton(installer(d)).PerformClick()
+                                                                                          End Sub)
+            cards.FocusedRowHandle = 1
+            Member(Of EventHandler)(cards, "DoubleClickEvent").Invoke(cards, EventArgs.Empty)
+            Assert.Equal(3, lastPage)
+
+            ' Activate asks for the satellite's serial; uninstall removes the satellite.
+            Call New CLS_SatelliteBAL().RegisterSatellite("GISOIL", "2.0.0.0")
+            Dim asked As String = Nothing
+            Dialogs.WhenShown(Of xCNC240010)(Function(d) True, Sub(d)
+                                                                asked = d.ProgramCode
+                                                                d.Close()
+                                                            End Sub)
+            ClickLink(store, 1, "LayoutViewColumn_downloadable")
+            Assert.Equal("GISOIL", asked)
+            ClickLink(store, 1, "LayoutViewColumn_documento")
+            Assert.Contains("El satelite se desinstalo correctamente.", boxes.Texts)
+            Assert.Null(New CLS_SatelliteBAL().GetSatellite("GISOIL"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheUpdateWizardChecksAPaidProductsUpdateAndStartsItsSteps()
+        Using project As New ChkNetProject(_sql, "Update"), boxes As New MessageBoxes With {.Answer = DialogResult.Yes},
+              wizard As New xCNC280010 With {.ProyectInfo = project.Info, .SatelliteName = "GISOIL", .SatelliteVersion = "2.1.0.0", .oldVersion = "2.0.0.0"}
+            _web.Store("GISOIL", "2.0.0.0")
+            _web.Store("GISOIL", "2.1.0.0")
+            _web.Server.SetPaid("GISOIL")
+            Call New CLS_SatelliteBAL().RegisterSatellite("GISOIL", "2.0.0.0")
+            Dim pages = Member(Of DevExpress.XtraWizard.WizardControl)(wizard, "WizardControl1")
+            Dim installer = Member(Of CLS_SatelliteInstaller)(wizard, "objInstall")
+            Dialogs.WhenShown(Of xCNC280010)(Function(d) True, Sub(d) NextButton(pages).PerformClick())
+            Dialogs.WhenShown(Of xCNC280010)(Function(d) pages.SelectedPageIndex = 2 AndAlso Not installer.CallBack.ThreadToRun.IsAlive, Sub(d) d.Close())
+            wizard.ShowDialog()
+
+            Dim verified = Member(Of DataTable)(wizard, "dtVerifySteps").Select("CurrentStep = " & CInt(CLS_Process.VerifySteps.Dependence))
+            Assert.Equal("Las Dependencias han sido identificadas correctamente...", Assert.Single(verified)("Message"))
+            Assert.Equal(10, Member(Of DataTable)(wizard, "dtUpdateSteps").Select("CurrentStep > 0").Length)
+        End Using
+    End Sub
+
+    ''' <summary>The Next (or Finish) button of a wizard.</summary>
+    Private Shared Function NextButton(ByVal wizard As DevExpress.XtraWizard.WizardControl) As Button
+        Return wizard.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().ElementAt(1)
+    End Function
+
+    Private Shared Function Grid(ByVal store As DownloadSatellitesXtraUserControl) As DataGridView
+        Return Member(Of DevExpress.XtraGrid.GridControl)(store, "GridControl_prodotti_downl").Controls.OfType(Of DataGridView)().Single()
+    End Function
+
+    ''' <summary>Clicks the link of a card (a row of the card view's grid) in the column of that name.</summary>
+    Private Shared Sub ClickLink(ByVal store As DownloadSatellitesXtraUserControl, ByVal card As Integer, ByVal column As String)
+        Dim cells = Grid(store)
+        Raise(cells, "OnCellContentClick", New DataGridViewCellEventArgs(cells.Columns(column).Index, card))
+    End Sub
+
+    Private Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+        control.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
+    End Sub
+
+    Friend Shared Function Member(Of T)(ByVal owner As Object, ByVal Name As String) As T
+        Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
+        Dim type = owner.GetType()
+        Do While type IsNot Nothing
+            Dim p = type.GetProperty(Name, flags)
+            If p IsNot Nothing Then Return CType(p.GetValue(owner), T)
+            Dim f = type.GetField(Name, flags)
+            If f IsNot Nothing Then Return CType(f.GetValue(owner), T)
+            type = type.BaseType
+        Loop
+        Throw New MissingMemberException(Name)
+    End Function
+
+    ''' <summary>
+    ''' A CHK_NET project whose three databases the schema scripts made and whose internal books are
+    ''' prepared; GLOBAL.CONFIG points at it, as behind the hidden configuration.
+    ''' </summary>
+    Private NotInheritable Class ChkNetProject
+        Implements IDisposable
+
+        Public ReadOnly Info As CLS_ProjectInfo
+        Private ReadOnly _previousConfig = [GLOBAL].CONFIG
+        Private ReadOnly _previousUser = [GLOBAL].gUsuario
+
+        Public Sub New(ByVal sql As SqlServerFixture, ByVal name As String)
+            Dim server = "127.0.0.1," & sql.Server.Port
+            Info = New CLS_ProjectInfo With {.Id = 7, .ConfigurationName = name, .ProjectKey = name.ToUpper(), .LicenseSerial = "LIC-1", .Exe_Version = "5.2.3",
+                .EbookServer = server, .EbookUser = "sa", .EbookPassword = "sa", .EbookDatabase = name & "B",
+                .PasswordServer = server, .PasswordUser = "sa", .PasswordPassword = "sa", .PasswordDatabase = name & "P",
+                .WelraviaServer = server, .WelraviaUser = "sa", .WelraviaPassword = "sa", .WelraviaDatabase = name & "E"}
+            sql.CreateProjectDatabase(Info.EbookDatabase, "eBook")
+            sql.CreateProjectDatabase(Info.PasswordDatabase, "Pass")
+            sql.CreateProjectDatabase(Info.WelraviaDatabase, "Welravia")
+            [GLOBAL].CONFIG = New CLS_Project().GetConnectionStringsObject(Info)
+            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.ID = 1, .Login = "ana", .Iniciales = "AR", .Nivel = 1}
+            ' Until CLS_Project.VerifyProjectDatabases makes them, the internal books are made here.
+            Call New CLS_InternalBook_StructVerification().ExecuteBookVerification()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            [GLOBAL].CONFIG = _previousConfig
+            [GLOBAL].gUsuario = _previousUser
+        End Sub
+    End Class
+
+End Class
