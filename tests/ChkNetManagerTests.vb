@@ -72,7 +72,9 @@ Public Class ChkNetManagerTests
                                                                                               NextButton(installer(d)).PerformClick()
                                                                                           End Sub)
             cards.FocusedRowHandle = 1
-            Member(Of EventHandler)(cards, "DoubleClickEvent").Invoke(cards, EventArgs.Empty)
+            Using Guard()
+                Member(Of EventHandler)(cards, "DoubleClickEvent").Invoke(cards, EventArgs.Empty)
+            End Using
             Assert.Equal(3, lastPage)
 
             ' Activate asks for the satellite's serial; uninstall removes the satellite.
@@ -102,12 +104,32 @@ Public Class ChkNetManagerTests
             Dim installer = Member(Of CLS_SatelliteInstaller)(wizard, "objInstall")
             Dialogs.WhenShown(Of xCNC280010)(Function(d) True, Sub(d) NextButton(pages).PerformClick())
             Dialogs.WhenShown(Of xCNC280010)(Function(d) pages.SelectedPageIndex = 2 AndAlso Not installer.CallBack.ThreadToRun.IsAlive, Sub(d) d.Close())
-            wizard.ShowDialog()
+            Using Guard()
+                wizard.ShowDialog()
+            End Using
 
             Dim verified = Member(Of DataTable)(wizard, "dtVerifySteps").Select("CurrentStep = " & CInt(CLS_Process.VerifySteps.Dependence))
             Assert.Equal("Las Dependencias han sido identificadas correctamente...", Assert.Single(verified)("Message"))
             Assert.Equal(10, Member(Of DataTable)(wizard, "dtUpdateSteps").Select("CurrentStep > 0").Length)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Closes, after half a minute, the installer's windows a test left open, so that a job that
+    ''' breaks fails instead of waiting.
+    ''' </summary>
+    Private Shared Function Guard() As Timer
+        Dim timer As New Timer With {.Interval = 30000}
+        AddHandler timer.Tick, AddressOf CloseInstallerWindows
+        timer.Start()
+        Return timer
+    End Function
+
+    Private Shared Sub CloseInstallerWindows(ByVal sender As Object, ByVal e As EventArgs)
+        CType(sender, Timer).Stop()
+        For Each window In Application.OpenForms.Cast(Of Form)().Where(Function(f) TypeOf f Is xCNC250010 OrElse TypeOf f Is xCNC270010 OrElse TypeOf f Is xCNC280010).ToList()
+            window.Close()
+        Next
     End Sub
 
     ''' <summary>The Next (or Finish) button of a wizard.</summary>
@@ -152,6 +174,7 @@ Public Class ChkNetManagerTests
         Public ReadOnly Info As CLS_ProjectInfo
         Private ReadOnly _previousConfig = [GLOBAL].CONFIG
         Private ReadOnly _previousUser = [GLOBAL].gUsuario
+        Private ReadOnly _previousContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
 
         Public Sub New(ByVal sql As SqlServerFixture, ByVal name As String)
             Dim server = "127.0.0.1," & sql.Server.Port
@@ -164,6 +187,9 @@ Public Class ChkNetManagerTests
             sql.CreateProjectDatabase(Info.WelraviaDatabase, "Welravia")
             [GLOBAL].CONFIG = New CLS_Project().GetConnectionStringsObject(Info)
             [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.ID = 1, .Login = "ana", .Iniciales = "AR", .Nivel = 1}
+            ' The windows' background work posts its steps to the context of the thread that made
+            ' them, which in the program is the WinForms UI thread.
+            Threading.SynchronizationContext.SetSynchronizationContext(New UiThreadContext())
             ' Until CLS_Project.VerifyProjectDatabases makes them, the internal books are made here.
             Call New CLS_InternalBook_StructVerification().ExecuteBookVerification()
         End Sub
@@ -171,6 +197,30 @@ Public Class ChkNetManagerTests
         Public Sub Dispose() Implements IDisposable.Dispose
             [GLOBAL].CONFIG = _previousConfig
             [GLOBAL].gUsuario = _previousUser
+            Threading.SynchronizationContext.SetSynchronizationContext(_previousContext)
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Runs what is posted to it on the thread that made it, through a control of that thread. (Mono's
+    ''' WindowsFormsSynchronizationContext posts through one control, made on the first thread that
+    ''' used it, and the test runner's threads change from one test collection to the next.)
+    ''' </summary>
+    Private NotInheritable Class UiThreadContext
+        Inherits Threading.SynchronizationContext
+
+        Private ReadOnly _control As New Control()
+
+        Public Sub New()
+            _control.Handle.ToInt64()
+        End Sub
+
+        Public Overrides Sub Post(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+            _control.BeginInvoke(d, state)
+        End Sub
+
+        Public Overrides Sub Send(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+            _control.Invoke(d, state)
         End Sub
     End Class
 
