@@ -102,7 +102,8 @@ Public Class ChkNetManagerTests
             Dim pages = Member(Of DevExpress.XtraWizard.WizardControl)(wizard, "WizardControl1")
             Dim installer = Member(Of CLS_SatelliteInstaller)(wizard, "objInstall")
             Dialogs.WhenShown(Of xCNC280010)(Function(d) True, Sub(d) NextButton(pages).PerformClick())
-            Dialogs.WhenShown(Of xCNC280010)(Function(d) pages.SelectedPageIndex = 2 AndAlso Not installer.CallBack.ThreadToRun.IsAlive, Sub(d) d.Close())
+            ' Mono ignores Close while a message box the steps show has the wizard disabled.
+            Dialogs.WhenShown(Of xCNC280010)(Function(d) pages.SelectedPageIndex = 2 AndAlso Not installer.CallBack.ThreadToRun.IsAlive AndAlso d.Enabled, Sub(d) d.Close())
             Using Guard()
                 wizard.ShowDialog()
             End Using
@@ -189,7 +190,9 @@ Public Class ChkNetManagerTests
             Assert.True(New CLS_Project().VerifyProjectDatabases(Info))
             [GLOBAL].CONFIG = New CLS_Project().GetConnectionStringsObject(Info)
             ' The windows' background work posts its steps to the context of the thread that made
-            ' them, which in the program is the WinForms UI thread.
+            ' them, which in the program is the WinForms UI thread. The windows made after this would
+            ' otherwise put Mono's own context, bound to an earlier test thread, in its place.
+            WindowsFormsSynchronizationContext.AutoInstall = False
             Threading.SynchronizationContext.SetSynchronizationContext(New UiThreadContext())
         End Sub
 
@@ -197,6 +200,7 @@ Public Class ChkNetManagerTests
             [GLOBAL].CONFIG = _previousConfig
             [GLOBAL].gUsuario = _previousUser
             Threading.SynchronizationContext.SetSynchronizationContext(_previousContext)
+            WindowsFormsSynchronizationContext.AutoInstall = True
         End Sub
     End Class
 
