@@ -19,7 +19,7 @@ Imports Xunit
 <Collection("SQL Server")>
 Public Class ChkNetDependencyTests
 
-    Private Const ProductsUrlSetting As String = "CHK_NETWinForms_v5_1_ProductsService_Service"
+    Friend Const ProductsUrlSetting As String = "CHK_NETWinForms_v5_1_ProductsService_Service"
     Private ReadOnly _sql As SqlServerFixture
 
     Public Sub New(ByVal sql As SqlServerFixture)
@@ -30,7 +30,7 @@ Public Class ChkNetDependencyTests
     Public Sub ASatelliteNamedByTheRulesMustBeActiveBeforeInstalling()
         Dim port As Integer = FreePort()
         Dim server As New StandInServer(port, Path.Combine(Path.GetTempPath(), "chknet-deps-" & Guid.NewGuid().ToString("N")))
-        Dim settings = CType(GetType(LORVAVEX.MINETRA.WinForms.Chk_Net.ProductsService.Service).Assembly.GetType("LORVAVEX.MINETRA.WinForms.Chk_Net.My.MySettings").GetField("defaultInstance", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+        Dim settings = ProductsSettings()
         Dim previousUrl = settings(ProductsUrlSetting)
         Dim previousConfig As CLS_Config99 = [GLOBAL].CONFIG
         Try
@@ -80,6 +80,11 @@ Public Class ChkNetDependencyTests
         Loop While report.Status = CLS_Process.StatusStepType._Waiting
         Assert.Equal(CLS_Process.VerifySteps.Dependence, report.CurrentStep)
         Return report
+    End Function
+
+    ''' <summary>002's settings, which hold the products service's URL (ProductsUrlSetting).</summary>
+    Friend Shared Function ProductsSettings() As System.Configuration.ApplicationSettingsBase
+        Return CType(GetType(LORVAVEX.MINETRA.WinForms.Chk_Net.ProductsService.Service).Assembly.GetType("LORVAVEX.MINETRA.WinForms.Chk_Net.My.MySettings").GetField("defaultInstance", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
     End Function
 
     Friend Shared Function FreePort() As Integer

@@ -85,12 +85,12 @@ Public Class ChkNetProjectTests
     <Fact>
     Public Sub ANewProjectsDatabasesGetTheirObjectsBooksAndVersionAndTakeTheStoresProducts()
         Dim server As New WebServicesStandIn.StandInServer(ChkNetDependencyTests.FreePort(), Path.Combine(Path.GetTempPath(), "chknet-new-" & Guid.NewGuid().ToString("N")))
-        Dim settings = CType(GetType(LORVAVEX.MINETRA.WinForms.Chk_Net.ProductsService.Service).Assembly.GetType("LORVAVEX.MINETRA.WinForms.Chk_Net.My.MySettings").GetField("defaultInstance", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
-        Dim previousUrl = settings("CHK_NETWinForms_v5_1_ProductsService_Service"), previousConfig = [GLOBAL].CONFIG, previousUser = [GLOBAL].gUsuario
+        Dim settings = ChkNetDependencyTests.ProductsSettings()
+        Dim previousUrl = settings(ChkNetDependencyTests.ProductsUrlSetting), previousConfig = [GLOBAL].CONFIG, previousUser = [GLOBAL].gUsuario
         Try
             File.WriteAllText(Path.Combine(server.DataFolder, "products", "GISOIL.xml"), "<Producto Nombre=""GISOIL"" Descripcion=""Campos"" Exe=""GISOIL.exe""><Version Numero=""2.0.0.0"" Fecha=""2024-01-31""/></Producto>")
             server.Start()
-            settings("CHK_NETWinForms_v5_1_ProductsService_Service") = String.Format("http://127.0.0.1:{0}/ProductsService.asmx", server.Port)
+            settings(ChkNetDependencyTests.ProductsUrlSetting) = String.Format("http://127.0.0.1:{0}/ProductsService.asmx", server.Port)
             [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.ID = 1, .Login = "ana"}
             Dim open As New LORVAVEX.EVRERA.BusinessLayer.CLS_Config99
             [GLOBAL].CONFIG = open
@@ -115,7 +115,7 @@ Public Class ChkNetProjectTests
         Finally
             [GLOBAL].CONFIG = previousConfig
             [GLOBAL].gUsuario = previousUser
-            settings("CHK_NETWinForms_v5_1_ProductsService_Service") = previousUrl
+            settings(ChkNetDependencyTests.ProductsUrlSetting) = previousUrl
             server.Stop()
             Directory.Delete(server.DataFolder, True)
         End Try

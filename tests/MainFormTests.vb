@@ -34,7 +34,7 @@ Public Class MainFormTests
         Using project As New Project(_sql, "MenuRows"), boxes As New MessageBoxes(), main As New MainForm()
             main.InitData()
 
-            Dim menu As ApplicationMenu = Member(Of ApplicationMenu)(main, "MainApplicationMenu")
+            Dim menu As ApplicationMenu = ChkNetManagerTests.Member(Of ApplicationMenu)(main, "MainApplicationMenu")
             Assert.Equal({"A. Ventas", "B. Compras", "Configuración del programa", "Cerrar"}, menu.ItemLinks.Select(Function(l) l.Caption))
             Dim ventas As BarSubItem = CType(menu.ItemLinks(0).Item, BarSubItem)
             Dim clientes As BarItemLink = Assert.Single(ventas.ItemLinks)
@@ -55,7 +55,7 @@ Public Class MainFormTests
             shortcut.Save()
             main.InitData()
 
-            Dim link As NavBarItemLink = Assert.Single(Member(Of NavBarGroup)(main, "UserShortcutNavBarGroup").ItemLinks)
+            Dim link As NavBarItemLink = Assert.Single(ChkNetManagerTests.Member(Of NavBarGroup)(main, "UserShortcutNavBarGroup").ItemLinks)
             Assert.Equal("Reporte diario", link.Caption)
             link.PerformClick()
             Assert.Equal({String.Format("El archivo: {0} no se ha localizado, verifique la configuración.", missing)}, boxes.Texts)
@@ -105,7 +105,7 @@ Public Class MainFormTests
 
             Invoke(main, "VerifyProductsSerialkey")
 
-            Dim menu As ApplicationMenu = Member(Of ApplicationMenu)(main, "MainApplicationMenu")
+            Dim menu As ApplicationMenu = ChkNetManagerTests.Member(Of ApplicationMenu)(main, "MainApplicationMenu")
             Assert.False(menu.ItemLinks(0).Item.Enabled)
             Assert.True(menu.ItemLinks(1).Item.Enabled)
             Assert.Equal({"Pulse el botón CHK_NET para configurar su tarjeta de acceso de cliente y poder usar el producto de la tienda virtual: VTA"}, boxes.Texts)
@@ -191,10 +191,6 @@ Public Class MainFormTests
             [GLOBAL].gUsuario = _previousUser
         End Sub
     End Class
-
-    Friend Shared Function Member(Of T)(ByVal main As MainForm, ByVal Name As String) As T
-        Return CType(GetType(MainForm).GetProperty(Name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(main), T)
-    End Function
 
     Friend Shared Function Invoke(ByVal main As MainForm, ByVal Name As String) As Object
         Return GetType(MainForm).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {})
