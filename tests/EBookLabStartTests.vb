@@ -167,22 +167,32 @@ Public Class EBookLabStartTests
     End Sub
 
     <Fact>
-    Public Sub TheRecalculationFillsTheComputedCellsOfTheHeaderAndTheDetailRows()
+    Public Sub ABookChosenWithF4IsRecalculatedInItsHeaderAndDetailRows()
         Dim previous As CLS_Config99 = [GLOBAL].CONFIG
         Try
             [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = _sql.CreateProjectDatabase("LabLookup", "eBook")}
             ' Template: the detail's Importe = Q*P, the header's Cantidad takes the detail's total
             ' (a detail cell of that name) and the header's Doble = T*2.
             LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
-                "INSERT INTO PLANTILLA (DESC_DOC) VALUES ('Pedidos'); INSERT INTO CONF_BLOQ (NOMBRE, CVE_DOC, TAB_ENC, TAB_DET) VALUES ('Pedidos', 1, 'Pedidos', 'PedidosDet'); " &
+                "INSERT INTO PLANTILLA (DESC_DOC) VALUES ('Pedidos'); INSERT INTO CONF_BLOQ (NOMBRE, CVE_DOC, TAB_ENC, TAB_DET, ESTATUS) VALUES ('Pedidos', 1, 'Pedidos', 'PedidosDet', 0); " &
                 "INSERT INTO PLANTILLA_CAMPOS (CVE_DOC, NOMBRE_CAMPO, SECCION, LETRA, VALOR_DEFAULT) VALUES (1, 'Cliente', 'E', NULL, NULL), (1, 'Cantidad', 'E', 'T', NULL), " &
                 "(1, 'Doble', 'E', 'W', 'T*2'), (1, 'Cantidad', 'D', 'Q', NULL), (1, 'Precio', 'D', 'P', NULL), (1, 'Importe', 'D', 'I', 'Q*P'); " &
                 "CREATE TABLE Pedidos (Id INT IDENTITY(1,1) PRIMARY KEY, Cliente NVARCHAR(50), Cantidad DECIMAL(18, 4), Doble DECIMAL(18, 4)); " &
                 "CREATE TABLE PedidosDet (Id INT IDENTITY(1,1) PRIMARY KEY, PedidosId INT NOT NULL, Cantidad DECIMAL(18, 4), Precio DECIMAL(18, 4), Importe DECIMAL(18, 4)); " &
                 "INSERT INTO Pedidos (Cliente) VALUES ('Ana'); INSERT INTO PedidosDet (PedidosId, Cantidad, Precio) VALUES (1, 2, 5), (1, 3, 10)", [GLOBAL].CONFIG.SystemConnectionString)
-            Using boxes As New MessageBoxes(), lookup As New BookLookupForm With {.BookIdParam = "1"}
+            Using boxes As New MessageBoxes(), lookup As New BookLookupForm()
                 lookup.Show()
-                Assert.Empty(boxes.Texts)
+                ' F4 on the book field, the help's row accepted, then Seleccionar, as the user picks the book.
+                Dialogs.WhenShown(Of Form)(Function(d) d.GetType().Name = "FRM_AyudaF4", Sub(d)
+                                                                                                Dim rows = d.Controls.OfType(Of DataGridView)().Single()
+                                                                                                rows.CurrentCell = rows.Rows(0).Cells(0)
+                                                                                                CType(d.AcceptButton, Button).PerformClick()
+                                                                                            End Sub)
+                Dim book = lookup.Controls.Find("txtBook", True).Single()
+                GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(book, {New KeyEventArgs(Keys.F4)})
+                Assert.Equal("Pedidos", book.Text)
+                Dialogs.Click(lookup, "btnSeleccionar")
+                Assert.Equal({"El libro seleccionado se ha actualizado."}, boxes.Texts)
             End Using
             Dim value = Function(Sql As String) CDec(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteScalar(Sql, [GLOBAL].CONFIG.SystemConnectionString))
             Assert.Equal(10D, value("SELECT Importe FROM PedidosDet WHERE Id = 1"))

@@ -67,7 +67,7 @@ Public NotInheritable Class BookLookupForm
                 Return
             End If
 
-            Dim objBook As CLS_BookInfo = (New CLS_Book).GetBook(txtBook.Tag)
+            Dim objBook As CLS_BookInfo = (New CLS_Book).GetBook(CInt(txtBook.Tag))
             strHeaderTable = objBook.HeaderTableName
             strDetailTable = objBook.DetailTableName
             intIdBookSel = txtBook.Tag
@@ -249,7 +249,7 @@ Public NotInheritable Class BookLookupForm
                     Dim intResult As Integer = SqlHelper.ExecuteNonQuery(strSQL, CONFIG.SystemConnectionString)
 
                     If Not blnDirect Then
-                        If intResult = 0 Then
+                        If intResult > 0 Then
                             MessageBox.Show(strPasoSelYActualizadoOK, strInformacion, MessageBoxButtons.OK, MessageBoxIcon.None)
                         Else
                             MessageBox.Show(strPasoSelYActualizadoError, strInformacion, MessageBoxButtons.OK, MessageBoxIcon.Error)
