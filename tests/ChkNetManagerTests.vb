@@ -114,6 +114,50 @@ Public Class ChkNetManagerTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheInstallStepsPutAPackageInTheProgramFolderAndAnUpdateReplacesItOrIsUndone()
+        Dim program = Path.Combine(Application.StartupPath, "PLANTA.exe")
+        Dim library = Path.Combine(Application.StartupPath, "Prod.PLANTA.dll")
+        Using project As New ChkNetProject(_sql, "Installs")
+            _web.Store("PLANTA", "1.0.0.0", "execlooks -f")
+            _web.Store("PLANTA", "1.1.0.0", "execlooks -f")
+            _web.Store("PLANTA", "1.2.0.0")
+            ' The steps of CLS_SatelliteInstaller's install and update, behind FindSatellite's internet check.
+            Dim steps = Function(oldVersion As String, newVersion As String, install As Boolean)
+                            Dim run As New CLS_SatelliteInstaller.CLS_Processes With {.SatelliteName = "PLANTA", .OldVersion = oldVersion, .NewVersion = newVersion,
+                                                                                      .ProyectInfo = project.Info, .ProcessToPerform = install, .KeepDownloadedFile = True}
+                            run.Initialize()
+                            run.InstalacionInfo = CLS_ProductsProcess.GetURLBySatelliteVersion("PLANTA", newVersion)
+                            Return run
+                        End Function
+            Try
+                ' On a thread of its own, as the installer runs them (the download waits for its completion event).
+                Task.Run(Sub()
+                    Dim install = steps("", "1.0.0.0", True)
+                    Assert.True(install.DownloadVersion() AndAlso install.unZipFile() AndAlso install.MoveFiles() AndAlso install.BackupDB(False) AndAlso install.ExecuteCHK())
+                    Assert.Equal({"1.0.0.0", "1.0.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+
+                    Dim update = steps("1.0.0.0", "1.1.0.0", False)
+                    Assert.True(update.DownloadVersion() AndAlso update.KillProcess() AndAlso update.BackCurrentVersion() AndAlso update.CompressBackupFiles() AndAlso
+                                update.BackupDB(False) AndAlso update.unZipFile() AndAlso update.MoveFiles() AndAlso update.ExecuteCHK())
+                    Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+
+                    ' 1.2.0.0 has no setup rule: its setup step fails and the update is undone from the backup.
+                    Dim failed = steps("1.1.0.0", "1.2.0.0", False)
+                    Assert.True(failed.DownloadVersion() AndAlso failed.KillProcess() AndAlso failed.BackCurrentVersion() AndAlso failed.CompressBackupFiles() AndAlso
+                                failed.BackupDB(False) AndAlso failed.unZipFile() AndAlso failed.MoveFiles())
+                    Assert.False(failed.ExecuteCHK())
+                    Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+                End Sub).GetAwaiter().GetResult()
+            Finally
+                Dim downloads = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Lorvavex", "Downloads", "Versions")
+                For Each leftover In {program, library}.Concat(Directory.GetFiles(downloads, "PLANTA_*")).Concat(Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads", "Backup"), "Backup_PLANTA_*"))
+                    File.Delete(leftover)
+                Next
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Closes, after half a minute, the installer's windows a test left open, so that a job that
     ''' breaks fails instead of waiting.

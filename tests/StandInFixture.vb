@@ -21,19 +21,23 @@ Public Class StandInFixture
 
     ''' <summary>
     ''' Adds a version of a product to the store (products/NAME.xml), downloadable as a zip of its
-    ''' library Prod.NAME.dll.
+    ''' library Prod.NAME.dll and its program NAME.exe, each holding the version's number; with
+    ''' setup, the version has that setup rule (Accion 2).
     ''' </summary>
-    Public Sub Store(ByVal product As String, ByVal version As String)
+    Public Sub Store(ByVal product As String, ByVal version As String, Optional ByVal setup As String = Nothing)
         Dim folder As String = Path.Combine(Server.DataFolder, product & version)
         If Not Directory.Exists(folder) Then
             Directory.CreateDirectory(folder)
             File.WriteAllText(Path.Combine(folder, "Prod." & product & ".dll"), version)
+            File.WriteAllText(Path.Combine(folder, product & ".exe"), version)
             IO.Compression.ZipFile.CreateFromDirectory(folder, folder & ".zip")
         End If
         Dim catalog As String = Path.Combine(Server.DataFolder, "products", product & ".xml")
         Dim entry As XElement = If(File.Exists(catalog), XElement.Load(catalog), New XElement("Producto", New XAttribute("Nombre", product), New XAttribute("Descripcion", product), New XAttribute("Exe", product & ".exe")))
         entry.Add(New XElement("Version", New XAttribute("Numero", version), New XAttribute("Fecha", "2024-01-31"), New XAttribute("UrlDescarga", New Uri(folder & ".zip").AbsoluteUri),
-                               New XElement("Archivo", New XAttribute("Nombre", "Prod." & product & ".dll"), New XAttribute("Reemplazar", "true"))))
+                               New XElement("Archivo", New XAttribute("Nombre", "Prod." & product & ".dll"), New XAttribute("Reemplazar", "true")),
+                               New XElement("Archivo", New XAttribute("Nombre", product & ".exe"), New XAttribute("Reemplazar", "true")),
+                               If(setup Is Nothing, Nothing, New XElement("Regla", New XAttribute("Accion", "2"), New XAttribute("Parametros", setup)))))
         entry.Save(catalog)
     End Sub
 

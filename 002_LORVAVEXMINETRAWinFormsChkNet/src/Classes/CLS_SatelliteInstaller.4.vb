@@ -38,12 +38,12 @@ Namespace Classes
 
                     End If
 
-                    Dim backupFileName As String = dv.BackupFullFileName
+                    Dim backupFileName As String = Path.Combine(dv.BackupFullFolderName, "Backup_" & Path.GetFileName(dv.BackupFullFileName))
 
                     ' If the plain backup name is taken, a date suffix is added: "x.zip" becomes
                     ' "x_yyyyMMdd.zip" with today's date.
-                    If File.Exists(dv.BackupFullFileName) Then
-                        Dim nameFile As String = dv.BackupFullFileName.Replace(".zip", String.Empty)
+                    If File.Exists(backupFileName) Then
+                        Dim nameFile As String = backupFileName.Replace(".zip", String.Empty)
                         Dim currentdate As Date = Date.Now
                         backupFileName = $"{nameFile}_{currentdate.ToString("yyyyMMdd")}.zip"
                     End If
@@ -400,8 +400,7 @@ Namespace Classes
             ''' not a deployment file.
             ''' </summary>
             Private Function IsInDeployList(ByVal fileName As String) As Boolean
-                ' Declared as Object, so EsDeployment is resolved at run time through late
-                ' binding.
+                ' Declared as Object, so Replace is resolved at run time through late binding.
                 Dim archivo As Object = InstalacionInfo.Archivos.FirstOrDefault(Function(item) item.Nombre = fileName)
 
                 If (IsNothing(archivo)) Then
@@ -409,7 +408,7 @@ Namespace Classes
                     Return False
                 Else
 
-                    Return archivo.EsDeployment
+                    Return archivo.Replace
                 End If
 
             End Function
