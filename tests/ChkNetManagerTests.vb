@@ -158,6 +158,51 @@ Public Class ChkNetManagerTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheProductStatusPageShowsEachProjectWithItsProductsLicenceGradeAndVersion()
+        Dim previousCorp = [GLOBAL].CONFIG_CORP, previousFlag = [GLOBAL].ConnectionExistsDbMinetra
+        Using project As New ChkNetProject(_sql, "Status"), boxes As New MessageBoxes(), host As New Form(), page As New UpdateProductsXtraUserControl()
+            Try
+                _sql.CreateProjectDatabase("StatusM", "DbMinetra")
+                [GLOBAL].CONFIG_CORP = New LORVAVEX.EVRERA.BusinessLayer.CLS_ConfigCorp("ConfigCorp") With {.DbMinetraServer = project.Info.EbookServer, .DbMinetraUser = "sa", .DbMinetraPassword = "sa", .DbMinetraDataBase = "StatusM"}
+                [GLOBAL].ConnectionExistsDbMinetra = LORVAVEX.CLS_ENUMERATORS.eBoolean.True
+                [GLOBAL].CONFIG.LicenseSerial = "LIC-1"
+                _web.Store("GISOIL", "2.0.0.0")
+                _web.Store("GISOIL", "2.1.0.0")
+                _web.Store("AINS", "1.0.0.0")
+                ' Two projects of the licence, and the products the store's install wrote for each.
+                Call New CLS_Project().SaveProjectsLocal(project.Info, "LIC-1")
+                Call New CLS_Project().SaveProjectsLocal(New CLS_ProjectInfo With {.Id = 8, .ConfigurationName = "Norte", .ProjectName = "Norte"}, "LIC-1")
+                Dim products As New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.InternalBooks.CLS_ProductoSatelliteBAL()
+                Dim install = Sub(projectId As Integer, name As String, version As String, days As Integer) products.SaveByNameDbMinetra(
+                    New LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks.CLS_ProductoSatelliteInfo With {.Name = name, .Description = name & " suite", .Version = version, .ExpirationDate = Date.Now.AddDays(days)}, projectId)
+                install(7, "GISOIL", "2.0.0.0", 120)
+                install(7, "AINS", "1.0.0.0", -1)
+                install(8, "GISOIL", "2.0.0.0", 30)
+                install(8, "GISOIL", "2.1.0.0", 30)
+
+                host.Controls.Add(page)
+                host.Show()
+                page.LoadDataControl()
+                Dim grid = Member(Of DevExpress.XtraGrid.GridControl)(page, "GridControl_Proyects")
+                Dim waited = Stopwatch.StartNew()
+                Do While grid.DataSource Is Nothing AndAlso waited.Elapsed.TotalSeconds < 20
+                    Application.DoEvents()
+                Loop
+                Assert.Empty(boxes.Texts)
+                Dim shown = Function(projectId As Integer) CType(grid.DataSource, DataTable).Select("ProjectId = " & projectId).Single()
+                Dim rows = Function(projectId As Integer) shown(projectId).GetChildRows("RelacionProyecto_Satelite").Select(Function(r) String.Join(" ", r("NombreCorto"), r("ProductName"), r("StatusLicense"), r("CurrentVersion")))
+                Assert.Equal({"AINS AINS suite 3 2", "GISOIL GISOIL suite 1 4"}, rows(7))
+                Assert.Equal({"GISOIL GISOIL suite 2 2"}, rows(8))
+                Assert.Equal({3, 4}, {shown(7)("StatusProduct"), shown(7)("CurrentVersionProduct")})
+                Assert.Equal({0, 2}, {shown(8)("StatusProduct"), shown(8)("CurrentVersionProduct")})
+            Finally
+                [GLOBAL].CONFIG_CORP = previousCorp
+                [GLOBAL].ConnectionExistsDbMinetra = previousFlag
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Closes, after half a minute, the installer's windows a test left open, so that a job that
     ''' breaks fails instead of waiting.

@@ -294,7 +294,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
                         ' is not re-read after RegisterSatellite.
                         objtiendasatelite.InstallationDate = objSatelliteInfo1.CreationDate
                         objtiendasatelite.ExpirationDate = objSatelliteInfo1.ExpirationDate
-                        bProductoSatelliteBal.SaveByNameDbMinetra(objtiendasatelite)
+                        bProductoSatelliteBal.SaveByNameDbMinetra(objtiendasatelite, Id)
                     End If
                 Catch ex As Exception
                     Console.WriteLine("No se pudo actualizar la tienda de descargas.")

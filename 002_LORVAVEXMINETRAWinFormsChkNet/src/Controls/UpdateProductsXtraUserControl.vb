@@ -61,7 +61,7 @@ Public Class UpdateProductsXtraUserControl
                     ' The relation name must equal the RelationName of the designer's
                     ' GridLevelNode, or the detail view shows no rows. Passing False creates no
                     ' constraints, so child rows without a matching parent do not throw.
-                    _DataSet.Relations.Add("RelacionProyecto_Satelite", TableProyectos.Columns("ProjectId"), TableProductos.Columns("ProductId"), False)
+                    _DataSet.Relations.Add("RelacionProyecto_Satelite", TableProyectos.Columns("ProjectId"), TableProductos.Columns("ProjectId"), False)
                     GridControl_Proyects.DataSource = TableProyectos
             End Select
         Catch ex As Exception

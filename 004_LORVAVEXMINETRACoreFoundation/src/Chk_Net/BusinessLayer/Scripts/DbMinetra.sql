@@ -202,6 +202,26 @@ CREATE TABLE RESULTADOPROCESODETALLE (
     Data19 NVARCHAR(MAX) NULL
 )
 
+-- 004 CLS_ProductoSatelliteBAL: the products the store installed in each project (ProjectId),
+-- with the columns of the project's book ProductosSatelite.
+IF OBJECT_ID(N'ProductosSatelite') IS NULL
+CREATE TABLE ProductosSatelite (
+    Id INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    ProjectId INT NULL,
+    Name NVARCHAR(100) NULL,
+    Version NVARCHAR(50) NULL,
+    Description NVARCHAR(500) NULL,
+    URL NVARCHAR(500) NULL,
+    ExeFile NVARCHAR(260) NULL,
+    Icon NVARCHAR(260) NULL,
+    ExpirationDate DATETIME NULL,
+    InstallationDate DATETIME NULL,
+    ProductLicense NVARCHAR(100) NULL,
+    TipoInstalacion INT NULL,
+    ProductosPorBloquear NVARCHAR(1000) NULL,
+    URLBoletin NVARCHAR(500) NULL
+)
+
 -- 010 CLS_Notificacion_DAL: notifications, their log, and the procedure that logs one.
 IF OBJECT_ID(N'ciNotificaciones') IS NULL
 CREATE TABLE ciNotificaciones (

@@ -5,12 +5,15 @@ Imports F = LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks.CL
 Namespace eBook.BusinessLayer.InternalBooks
 ''' <summary>
 ''' The products (satellites) installed in the project (book ProductosSatelite), one per name. The
-''' DbMinetra variant writes the same record into DbMinetra, where the table bears the book name.
+''' DbMinetra variants write and read the same records in DbMinetra, where the table bears the book
+''' name and gathers the products of every project.
 ''' </summary>
 Public Class CLS_ProductoSatelliteBAL
     Inherits CLS_InternalBook
 
     Public Const m_BookName As String = "ProductosSatelite"
+    ''' <summary>The project of a product in DbMinetra, which gathers every project's.</summary>
+    Private Const ProjectIdColumn As String = "ProjectId"
 
     Public Overrides ReadOnly Property BookName As String
         Get
@@ -47,14 +50,20 @@ Public Class CLS_ProductoSatelliteBAL
 
     Public Function GetProductos() As List(Of CLS_ProductoSatelliteInfo)
         Dim Result As New List(Of CLS_ProductoSatelliteInfo)
-        For Each Row As DataRow In GetProductosTable().Rows
+        For Each Row As DataRow In Rows().Rows(String.Empty).Rows
             Result.Add(GetEntityObject(Row))
         Next
         Return Result
     End Function
 
+    ''' <summary>
+    ''' The products of every project gathered in DbMinetra, as CHK_NET's product status page reads
+    ''' them: ProjectId, NombreCorto (the name), ProductName (the description), DateCreated (the
+    ''' licence's expiry) and Modulo (the installed version).
+    ''' </summary>
     Public Function GetProductosTable() As DataTable
-        Return Rows().Rows(String.Empty)
+        Return LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format("SELECT {0}, {1} AS NombreCorto, {2} AS ProductName, {3} AS DateCreated, {4} AS Modulo FROM {5} ORDER BY {0}, {1}",
+                                                        ProjectIdColumn, F.Name, F.Description, F.ExpirationDate, F.Version, m_BookName), LORVAVEX.EVRERA.[GLOBAL].CONFIG_CORP.DbMinetraConnectionString)
     End Function
 
     ''' <summary>
@@ -105,18 +114,21 @@ Public Class CLS_ProductoSatelliteBAL
     End Function
 
     ''' <summary>
-    ''' As SaveByName, in DbMinetra; needs the DbMinetra connection to be up.
+    ''' As SaveByName, in DbMinetra, among the products of the project ProjectId; needs the
+    ''' DbMinetra connection to be up.
     ''' </summary>
-    Public Function SaveByNameDbMinetra(ByVal Product As CLS_ProductoSatelliteInfo) As Integer
+    Public Function SaveByNameDbMinetra(ByVal Product As CLS_ProductoSatelliteInfo, ByVal ProjectId As Integer) As Integer
         If LORVAVEX.EVRERA.[GLOBAL].ConnectionExistsDbMinetra <> LORVAVEX.CLS_ENUMERATORS.eBoolean.True Then Throw New Exception("No hay conexión con DbMinetra.")
-        Return SaveByName(Product, Rows(), LORVAVEX.EVRERA.[GLOBAL].CONFIG_CORP.DbMinetraConnectionString, Values(Product))
+        Dim Record As Dictionary(Of String, Object) = Values(Product)
+        Record.Add(ProjectIdColumn, ProjectId)
+        Return SaveByName(Product, Rows(), LORVAVEX.EVRERA.[GLOBAL].CONFIG_CORP.DbMinetraConnectionString, Record, New SqlParameter("@project", ProjectId))
     End Function
 
-    Private Function SaveByName(ByVal Product As CLS_ProductoSatelliteInfo, ByVal Data As DataLayer.InternalBooks.CLS_BookRowsDAL, ByVal Connection As String, ByVal Record As Dictionary(Of String, Object)) As Integer
+    Private Function SaveByName(ByVal Product As CLS_ProductoSatelliteInfo, ByVal Data As DataLayer.InternalBooks.CLS_BookRowsDAL, ByVal Connection As String, ByVal Record As Dictionary(Of String, Object), Optional ByVal Project As SqlParameter = Nothing) As Integer
         If Product Is Nothing OrElse String.IsNullOrWhiteSpace(Product.Name) Then Throw New Exception("El producto no tiene nombre.")
         Dim IsLocal As Boolean = String.Equals(Connection, ConnectionString)
         Dim NameFilter As New SqlParameter("@name", Product.Name.Trim)
-        Dim Existing As DataTable = If(IsLocal, Data.Rows(F.Name & " = @name", NameFilter), Data.RowsOn(Connection, F.Name & " = @name", NameFilter))
+        Dim Existing As DataTable = If(IsLocal, Data.Rows(F.Name & " = @name", NameFilter), Data.RowsOn(Connection, F.Name & " = @name AND " & ProjectIdColumn & " = @project", NameFilter, Project))
         If Existing.Rows.Count > 0 Then
             Dim Id As Integer = CInt(Existing.Rows(0)(DataLayer.CLS_MAESTRA.KEY_COLUMN))
             If IsLocal Then Data.Change(Id, Record) Else Data.ChangeOn(Connection, Id, Record)
