@@ -409,7 +409,8 @@ Namespace Classes
                 End Property
                 Public ReadOnly Property BackupFullFileName As String
                     Get
-                        ' Named from the old version. RestoreBackup uses it only to build
+                        ' Named from the old version. The compress step writes the backup under
+                        ' this name with the prefix "Backup_"; RestoreBackup uses it only to build
                         ' ReadInfo.
                         Return Path.Combine(Me.BackupFullFolderName, String.Format("{0}_{1}.zip", Me._SatelliteName, Me._oldVersion))
                     End Get
