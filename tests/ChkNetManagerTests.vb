@@ -151,7 +151,9 @@ Public Class ChkNetManagerTests
                 End Sub).GetAwaiter().GetResult()
             Finally
                 Dim downloads = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Lorvavex", "Downloads", "Versions")
-                For Each leftover In {program, library}.Concat(Directory.GetFiles(downloads, "PLANTA_*")).Concat(Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads", "Backup"), "Backup_PLANTA_*"))
+                Dim backups = Path.Combine(Application.StartupPath, "Downloads", "Backup")
+                For Each leftover In {program, library}.Concat(If(Directory.Exists(downloads), Directory.GetFiles(downloads, "PLANTA_*"), {})).
+                                     Concat(If(Directory.Exists(backups), Directory.GetFiles(backups, "Backup_PLANTA_*"), {}))
                     File.Delete(leftover)
                 Next
             End Try
