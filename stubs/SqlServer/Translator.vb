@@ -698,28 +698,11 @@ Friend Module Translator
     ''' copies its rows (but its computed columns) into it. Its indexes and triggers are not kept.
     ''' </summary>
     Private Function Rebuild(ByVal engine As SqlEngine, ByVal table As String, ByVal change As Action(Of List(Of String))) As List(Of String)
-        Dim create = CStr(engine.ScalarSqlite("SELECT sql FROM sqlite_master WHERE type = 'table' AND name = @p0 COLLATE NOCASE", table))
-        Dim columns As New List(Of String)()
-        Dim start = create.IndexOf("("c) + 1
-        Dim depth = 0
-        Dim quote As Char = Nothing
-        For i = start To create.Length - 1
-            Dim c = create(i)
-            If quote <> Nothing Then
-                If c = quote Then quote = Nothing
-            ElseIf c = "'"c OrElse c = """"c Then
-                quote = c
-            ElseIf c = "("c Then
-                depth += 1
-            ElseIf c = ")"c AndAlso depth > 0 Then
-                depth -= 1
-            ElseIf c = ","c OrElse c = ")"c Then
-                columns.Add(create.Substring(start, i - start).Trim())
-                start = i + 1
-            End If
-        Next
-        Dim copied = String.Join(", ", columns.Select(Function(c) TSqlText.Tokenize(c)).
-                                 Where(Function(c) Not IsTableConstraint(c) AndAlso Not c.Any(Function(x) x.Is("GENERATED"))).Select(Function(c) QuoteName(c(0).Text)))
+        Dim create = TSqlText.Tokenize(CStr(engine.ScalarSqlite("SELECT sql FROM sqlite_master WHERE type = 'table' AND name = @p0 COLLATE NOCASE", table)))
+        Dim open = create.FindIndex(Function(x) x.IsSym("("))
+        Dim definitions = SplitCommas(create.Skip(open + 1).Take(Closing(create, open) - open - 1))
+        Dim copied = String.Join(", ", definitions.Where(Function(c) Not IsTableConstraint(c) AndAlso Not c.Any(Function(x) x.Is("GENERATED"))).Select(Function(c) QuoteName(c(0).Text)))
+        Dim columns = definitions.Select(Function(c) Emit(c)).ToList()
         change(columns)
         Return New List(Of String) From {
             "CREATE TABLE ""__rebuild"" (" & String.Join(", ", columns) & ")",
