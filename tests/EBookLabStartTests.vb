@@ -28,10 +28,7 @@ Public Class EBookLabStartTests
         Dim previousDesignMode As Boolean = LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode
         Dim corp As String = IO.Path.Combine(IO.Path.GetTempPath(), "ConfigCorp-" & Guid.NewGuid().ToString("N"))
         Try
-            Dim pass As String = _sql.CreateProjectDatabase("LabPass", "Pass")
-            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN, PASS, NIVELUS) VALUES ('AR', 'Ana Ruiz', 'ana', @PASS, 1)", pass,
-                                                                 New SqlParameter("@PASS", Funciones.Codifica_("s3creto")))
-            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = pass, .ProjectName = "Laboratorio",
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = _sql.PasswordDatabase("LabPass"), .ProjectName = "Laboratorio",
                                                      .WelraviaConnectionString = _sql.CreateProjectDatabase("LabWelravia", "Welravia"),
                                                      .SystemConnectionString = _sql.CreateProjectDatabase("LabSystem", "eBook")}
             Call New CLS_ClientConfiguration().Save(New CLS_WelraviaConfigurationInfo With {.ClientName = "Laboratorio Central"})
@@ -39,12 +36,7 @@ Public Class EBookLabStartTests
             [GLOBAL].gUsuario = Nothing
             LORVAVEX.MINETRA.CoreFoundation.eBook.ModFunciones.DesignMode = False
             Dim signIn As String = Nothing
-            Dialogs.WhenShown(Of xLogin)(Function(d) True, Sub(d)
-                                                              signIn = d.ProjectName
-                                                              Dialogs.Type(d, "UserTextBox", "ana")
-                                                              Dialogs.Type(d, "PasswordTextBox", "s3creto")
-                                                              Dialogs.Click(d, "AcceptButtonControl")
-                                                          End Sub)
+            Dialogs.SignInAsAna(Sub(project) signIn = project)
             ' The steps of Sub Main after the configuration is read.
             [GLOBAL].CONFIG_CORP.Read()
             [GLOBAL].ConnectionExistsDbMinetra = If(LORVAVEX.MINETRA.CoreFoundation.Corp.BusinessLayer.CLS_MinetraCorpWebService_BAL.HasConnectionDbMinetra(), LORVAVEX.CLS_ENUMERATORS.eBoolean.SI, LORVAVEX.CLS_ENUMERATORS.eBoolean.NO)

@@ -38,6 +38,14 @@ Public Class SqlServerFixture
         Return connectionString
     End Function
 
+    ''' <summary>A password database whose user "ana" (AR, Ana Ruiz, level 1) has the password "s3creto".</summary>
+    Public Function PasswordDatabase(ByVal name As String) As String
+        Dim connectionString = CreateProjectDatabase(name, "Pass")
+        LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN, PASS, NIVELUS) VALUES ('AR', 'Ana Ruiz', 'ana', @PASS, 1)", connectionString,
+                                                             New SqlParameter("@PASS", LORVAVEX.EVRERA.Funciones.Codifica_("s3creto")))
+        Return connectionString
+    End Function
+
     Public Shared Function SchemaScript(ByVal script As String) As String
         Dim coreFoundation = GetType(LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo).Assembly
         Using reader As New StreamReader(coreFoundation.GetManifestResourceStream("LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.Scripts." & script & ".sql"))

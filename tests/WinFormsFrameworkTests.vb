@@ -34,25 +34,14 @@ Public Class WinFormsFrameworkDatabaseTests
         Return connectionString
     End Function
 
-    ''' <summary>A password database whose user "ana" (level 1) has the password "s3creto".</summary>
-    Private Function PasswordDatabase(ByVal Name As String) As String
-        Return Database(Name, "Pass", "INSERT INTO USUARIO (CVEUSU, NOMBRE, LOGIN, PASS, NIVELUS) VALUES ('AR', 'Ana Ruiz', 'ana', @PASS, 1)",
-                        New SqlParameter("@PASS", Funciones.Codifica_("s3creto")))
-    End Function
-
     <Fact>
     Public Sub TheRightPasswordSignsTheUserIn()
         Dim previousConfig = [GLOBAL].CONFIG, previousUser = [GLOBAL].gUsuario
         Try
-            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = PasswordDatabase("SignIn"), .ProjectName = "Laboratorio"}
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = _sql.PasswordDatabase("SignIn"), .ProjectName = "Laboratorio"}
             [GLOBAL].gUsuario = Nothing
             Dim shownProject As String = Nothing
-            Dialogs.WhenShown(Of xLogin)(Function(d) True, Sub(d)
-                                                              shownProject = d.ProjectName
-                                                              Dialogs.Type(d, "UserTextBox", "ana")
-                                                              Dialogs.Type(d, "PasswordTextBox", "s3creto")
-                                                              Dialogs.Click(d, "AcceptButtonControl")
-                                                          End Sub)
+            Dialogs.SignInAsAna(Sub(project) shownProject = project)
             Dim user As LORVAVEX.EVRERA.Classes.CLS_USUARIO = Nothing
 
             Assert.True(New CLS_User().Login(user, Nothing, False, Nothing, String.Empty))
@@ -71,7 +60,7 @@ Public Class WinFormsFrameworkDatabaseTests
     Public Sub AWrongPasswordIsRefusedAndTheUserStaysAsHeWas()
         Dim previousConfig = [GLOBAL].CONFIG, previousUser = [GLOBAL].gUsuario
         Try
-            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = PasswordDatabase("WrongPassword")}
+            [GLOBAL].CONFIG = New CLS_Config99 With {.PassConnectionString = _sql.PasswordDatabase("WrongPassword")}
             Dim signedIn As New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.Login = "ana", .Nombre = "Sesión anterior"}
             [GLOBAL].gUsuario = signedIn
             Dim reason As String = Nothing
@@ -238,6 +227,16 @@ Friend Module Dialogs
                                    Action(shown)
                                End Sub
         timer.Start()
+    End Sub
+
+    ''' <summary>Answers the sign-in window (xLogin) as "ana" with "s3creto"; Shown gets the project it names.</summary>
+    Public Sub SignInAsAna(ByVal Shown As Action(Of String))
+        WhenShown(Of xLogin)(Function(d) True, Sub(d)
+                                                   Shown(d.ProjectName)
+                                                   Type(d, "UserTextBox", "ana")
+                                                   Type(d, "PasswordTextBox", "s3creto")
+                                                   Click(d, "AcceptButtonControl")
+                                               End Sub)
     End Sub
 
     Public Sub Type(ByVal Owner As Control, ByVal ControlName As String, ByVal Text As String)
