@@ -130,6 +130,9 @@ Public Class ChkNetManagerTests
                             run.InstalacionInfo = CLS_ProductsProcess.GetURLBySatelliteVersion("PLANTA", newVersion)
                             Return run
                         End Function
+            ' An update's steps before its setup step, in CLS_SatelliteInstaller.UpdateSatellite's order.
+            Dim beforeSetup = Function(run As CLS_SatelliteInstaller.CLS_Processes) run.DownloadVersion() AndAlso run.KillProcess() AndAlso run.BackCurrentVersion() AndAlso
+                                  run.CompressBackupFiles() AndAlso run.BackupDB(False) AndAlso run.unZipFile() AndAlso run.MoveFiles()
             Try
                 ' On a thread of its own, as the installer runs them (the download waits for its completion event).
                 Task.Run(Sub()
@@ -138,14 +141,12 @@ Public Class ChkNetManagerTests
                     Assert.Equal({"1.0.0.0", "1.0.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
 
                     Dim update = steps("1.0.0.0", "1.1.0.0", False)
-                    Assert.True(update.DownloadVersion() AndAlso update.KillProcess() AndAlso update.BackCurrentVersion() AndAlso update.CompressBackupFiles() AndAlso
-                                update.BackupDB(False) AndAlso update.unZipFile() AndAlso update.MoveFiles() AndAlso update.ExecuteCHK())
+                    Assert.True(beforeSetup(update) AndAlso update.ExecuteCHK())
                     Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
 
                     ' 1.2.0.0 has no setup rule: its setup step fails and the update is undone from the backup.
                     Dim failed = steps("1.1.0.0", "1.2.0.0", False)
-                    Assert.True(failed.DownloadVersion() AndAlso failed.KillProcess() AndAlso failed.BackCurrentVersion() AndAlso failed.CompressBackupFiles() AndAlso
-                                failed.BackupDB(False) AndAlso failed.unZipFile() AndAlso failed.MoveFiles())
+                    Assert.True(beforeSetup(failed))
                     Assert.False(failed.ExecuteCHK())
                     Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
                 End Sub).GetAwaiter().GetResult()
