@@ -134,22 +134,31 @@ Public Class ChkNetManagerTests
             Dim beforeSetup = Function(run As CLS_SatelliteInstaller.CLS_Processes) run.DownloadVersion() AndAlso run.KillProcess() AndAlso run.BackCurrentVersion() AndAlso
                                   run.CompressBackupFiles() AndAlso run.BackupDB(False) AndAlso run.unZipFile() AndAlso run.MoveFiles()
             Try
-                ' On a thread of its own, as the installer runs them (the download waits for its completion event).
-                Task.Run(Sub()
-                    Dim install = steps("", "1.0.0.0", True)
-                    Assert.True(install.DownloadVersion() AndAlso install.unZipFile() AndAlso install.MoveFiles() AndAlso install.BackupDB(False) AndAlso install.ExecuteCHK())
-                    Assert.Equal({"1.0.0.0", "1.0.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+                ' On a new thread, as the installer runs them (CLS_BackgroundCallBack.RunMethod): the download waits
+                ' for its completion event, which reaches a thread without a synchronization context.
+                Dim failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+                Dim worker As New Threading.Thread(Sub()
+                                                       Try
+                                                           Dim install = steps("", "1.0.0.0", True)
+                                                           Assert.True(install.DownloadVersion() AndAlso install.unZipFile() AndAlso install.MoveFiles() AndAlso install.BackupDB(False) AndAlso install.ExecuteCHK())
+                                                           Assert.Equal({"1.0.0.0", "1.0.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
 
-                    Dim update = steps("1.0.0.0", "1.1.0.0", False)
-                    Assert.True(beforeSetup(update) AndAlso update.ExecuteCHK())
-                    Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+                                                           Dim update = steps("1.0.0.0", "1.1.0.0", False)
+                                                           Assert.True(beforeSetup(update) AndAlso update.ExecuteCHK())
+                                                           Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
 
-                    ' 1.2.0.0 has no setup rule: its setup step fails and the update is undone from the backup.
-                    Dim failed = steps("1.1.0.0", "1.2.0.0", False)
-                    Assert.True(beforeSetup(failed))
-                    Assert.False(failed.ExecuteCHK())
-                    Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
-                End Sub).GetAwaiter().GetResult()
+                                                           ' 1.2.0.0 has no setup rule: its setup step fails and the update is undone from the backup.
+                                                           Dim failed = steps("1.1.0.0", "1.2.0.0", False)
+                                                           Assert.True(beforeSetup(failed))
+                                                           Assert.False(failed.ExecuteCHK())
+                                                           Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+                                                       Catch ex As Exception
+                                                           failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+                                                       End Try
+                                                   End Sub)
+                worker.Start()
+                worker.Join()
+                failure?.Throw()
             Finally
                 Dim downloads = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Lorvavex", "Downloads", "Versions")
                 Dim backups = Path.Combine(Application.StartupPath, "Downloads", "Backup")
