@@ -52,7 +52,7 @@ Public NotInheritable Class AccountForm
 
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         ' The dialog closes only when both fields are non-empty.
-        If SearchTextBox.Text = "" Or TitleTextBox.Text = "" Then
+        If NameTextBox.Text = "" Or CodeTextBox.Text = "" Then
             MessageBox.Show("資料庫名稱或帳號不能空白", "警告", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             Me.Close()
