@@ -107,7 +107,7 @@ Partial Public NotInheritable Class BookComparisonForm
     End Function
 
     Private Function InicializarDatosTodos(ByRef rsActividadesOrigen As DataTable) As Boolean
-        Dim sSQL As String = "SELECT * FROM " & msTableNameDestino & " WHERE OP_CODIGO = " & msTableNameOrigen
+        Dim sSQL As String = "SELECT * FROM " & msTableNameDestino & " WHERE OP_CODIGO = " & CStr(CInt(Me.SecondBookTextBox.Tag))
         Try
             rsActividadesOrigen = SqlHelper.ExecuteDatatable(sSQL, CONFIG.SystemConnectionString)
             If rsActividadesOrigen.Rows.Count = 0 Then
@@ -124,10 +124,10 @@ Partial Public NotInheritable Class BookComparisonForm
 
                         Dim cTablaTemporal As String = objBook.HeaderTableName
 
-                        Dim strSpTemp As String = "SELECT * FROM " & cTablaTemporal & " WHERE OP_CODIGO = " & ComparisonTitle
+                        Dim strSpTemp As String = "DELETE FROM " & cTablaTemporal & " WHERE OP_CODIGO = " & ComparisonTitle
 
                         Try
-                            If SqlHelper.ExecuteNonQuery(strSpTemp, CONFIG.SystemConnectionString) <> 0 Then
+                            If SqlHelper.ExecuteNonQuery(strSpTemp, CONFIG.SystemConnectionString) < 0 Then
                                 MessageBox.Show("Error en Destino Borrando Tabla.." & cTablaTemporal)
                             End If
                         Catch ex As Exception
@@ -150,7 +150,7 @@ Partial Public NotInheritable Class BookComparisonForm
     End Function
 
     Private Function IniciliazarDatos() As DataTable
-        Dim sSQL As String = "SELECT * FROM " & msTableNameDestino & " WHERE OP_CODIGO = " & msTableNameOrigen
+        Dim sSQL As String = "SELECT * FROM " & msTableNameOrigen & " WHERE OP_CODIGO = " & CStr(miOpOrigen)
         Try
             Dim rsActividadesOrigen As DataTable = SqlHelper.ExecuteDatatable(sSQL, CONFIG.SystemConnectionString)
             Dim column As DataColumn
@@ -234,6 +234,7 @@ Partial Public NotInheritable Class BookComparisonForm
 
         Catch ex As Exception
             MessageBox.Show("Error al Organizar con Datos de Respuestas de Actividades " & ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -309,7 +310,7 @@ Partial Public NotInheritable Class BookComparisonForm
             Dim sDR_SHEETS_TP As String = "'" & Replace(rsActividadesOrigen.Rows(lngX - 1)("SHEETS_TP").ToString.Trim, "'", "") & "'"
             sDR_ESTATUS = "'" & Replace(rsActividadesOrigen.Rows(lngX - 1)("ESTATUS").ToString.Trim, "'", "") & "'"
 
-            If sGrupo = 1 Or sGrupo = 2 Or sGrupo = 3 Then
+            If Val(sGrupo) = 1 Or Val(sGrupo) = 2 Or Val(sGrupo) = 3 Then
                 Gr_Col = New String(0) {}
                 Nom_Code = New String(0) {}
 
@@ -393,8 +394,8 @@ Partial Public NotInheritable Class BookComparisonForm
                 sCodCol = "'" & sDR_COD_ACT & Gr_Col(i - 1) & "'"
                 sDR_ESTATUS = "'" & sDR_COD_ACT & Gr_Col(i - 1) & " - " & Replace(sDR_DATO, "'", "") & "'"
 
-                sINSERT = "INSERT INTO " & msTableNameOrigen & " (OP_CODIGO, DR_USUARIO" & sCampos & ") VALUES (" & _
-                    CStr(miOpOrigen) & ", '" & _
+                sINSERT = "INSERT INTO " & msTableNameDestino & " (OP_CODIGO, DR_USUARIO" & sCampos & ") VALUES (" & _
+                    CStr(CInt(Me.SecondBookTextBox.Tag)) & ", '" & _
                     AppContext.UserProfile.Iniciales & "', '" & _
                     sDR_COD_ACT & "', " & _
                     sNumCol & ", " & _
@@ -416,7 +417,7 @@ Partial Public NotInheritable Class BookComparisonForm
                 sSql &= sINSERT
             Next
         Next
-        sSql = sSql & " UPDATE " & msTableNameOrigen & " SET DR_TOTAL = " & CStr(lngTotInsertados) & " WHERE OP_CODIGO = " & CStr(miOpOrigen) & "; END"
+        sSql = sSql & " UPDATE " & msTableNameDestino & " SET DR_TOTAL = " & CStr(lngTotInsertados) & " WHERE OP_CODIGO = " & CStr(CInt(Me.SecondBookTextBox.Tag)) & "; END"
         sSql &= ";"
         Try
             If SqlHelper.ExecuteNonQuery(sSql, CONFIG.SystemConnectionString) = 0 Then
@@ -476,7 +477,8 @@ Partial Public NotInheritable Class BookComparisonForm
                 sRET = objDataRow.Item("DESCRIPCION").ToString.Trim
             End If
             Return sRET
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Error al consultar Libros..." & ex.Message)
             Return String.Empty
         Finally
             Me.Cursor = Cursors.Default()
@@ -495,9 +497,9 @@ Partial Public NotInheritable Class BookComparisonForm
 
         desOpOrigen = MostrarCursor(txtsCodigo)
 
-        If txtsCodigo.Length > 0 Then
+        If desOpOrigen.Length > 0 Then
             sender.Text = txtsCodigo
-            sender.Tag = desOpOrigen
+            sender.Tag = txtsCodigo
         End If
     End Sub
 
