@@ -185,7 +185,7 @@ Public NotInheritable Class BookLookupForm
                     Dim colVarNameAux As DataColumn = New DataColumn(strColVariableCeldas)
                     dtbTPVarAux.Columns.Add(colVarNameAux)
 
-                    Dim colVarStart As DataColumn = New DataColumn(strColStart)
+                    Dim colVarStart As DataColumn = New DataColumn(strColStart, GetType(Integer))
                     dtbTPVarAux.Columns.Add(colVarStart)
 
 
@@ -197,6 +197,11 @@ Public NotInheritable Class BookLookupForm
                             intMathPos = InStr(intStart, strMatrixExpression, strVariables(intVariable - 1))
 
                             If intMathPos < intStart Then Exit Do
+
+                            If Not EsLimiteVariable(strMatrixExpression, intMathPos, strVariables(intVariable - 1).Length) Then
+                                intStart = intMathPos + 1
+                                Continue Do
+                            End If
 
                             'Agregamos un registro
                             rowVar = dtbTPVarAux.NewRow
@@ -269,6 +274,19 @@ Public NotInheritable Class BookLookupForm
         End If
 
     End Sub
+
+    Private Function EsLimiteVariable(ByVal strExpr As String, ByVal intPos As Integer, ByVal intLen As Integer) As Boolean
+        Dim chrAux As Char
+        If intPos > 1 Then
+            chrAux = strExpr.Chars(intPos - 2)
+            If Char.IsLetterOrDigit(chrAux) OrElse chrAux = "_"c Then Return False
+        End If
+        If intPos + intLen <= strExpr.Length Then
+            chrAux = strExpr.Chars(intPos + intLen - 1)
+            If Char.IsLetterOrDigit(chrAux) OrElse chrAux = "_"c Then Return False
+        End If
+        Return True
+    End Function
 
     Private Sub UpdateEncabValue(ByRef dtHeaderDependency As DataTable, ByVal blnDirect As Boolean)
         Dim rowHeader As DataRow
@@ -347,7 +365,7 @@ Public NotInheritable Class BookLookupForm
 
         strRetorno = LlamarF4Book(strCodigo)
 
-        If strCodigo.Length > 0 Then
+        If strRetorno.Length > 0 Then
             objControl.Text = strCodigo
             objControl.Tag = strRetorno
         End If
@@ -370,8 +388,9 @@ Public NotInheritable Class BookLookupForm
 
             LlamarF4Book = strRetorno
 
-        Catch
+        Catch ex As Exception
             LlamarF4Book = String.Empty
+            MessageBox.Show("Se produjo un error al obtener la información del BOOK. Detalle: " & ex.Message, strAtencion, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Cursors.Default
         End Try
