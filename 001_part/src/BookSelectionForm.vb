@@ -220,6 +220,7 @@ Partial Public NotInheritable Class BookSelectionForm
 
                         'Asigna el valor de la segunda columna de la fila en el textbox
                         SelectedNodeTextBox.Text = CStr(PreviewGrid(PreviewGrid.CurrentRowIndex, 1))
+                        SelectedNodeTextBox.Tag = CStr(PreviewGrid(PreviewGrid.CurrentRowIndex, 1))
 
                     End If    ' DE COLUMNAS EXISTENTES
 
