@@ -258,6 +258,7 @@ Partial Public NotInheritable Class DataImportForm
         Dim oDS As xEBC100013
         Dim tCrear As New DataSet(ResourceStrings.GetString(566413655))
         Dim bExisteIndice As Boolean
+        Dim bValidado As Boolean
 
 
         'Creando el bloque
@@ -320,6 +321,7 @@ Partial Public NotInheritable Class DataImportForm
             End If
 
 
+            bValidado = True
             Dim oPlantilla As New CLS_PLANTILLA With {.DESC_DOC = TableNameTextBox.Text.Trim()}
 
             Dim iNPlantilla As Integer = oPlantilla.insert()
@@ -391,6 +393,8 @@ Partial Public NotInheritable Class DataImportForm
                     End If
                 Catch ex As Exception
                     MessageBox.Show(ResourceStrings.GetString(566398087) & ex.Message, ResourceStrings.GetString(566423485), MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                    Cursor = Cursors.Default
+                    Exit Sub
                 End Try
 
             End If
@@ -511,7 +515,7 @@ Partial Public NotInheritable Class DataImportForm
             StatusBar.Panels(1).Text() = String.Empty
             Cursor = Cursors.Default
             Application.DoEvents()
-            Me.Close()
+            If bValidado Then Me.Close()
         End Try
 
     End Sub
@@ -653,6 +657,7 @@ Partial Public NotInheritable Class DataImportForm
                     End If
                 Catch ex As Exception
                     MessageBox.Show(ResourceStrings.GetString(566398087) & ex.Message, ResourceStrings.GetString(566423485), MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                    Return False
                 End Try
             End If
 
@@ -1239,7 +1244,7 @@ Partial Public NotInheritable Class DataImportForm
             Cursor = Cursors.Default
 
         Catch ex As Exception
-            MessageBox.Show(ResourceStrings.GetString(566388498) & ex.Message)
+            Throw New Exception(ResourceStrings.GetString(566388498) & ex.Message)
         Finally
             Cursor = Cursors.Default
         End Try
@@ -1269,6 +1274,8 @@ Partial Public NotInheritable Class DataImportForm
         rTable = SpreadsheetHelper.ReadSheetTable(nTabla, cPathArch)
 
 
+        ColumnCheckedList.DataSource = Nothing
+        ColumnCheckedList.Items.Clear()
         For i = 1 To rTable.Columns.Count
             ColumnCheckedList.Items.Add(rTable.Columns(i - 1).ColumnName, False)
         Next
@@ -1295,6 +1302,8 @@ Partial Public NotInheritable Class DataImportForm
         Dim bTable As DataTable = mdS.Tables(SheetListBox.SelectedIndex)
 
         With bTable
+            ColumnCheckedList.DataSource = Nothing
+            ColumnCheckedList.Items.Clear()
             For i = 1 To .Columns.Count
                 ColumnCheckedList.Items.Add(.Columns(i - 1).ColumnName, False)
             Next
