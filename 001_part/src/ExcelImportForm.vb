@@ -139,7 +139,7 @@ Partial Class ExcelImportForm
             Me.Cursor = Cursors.Default
             Return
         Catch ex As Exception
-            MessageBox.Show("Error al cargar el libro de excel: " & ex.Message)
+            Throw New Exception("Error al cargar el libro de excel: " & ex.Message)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -338,12 +338,14 @@ Partial Class ExcelImportForm
         Dim Col As String
         Dim Total_Columnas As Integer = 0
         Dim ColumnText As String = String.Empty
+        Dim includedRows As New System.Collections.Generic.List(Of Integer)
 
         Try
             Me.Cursor = Cursors.WaitCursor
             For i = 1 To CInt(Me.MappingGrid.DataSource.Count)
                 If CStr(Me.MappingGrid.Item(i - 1, 1)) = "Modificado" Then
                     Total_Columnas = Total_Columnas + 1
+                    includedRows.Add(i - 1)
                     Col = Me.MappingGrid.Item(i - 1, 2).ToString.Trim
                     Col = Col.Replace(" "c, "_"c)
                     Me.MappingGrid.Item(i - 1, 2) = Col
@@ -354,6 +356,9 @@ Partial Class ExcelImportForm
                         If ModFunciones.isReservedName(Col.Trim) Then
                             Me.MappingGrid.CurrentRowIndex = i - 1
                             Throw New Exception("El nombre de columna '" & Col.Trim & "' esta definido como reservado para el sistema, definir otro")
+                        ElseIf Not ExcelImportForm2.IsIdentifierName(Col.Trim) Then
+                            Me.MappingGrid.CurrentRowIndex = i - 1
+                            Throw New Exception("El nombre de columna '" & Col.Trim & "' contiene caracteres no permitidos, use solo letras, números y '_'")
                         Else
                             ColumnText = ColumnText & Col.Trim & ResourceStrings.a(566418609)
                         End If
@@ -367,7 +372,7 @@ Partial Class ExcelImportForm
                 For i = 1 To coma.Length - 1
                     For NextIndex As Integer = i + 1 To coma.Length - 1
                         If coma(i - 1).ToUpper = coma(NextIndex - 1).ToUpper Then
-                            Me.MappingGrid.CurrentRowIndex = i - 1
+                            Me.MappingGrid.CurrentRowIndex = includedRows(i - 1)
                             Throw New Exception("El nombre de columna '" & coma(i - 1) & "' esta definido más de una vez, verificar")
                         End If
                     Next
@@ -594,7 +599,7 @@ Partial Class ExcelImportForm
                 obj_attach.ProgramSec = ResourceStrings.a(566364235)
                 obj_attach.IdSec = idBloq_New
 
-                Dim Archivo As New FileStream(File_Info.FullName, FileMode.Open, FileAccess.Read)
+                Using Archivo As New FileStream(File_Info.FullName, FileMode.Open, FileAccess.Read)
 
                 obj_attach.FileName = Me.FileNameTextBox.Text
                 obj_attach.ContentType = File_Info.Extension
@@ -603,8 +608,8 @@ Partial Class ExcelImportForm
                 obj_attach.AttachDate = Now
                 Dim ArchivoBits(CInt(File_Info.Length) - 1) As Byte
                 Archivo.Read(ArchivoBits, 0, CInt(Archivo.Length))
-                Archivo.Close()
                 obj_attach.FileData = ArchivoBits
+                End Using
                 Dim businessAttach As New CLS_FileAttach()
                 businessAttach.Save(obj_attach)
 
@@ -686,8 +691,7 @@ Partial Class ExcelImportForm
             Importar_CNF.IncludeColumn = Incluir
             Importar_CNF.saveConf()
         Catch ex As Exception
-            MessageBox.Show(ResourceStrings.a(566365089) & ex.Message & ResourceStrings.a(566419310) & ex.StackTrace)
-            Return
+            Throw New Exception(ResourceStrings.a(566365089) & ex.Message & ResourceStrings.a(566419310) & ex.StackTrace)
         End Try
     End Sub
 
@@ -710,7 +714,7 @@ Partial Class ExcelImportForm
                 Throw New Exception(ResourceStrings.a(566364737))
             End If
             If Not SpreadsheetHelper.TryGetFileLength(Me.FileNameTextBox, Tamano) Then
-                Return
+                Throw New Exception("No se puede leer el archivo " & Me.FileNameTextBox.Text.Trim & ".")
             End If
             If Not SpreadsheetHelper.IsExcelFile(Me.FileNameTextBox.Text.Trim) Then
                 Throw New Exception(ResourceStrings.a(566387962))
@@ -872,6 +876,7 @@ Partial Class ExcelImportForm
             Me.FilePathTextBox.Tag = d1("ID Plantilla").ToString.Trim
             Me.LibroCodeBuscar = CInt(d1("Cursor").ToString.Trim)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Listado de Libros", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         Finally
             Me.Cursor = Cursors.Default
