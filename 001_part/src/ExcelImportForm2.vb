@@ -146,9 +146,9 @@ Public NotInheritable Class ExcelImportForm2
             End If
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-            ' Errors are shown and swallowed, so ValidateFilePage still moves focus to the sheet
-            ' list.
-            MessageBox.Show(ResourceStrings.a(566388498) & ex.Message)
+            ' Errors are rethrown with their message, so ValidateFilePage stops before moving focus
+            ' to the sheet list.
+            Throw New Exception(ResourceStrings.a(566388498) & ex.Message)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -354,7 +354,7 @@ Public NotInheritable Class ExcelImportForm2
     ''' <summary>
     ''' Order matters: template insert, then block insert (needs the template code), then
     ''' CreateTables (needs CVE_BLOQ), then SaveConfiguration, then the key records. Returns 0 on
-    ''' completion and also after an insert-failure message, and -1 on errors.
+    ''' completion, and -1 after an insert-failure message or on errors.
     ''' </summary>
     Private Function SaveBook(ByRef templateCode As Integer) As Integer
         Dim documentCode, blockCode As Integer
@@ -381,7 +381,7 @@ Public NotInheritable Class ExcelImportForm2
             documentCode = template.insert()
             If documentCode <= 0 Then
                 MessageBox.Show(ResourceStrings.a(566363650), ResourceStrings.a(566412730))
-                Return 0
+                Return -1
             End If
             templateCode = documentCode
             With block
@@ -392,16 +392,16 @@ Public NotInheritable Class ExcelImportForm2
             End With
             If blockCode <= 0 Then
                 MessageBox.Show(ResourceStrings.a(566363863), ResourceStrings.a(566420196), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-                Return 0
+                Return -1
             End If
             ' CreateTables reads CVE_BLOQ, so it must be assigned from the insert result before
             ' that call.
             block.CVE_BLOQ = blockCode
             result = 0
             result = Me.CreateTables(block, documentCode, columnCount, rowCount, columnIndexes, columnList, columnTypes)
-            ' Runs whatever CreateTables returned; SaveConfiguration catches and reports its own
-            ' errors.
-            Me.SaveConfiguration(blockCode, documentCode, columnIndexes)
+            ' Runs only when CreateTables succeeded; an error in SaveConfiguration ends SaveBook
+            ' with -1.
+            If result = 0 Then Me.SaveConfiguration(blockCode, documentCode, columnIndexes)
             If result = 0 Then
                 sql = String.Empty
                 keyNames = Me.keyColumnNames
@@ -457,12 +457,14 @@ Public NotInheritable Class ExcelImportForm2
         Dim nameList As String = String.Empty
         Dim keyList As String = String.Empty
         Dim keyCount As Integer = 0
+        Dim includedRows As New System.Collections.Generic.List(Of Integer)
         Try
             Me.Cursor = Cursors.WaitCursor
             rowCount = CInt(CallByName(MappingGrid.DataSource, ResourceStrings.a(566388241), CallType.Get))
             For index = 1 To rowCount
                 If CStr(MappingGrid(index - 1, 1)) = "Abrir" Then
                     includedCount += 1
+                    includedRows.Add(index - 1)
                     columnName = MappingGrid(index - 1, 2).ToString().Trim()
                     ' Spaces become underscores and the result is written back to the grid. For
                     ' example, "Saldo Final" becomes "Saldo_Final". CreateTables and
@@ -504,7 +506,7 @@ Public NotInheritable Class ExcelImportForm2
             For index = 1 To names.Length - 1
                 For other = index + 1 To names.Length - 1
                     If names(index - 1).ToUpper() = names(other - 1).ToUpper() Then
-                        MappingGrid.CurrentRowIndex = index - 1
+                        MappingGrid.CurrentRowIndex = includedRows(index - 1)
                         MessageBox.Show(ResourceStrings.a(566388436) & names(index - 1) & ResourceStrings.a(566393167), ResourceStrings.a(566412730))
                         Return False
                     End If
@@ -537,7 +539,7 @@ Public NotInheritable Class ExcelImportForm2
     ''' not checked, so a leading digit passes. An empty string returns True; callers reject empty
     ''' names first.
     ''' </summary>
-    Private Shared Function IsIdentifierName(ByVal name As String) As Boolean
+    Friend Shared Function IsIdentifierName(ByVal name As String) As Boolean
         For Each c As Char In name
             If Not (Char.IsLetterOrDigit(c) OrElse c = "_"c OrElse c = "$"c OrElse c = "#"c) Then
                 Return False
@@ -602,8 +604,8 @@ Public NotInheritable Class ExcelImportForm2
             Me.fileConfig.OriginalName = originalNames
             Me.fileConfig.saveConf()
         Catch ex As Exception
-            ' Errors are only reported; the caller continues to the key inserts.
-            MessageBox.Show(ResourceStrings.a(566393786) & ex.Message & ResourceStrings.a(566419310) & ex.StackTrace)
+            ' Errors are rethrown, so the caller stops before the key inserts.
+            Throw New Exception(ResourceStrings.a(566393786) & ex.Message & ResourceStrings.a(566419310) & ex.StackTrace)
         End Try
     End Sub
 
@@ -624,8 +626,8 @@ Public NotInheritable Class ExcelImportForm2
 
     ''' <summary>
     ''' Checks run in order: book name, existing book (rejected only when a template with that name
-    ''' is also found), file name, file length, Excel file. Each failure throws except the length
-    ''' check, which only refocuses the file box and skips loading sheets.
+    ''' is also found), file name, file length, Excel file. Each failure throws; the length check
+    ''' also refocuses the file box first.
     ''' </summary>
     Private Sub ValidateFilePage()
         Dim fileLength As Long
@@ -645,7 +647,7 @@ Public NotInheritable Class ExcelImportForm2
             End If
             If Not SpreadsheetHelper.TryGetFileLength(FileNameBox, fileLength) Then
                 FileNameBox.Focus()
-                Return
+                Throw New Exception("No se puede leer el archivo " & FileNameBox.Text.Trim() & ".")
             End If
             If Not SpreadsheetHelper.IsExcelFile(FileNameBox.Text.Trim()) Then
                 Throw New Exception(ResourceStrings.a(566387962))
@@ -1096,11 +1098,15 @@ Public NotInheritable Class ExcelImportForm2
     Private Sub PreviewPage_PageValidating(ByVal sender As Object, ByVal e As WizardPageValidatingEventArgs) Handles PreviewPage.PageValidating
         Dim templateCode As Integer
         Try
-            If e.Direction = Direction.Forward AndAlso Me.ValidateColumns() AndAlso Me.SaveBook(templateCode) >= 0 Then
-                Dim bookForm As New xEBC100013(templateCode) With {.esVirtual = True}
-                bookForm.ShowDialog()
-                bookForm.Dispose()
-                Me.Dispose()
+            If e.Direction = Direction.Forward Then
+                If Me.ValidateColumns() AndAlso Me.SaveBook(templateCode) >= 0 Then
+                    Dim bookForm As New xEBC100013(templateCode) With {.esVirtual = True}
+                    bookForm.ShowDialog()
+                    bookForm.Dispose()
+                    Me.Dispose()
+                Else
+                    e.Valid = False
+                End If
             End If
         Catch ex As Exception
             e.Valid = False
