@@ -38,9 +38,10 @@ Public NotInheritable Class FileRecord
                 SetData(CType(rInfo(ResourceStrings.a(566425664)), Byte()))
             End If
         Catch ex As Exception
-            ' Errors are shown to the user and not rethrown, so the caller gets a record with
-            ' whatever fields were set before the failure.
+            ' Errors are shown to the user and then rethrown, so the caller does not get a
+            ' partly filled record.
             MessageBox.Show(ResourceStrings.a(566425681) & ex.Message, ResourceStrings.a(566423485))
+            Throw
         End Try
 
     End Sub
