@@ -107,6 +107,9 @@ Public NotInheritable Class FolderManagerForm
             ' Must run before the node is re-added, because MoveNodes detaches the node from its
             ' old parent and a TreeNode can sit in only one collection.
             MoveNodes(movingNode, newSelect, True)
+            If movingNode.TreeView IsNot Nothing Then
+                Exit Sub
+            End If
 
             'Anade Nodo
             If newSelect Is Nothing Then
