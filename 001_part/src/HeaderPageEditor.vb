@@ -69,7 +69,7 @@ Public NotInheritable Class HeaderPageEditor
                 For Each Header As CLS_TemplateHeaderPageInfo In Me._LstHeadersPagesBValid
                     Dim CurrentHeader As CLS_TemplateHeaderPageInfo
                     CurrentHeader = Header
-                    If CurrentHeader Is Nothing Then
+                    If CurrentHeader Is Nothing OrElse CurrentHeader.Id < 0 Then
                         Continue For
                     End If
                     ' Grid row index equals Order only because the view is sorted by Orden and
@@ -235,7 +235,7 @@ Public NotInheritable Class HeaderPageEditor
 							If Me._LstHeadersPagesBValid(Ind) Is Nothing Then
 								Continue For
 							End If
-							If Me._LstHeadersPagesBValid(Ind).Order <> grdBuscar.CurrentRowIndex Then
+							If Me._LstHeadersPagesBValid(Ind).Order <> grdBuscar.CurrentRowIndex OrElse Me._LstHeadersPagesBValid(Ind).Id < 0 Then
 								Continue For
 							End If
 							' A page with a positive Id stays in the list with its Id negated, for
@@ -397,7 +397,7 @@ Public NotInheritable Class HeaderPageEditor
 				Me.Cursor = Cursors.WaitCursor
 				CurrentRowOrder = grdBuscar.CurrentRowIndex
 				' The fixed first page (row 0) is never moved down.
-				If CurrentRowOrder <= 0 Then
+				If CurrentRowOrder <= 0 OrElse CurrentRowOrder >= _TabPages.TabPages.Count - 1 Then
 					Exit Sub
 				End If
 				Dim Max As Integer = _LstHeadersPagesBValid.Count - 1
