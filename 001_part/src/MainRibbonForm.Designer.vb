@@ -171,7 +171,7 @@ Partial Class MainRibbonForm
         Me.RibbonControl.ApplicationButtonImageOptions.Image = CType(resources.GetObject("RibbonControl.ApplicationButtonImageOptions.Image"), System.Drawing.Image)
         Me.RibbonControl.ExpandCollapseItem.Id = 0
         Me.RibbonControl.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.RibbonMenu01, Me.RibbonMenu02, Me.RibbonMenu03, Me.RibbonMenu04, Me.RibbonMenu05, Me.RibbonMenu06, Me.RibbonMenu08, Me.RibbonButton07, Me.RibbonButton09, Me.RibbonButton10, Me.RibbonButton11, Me.RibbonButton12, Me.RibbonMenu13, Me.RibbonMenu14, Me.RibbonButton15, Me.RibbonButton16, Me.RibbonButton17, Me.RibbonMenu18, Me.RibbonButton19, Me.RibbonButton20, Me.RibbonButton21, Me.RibbonButton22, Me.RibbonButton23, Me.RibbonButton24, Me.RibbonButton25, Me.RibbonButton26, Me.RibbonButton27, Me.RibbonButton28, Me.RibbonButton29, Me.RibbonButton30, Me.RibbonButton31, Me.RibbonButton32, Me.RibbonButton33, Me.RibbonButton34, Me.RibbonButton35, Me.RibbonButton36, Me.RibbonButton37, Me.RibbonButton38, Me.RibbonButton39, Me.RibbonButton40, Me.RibbonButton41, Me.RibbonButton42, Me.RibbonButton43, Me.RibbonButton44, Me.RibbonButton45, Me.RibbonButton46, Me.RibbonButton47, Me.RibbonButton48, Me.RibbonButton49, Me.RibbonButton50, Me.RibbonButton51, Me.RibbonButton52, Me.RibbonButton53, Me.RibbonButton54, Me.RibbonButton55, Me.RibbonButton56, Me.RibbonButton57, Me.RibbonButton58, Me.RibbonButton59, Me.RibbonMenu60, Me.RibbonMenu61, Me.RibbonMenu62, Me.RibbonButton63, Me.RibbonButton64, Me.RibbonMenu65, Me.RibbonButton66, Me.RibbonButton67, Me.RibbonMenu68, Me.RibbonButton69, Me.RibbonButton70, Me.RibbonButton71, Me.RibbonButton72, Me.RibbonButton73, Me.RibbonButton74, Me.RibbonButton75, Me.RibbonButton76, Me.RibbonMenu77, Me.RibbonMenu78, Me.RibbonButton79, Me.RibbonButton80, Me.RibbonButton81, Me.RibbonButton82, Me.RibbonMenu83, Me.RibbonButton84, Me.RibbonButton85, Me.RibbonButton86, Me.RibbonButton87, Me.RibbonMenu88, Me.RibbonButton89, Me.RibbonButton90, Me.RibbonButton91})
-        Me.RibbonControl.MaxItemId = 148
+        Me.RibbonControl.MaxItemId = 149
         Me.RibbonControl.SearchEditItem.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Right
         Me.RibbonControl.SearchEditItem.EditWidth = 150
         Me.RibbonControl.SearchEditItem.Id = -5000
@@ -911,7 +911,7 @@ Partial Class MainRibbonForm
         'RibbonButton90
         '
         Me.RibbonButton90.Caption = "Medida de Viscosidad Cinem."
-        Me.RibbonButton90.Id = 144
+        Me.RibbonButton90.Id = 148
         Me.RibbonButton90.Name = "RibbonButton90"
         '
         'RibbonMenu61
