@@ -390,8 +390,9 @@ Public NotInheritable Class MainRibbonForm
             ' String.IsNullOrEmpty treats a missing name and an empty name the same way. A name
             ' made only of spaces passes the check and does not open the dialog.
             If String.IsNullOrEmpty(pobjClientConfig.GetConfig.ClientName) = True Then
-                Dim frm As New LORVAVEX.MINETRA.WinForms.Welravia.Forms.xESC320010
-                frm.ShowDialog()
+                Using frm As New LORVAVEX.MINETRA.WinForms.Welravia.Forms.xESC320010
+                    frm.ShowDialog()
+                End Using
             End If
 
         Catch ex As Exception

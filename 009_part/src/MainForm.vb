@@ -965,8 +965,9 @@ Public NotInheritable Class MainForm
             Me.m_WelraviaConfigurationInfo = Me.m_clientConfigurationBAL.GetConfig()
             If (String.IsNullOrEmpty(Me.m_WelraviaConfigurationInfo.ClientName) = True) Then
                 '  Launch Wizard To Migrate Client.
-                Dim xCons As New LORVAVEX.MINETRA.WinForms.Welravia.Forms.xESC320010()
-                xCons.ShowDialog()
+                Using xCons As New LORVAVEX.MINETRA.WinForms.Welravia.Forms.xESC320010()
+                    xCons.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
             Throw ex
