@@ -52,7 +52,7 @@ Public NotInheritable Class Section
             ' are integers and need no quoting.
             cSQL = _
                         "SELECT Etiq.NUMEXP_eti, Etiq.IDEB_eti, Etiq.desc_eti, Etiq.tipoetiq_eti, " + _
-                            "Etiq.posic_eti, Etiq.fecha_eti, Etiq.fondo_eti " + _
+                            "Etiq.posic_eti, Etiq.fecha_eti, Etiq.fondo_eti, Etiq.tipo_eti " + _
                         "FROM eti Etiq " + _
                         "WHERE Etiq.NUMEXP_eti = " & ExpEbook.ToString & " AND " + _
                             "Etiq.IDEB_eti = " & ExpIdeb.ToString & " AND " + _
@@ -173,7 +173,7 @@ Public NotInheritable Class Section
             cSQL1 = "DELETE FROM eti " + _
                         "WHERE NUMEXP_eti = " & mFromPage & " AND " + _
                               "IDEB_eti = " & mToPage & " AND " + _
-                              "tipo_eti = '" & Replace(mLabel, "'", "''") & "';"
+                              "tipo_eti = '" & Replace(mSummary, "'", "''") & "';"
 
             cSQL2 = "INSERT INTO eti (NUMEXP_eti, IDEB_eti, desc_eti, " + _
                         "tipo_eti, tipoetiq_eti, posic_eti, " + _
@@ -186,12 +186,12 @@ Public NotInheritable Class Section
             For i = 1 To n
                 cSQL1 = cSQL1 & cSQL2 & _
                             mFromPage & ", " & _
-                            mToPage & ", '" & Replace(mTitle, "'", "''") & "', '" & _
-                            Replace(mLabel, "'", "''") & "', '" & _
+                            mToPage & ", '" & Replace(mPaths(i - 1), "'", "''") & "', '" & _
                             Replace(mSummary, "'", "''") & "', '" & _
                             Replace(mNames(i - 1), "'", "''") & "', '" & _
                             Replace(mNotes(i - 1), "'", "''") & "', '" & _
-                            Replace(mPaths(i - 1), "'", "''") & "');"
+                            Format(mUpdated, "yyyyMMdd HH:mm:ss") & "', '" & _
+                            Replace(mLabel, "'", "''") & "');"
             Next
             SqlHelper.ExecuteNonQuery(cSQL1, CONFIG.SystemConnectionString)
         Catch ex As Exception
