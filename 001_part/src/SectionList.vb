@@ -38,7 +38,7 @@ Public NotInheritable Class SectionList
         Try
             dm.SetDataAdapter_( _
                         "SELECT Etiq.IDEB_eti, Etiq.desc_eti, " + _
-                            "Etiq.tipoetiq_eti, Etiq.posic_eti, Etiq.NUMEXP_eti " + _
+                            "Etiq.tipoetiq_eti, Etiq.posic_eti, Etiq.NUMEXP_eti, Etiq.tipo_eti " + _
                         "FROM eti Etiq " + _
                         "WHERE Etiq.tipo_eti = 'EBO';")
             dm.DataAdapter.Fill(ds, "DatosF")
@@ -53,7 +53,7 @@ Public NotInheritable Class SectionList
                     ' implicitly. A non-numeric value throws and ends the load.
                     numEric = ds.Tables("DatosF").Rows(i - 1).Item("NUMEXP_eti").ToString
                     ideb = ds.Tables("DatosF").Rows(i - 1).Item("IDEB_eti").ToString
-                    curdesc = ds.Tables("DatosF").Rows(i - 1).Item("desc_eti").ToString
+                    curdesc = ds.Tables("DatosF").Rows(i - 1).Item("tipo_eti").ToString
                     curr = New Section(numEric, ideb, curdesc)
                     elem(i - 1) = curr
                 Next
