@@ -100,9 +100,10 @@ Public Class EBookLabFormTests
         source.Columns.Add("A")
         source.Columns.Add("B")
         source.Columns.Add("C")
-        source.Rows.Add("1234", "7", "x")
-        source.Rows.Add("0.5", "", "y")
-        source.Rows.Add("", "ocho", "z")
+        source.Columns.Add("D")
+        source.Rows.Add("1234", "7", "x", "25,12,2020")
+        source.Rows.Add("0.5", "", "y", "")
+        source.Rows.Add("", "ocho", "z", "")
         Dim mapping As New DataTable("Tabla Columnas")
         For Each name In {"#", "Modificado", "Nombre columna", "Tipo de dato", "Datos Columna Excel"}
             mapping.Columns.Add(name)
@@ -110,6 +111,7 @@ Public Class EBookLabFormTests
         mapping.Rows.Add("A", "Modificado", "Saldo", "Numérico", "")
         mapping.Rows.Add("B", "Modificado", "Cantidad", "Numérico", "")
         mapping.Rows.Add("C", "Modificado", "Nota", "Texto", "anterior")
+        mapping.Rows.Add("D", "Modificado", "Entrega", LORVAVEX.EVRERA.GLOBAL.DB_DATE_VAL, "")
         Using window As New Form()
             Dim preview As New DataGrid With {.DataSource = source.DefaultView}
             Dim columns As New DataGrid With {.DataSource = mapping.DefaultView}
@@ -127,6 +129,8 @@ Public Class EBookLabFormTests
             Assert.Equal("1,234.5", CStr(mapping.Rows(0)(4)))
             Assert.Equal("FILA : 3", CStr(mapping.Rows(1)(4)))
             Assert.Equal("", CStr(mapping.Rows(2)(4)))
+            ' Dates are day, month, year.
+            Assert.Equal("0", CStr(mapping.Rows(3)(4)))
         End Using
     End Sub
 

@@ -6,7 +6,7 @@ Public Module SpreadsheetHelper
         Dim Proceso As New System.Diagnostics.Process
         Try
             dir = ByVal_File
-            dir = dir.Substring(0, InStrRev(dir, "."))
+            dir = System.IO.Path.GetDirectoryName(dir)
             Dim s As ProcessStartInfo = New ProcessStartInfo(ByVal_File)
             s.WorkingDirectory = dir
             s.Arguments = String.Empty
@@ -113,7 +113,7 @@ Public Module SpreadsheetHelper
     End Function
     Public Sub ApplyRangeUpdate(ByVal ByVal_codPlantilla As Integer, ByVal ByVal_numTime As Integer, ByVal ByVal_IsExcel97 As Boolean)
         Dim sSQL As String
-        sSQL = "Insert into timebook (id_fase, id_plantilla_tb, id_hoja, Nombre_hoja) Select 1, " & CStr(ByVal_codPlantilla) & ", " & CStr(ByVal_codPlantilla) & ", 'Hoja" & CStr(ByVal_codPlantilla) & "' from dual where not exists(Select t.id_hoja from timebook t where t.id_plantilla_tb = " & CStr(ByVal_codPlantilla) & " and t.id_hoja = " & CStr(ByVal_numTime) & ")"
+        sSQL = "Insert into timebook (id_fase, id_plantilla_tb, id_hoja, Nombre_hoja) Select 1, " & CStr(ByVal_codPlantilla) & ", " & CStr(ByVal_numTime) & ", 'Hoja" & CStr(ByVal_numTime) & "' from dual where not exists(Select t.id_hoja from timebook t where t.id_plantilla_tb = " & CStr(ByVal_codPlantilla) & " and t.id_hoja = " & CStr(ByVal_numTime) & ")"
         If ByVal_IsExcel97 Then
             sSQL = sSQL & ";Update Target_col set FLAG_EXCEL97=1 where id = " & CStr(ByVal_numTime) & " or id_hoja = " & CStr(ByVal_numTime) & " or id_time = " & CStr(ByVal_numTime) & " or (id_padre = " & CStr(ByVal_numTime) & ")"
         End If
@@ -247,7 +247,7 @@ Public Module SpreadsheetHelper
                                     Return "FILA : " & I
                                 End If
                                 Try
-                                    Rsfecha = New DateTime(CInt(year), CInt(dia), CInt(mes))
+                                    Rsfecha = New DateTime(CInt(year), CInt(mes), CInt(dia))
                                 Catch
                                     Return "FILA : " & I
                                 End Try
@@ -318,10 +318,10 @@ Public Module SpreadsheetHelper
         dlg.Filter = "Archivos de imagen (*.xls;*.xlsx)|*.xls;*.xlsx|Archivos de Excel (*.xls)|*.xls|Archivos de Excel (*.xlsx)|*.xlsx|Archivos de Word (*.doc)|*.doc|Archivos JPG (*.jpg)|*.jpg|Archivos de GIF (*.gif)|*.gif|Archivos PDF (*.pdf)|*.pdf|Archivos TXT (*.txt)|*.txt|Archivos XML (*.xml)|*.xml"
         dlg.InitialDirectory = ByVal_OrigenFolder
         dlg.FileName = ByVal_File
+        dlg.RestoreDirectory = True
         ' The dialog result is not checked. On Cancel the preset ByVal_File is returned unchanged.
         dlg.ShowDialog()
         Application.DoEvents()
-        dlg.RestoreDirectory = True
         Return dlg.FileName
     End Function
 
