@@ -338,6 +338,7 @@ Public NotInheritable Class TableScriptBuilder
             CType(ds, CLS_SQL_DATA).DataAdapter.Fill(dtExcel)
         Catch ex As Exception
             MessageBox.Show(ResourceStrings.a(566423135) & ex.TargetSite.Name.Trim() & ResourceStrings.a(566423479) & ex.Message, ResourceStrings.a(566423485), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
     Private Function isColumnLorvavex(ByVal Campo As String) As Boolean
@@ -354,16 +355,19 @@ Public NotInheritable Class TableScriptBuilder
         End Try
     End Function
     Private Sub CrearConexionOracle(ByVal Usuario As String, ByVal Contraseña As String)
+        Dim conexionOracle As OracleConnection = Nothing
         Try
-            Dim conexionOracle As New OracleConnection(_conexion_Tabla_Referencial)
+            conexionOracle = New OracleConnection(_conexion_Tabla_Referencial)
             conexionOracle.Open()
             Dim Cmd As OracleDataAdapter = New OracleDataAdapter(String.Format(ResourceStrings.a(566423088), Usuario, Contraseña), conexionOracle)
             Dim ds As DataSet = New DataSet
             Cmd.Fill(ds, ResourceStrings.a(566423113))
             Me.dtExcel = ds.Tables(0)
-            conexionOracle.Close()
         Catch ex As Exception
             MessageBox.Show(ResourceStrings.a(566423135) & ex.TargetSite.Name.Trim() & ResourceStrings.a(566423479) & ex.Message, ResourceStrings.a(566423485), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
+        Finally
+            If conexionOracle IsNot Nothing Then conexionOracle.Close()
         End Try
     End Sub
 #End Region
