@@ -872,6 +872,8 @@ Public NotInheritable Class TableEditorForm
         Catch ex As Exception
             MessageBox.Show("Error al copiar los datos." & vbCrLf & vbCrLf & "Mensaje del Sistema : " & ex.TargetSite.Name.Trim() & vbCrLf & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Not dr Is Nothing Then dr.Close()
+            If Not sqlcnn Is Nothing Then sqlcnn.Dispose()
             Me.LoadProgressBar.Visible = False
             Me.ProgressLabel.Visible = False
             Me.Cursor = Cursors.Default
@@ -902,16 +904,17 @@ Public NotInheritable Class TableEditorForm
 
     Private Sub Grid_CellReference(ByVal o As Object)
         Try
-            ' One selection window is kept for the life of the form. The selected value, source
-            ' table and relation table are set only while they are empty, so later calls keep what
-            ' earlier calls put there.
+            ' One selection window is kept for the life of the form. The selected value is taken
+            ' from the current cell on every call, and the previous call's text and checked entries
+            ' are cleared; the source table and relation table are set only while they are empty,
+            ' so later calls keep what earlier calls put there.
             If mSelectionForm Is Nothing Then
                 mSelectionForm = New BookSelectionForm
             End If
 
-            If mSelectionForm.GetSelectedValue() = String.Empty Then
-                mSelectionForm.SetSelectedValue(CStr(o.Text.Trim))
-            End If
+            mSelectionForm.SetSelectedValue(CStr(o.Text.Trim))
+            mSelectionForm.SetSelectedText(String.Empty)
+            mSelectionForm.CheckedCount = 0
 
             If mSelectionForm.GetSourceTable() Is Nothing AndAlso Not dtAyudaGrid Is Nothing Then
                 mSelectionForm.SetSourceTable(dtAyudaGrid.Copy())
