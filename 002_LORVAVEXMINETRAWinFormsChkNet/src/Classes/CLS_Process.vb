@@ -197,6 +197,7 @@ Namespace Classes
          Try
             If oldStep > 0 Then
                VerifyTable.Rows(CInt(oldStep) - 1).BeginEdit()
+               VerifyTable.Rows(CInt(oldStep) - 1).Item("Estatus") = GetImageFromCollection(CType(CInt(StatusOldStep), StatusStepType))
 
                VerifyTable.Rows(CInt(oldStep) - 1).EndEdit()
                Dim old_message As String = $"{VerifyTable.Rows(CInt(oldStep) - 1).Item("Tarea").ToString} - {VerifyTable.Rows(CInt(oldStep) - 1).Item("Proceso").ToString} - Finalizada:{Date.Now.ToLocalTime}"
@@ -285,7 +286,7 @@ Namespace Classes
       End Sub
       Public Sub AddMessageToStep(paso As StepType, ErrorMessage As String)
          ProcessTable.Rows(CInt(paso) - 1).BeginEdit()
-         ProcessTable.Rows(CInt(paso) - 1).Item("Mensaje") = $"{ProcessTable.Rows.Find(paso).Item("Mensaje").ToString} {ErrorMessage }"
+         ProcessTable.Rows(CInt(paso) - 1).Item("Mensaje") = $"{ProcessTable.Rows(CInt(paso) - 1).Item("Mensaje").ToString} {ErrorMessage }"
          ProcessTable.Rows(CInt(paso) - 1).EndEdit()
       End Sub
 
