@@ -164,13 +164,14 @@ Partial Public Class CLS_SatelliteInstaller
 
                 If Not ProjectList Is Nothing AndAlso ProjectList.Count > 0 Then
                     Dim ProjectDB As New CLS_Project()
+                    backupSize = 0
                     For Each ProjectInfo As CLS_SatelliteInstaller.CLS_ProjectInfo In ProjectList
                         ' Switches the global connection to each project so the size is measured
                         ' on that database; CONFIG stays on the last project afterwards.
                         PROCNASA.[GLOBAL].CONFIG = ProjectDB.GetConnectionStringsObject(ProjectInfo)
 
-                        ' Adds to the existing backupSize, while the single-project branch assigns
-                        ' it.
+                        ' Sums the project sizes into backupSize, while the single-project branch
+                        ' assigns it.
                         If ProjectInfo.DoBackup Then _
                             backupSize += CLS_ProductsProcess.CheckSizeBackupDB()
                     Next
