@@ -26,9 +26,9 @@ Namespace Classes
             If File.Exists(Path.Combine(Application.StartupPath, "ListProducts.xml")) Then
                 Dim customerList As List(Of SateliteInfo)
                 Dim ser As XmlSerializer = New XmlSerializer(GetType(List(Of SateliteInfo)))
-                Dim r As StreamReader = New StreamReader(Path.Combine(Application.StartupPath, "ListProducts.xml"))
-                customerList = CType(ser.Deserialize(r), List(Of SateliteInfo))
-                r.Close()
+                Using r As StreamReader = New StreamReader(Path.Combine(Application.StartupPath, "ListProducts.xml"))
+                    customerList = CType(ser.Deserialize(r), List(Of SateliteInfo))
+                End Using
                 Return customerList
             End If
             Return Nothing
