@@ -97,33 +97,30 @@ Partial Public Class CLS_ProductsProcess
 
             'PROGRAMS	
             sb_Sx.AppendLine("USE [" & strDatabase.Replace("]", "]]") & "]")
-            sb_Sx.AppendLine("SELECT * ")
+            sb_Sx.AppendLine("SELECT F.size * 8 / 1024 ")
             sb_Sx.AppendLine("FROM sysfiles F ")
             sb_Sx.AppendFormat("WHERE   name = '{0}' ", strDatabase.Replace("'", "''"))
             sb_Sx.AppendLine("ORDER BY F.fileid")
-            sb_Sx.AppendLine("GO")
             Dim mdfSize As Integer = Convert.ToInt32(DataAccess.SqlHelper.ExecuteScalar(sb_Sx.ToString(), CONFIG.SystemConnectionString))
 
 
             ' BBVV
-            Dim sb_SxPassport As New StringBuilder("USE [" & strDatabase.Replace("]", "]]") & "]")
+            Dim sb_SxPassport As New StringBuilder("USE [" & strBBVV.Replace("]", "]]") & "]")
             sb_SxPassport.AppendLine()
-            sb_SxPassport.AppendLine("SELECT * ")
+            sb_SxPassport.AppendLine("SELECT F.size * 8 / 1024 ")
             sb_SxPassport.AppendLine("FROM sysfiles F ")
             sb_SxPassport.AppendFormat("WHERE   name = '{0}' ", strBBVV.Replace("'", "''"))
             sb_SxPassport.AppendLine("ORDER BY F.fileid")
-            sb_SxPassport.AppendLine("GO")
-            Dim mdfPasaporteSize As Integer = Convert.ToInt32(DataAccess.SqlHelper.ExecuteScalar(sb_SxPassport.ToString(), CONFIG.SystemConnectionString))
+            Dim mdfPasaporteSize As Integer = Convert.ToInt32(DataAccess.SqlHelper.ExecuteScalar(sb_SxPassport.ToString(), CONFIG.PassConnectionString))
 
             'BBVV Personal studen
-            Dim sb_SxStudenPassport As New StringBuilder("USE [" & strDatabase.Replace("]", "]]") & "]")
+            Dim sb_SxStudenPassport As New StringBuilder("USE [" & strStudentBBVV.Replace("]", "]]") & "]")
             sb_SxStudenPassport.AppendLine()
-            sb_SxStudenPassport.AppendLine("SELECT * ")
+            sb_SxStudenPassport.AppendLine("SELECT F.size * 8 / 1024 ")
             sb_SxStudenPassport.AppendLine("FROM sysfiles F ")
             sb_SxStudenPassport.AppendFormat("WHERE   name = '{0}' ", strStudentBBVV.Replace("'", "''"))
             sb_SxStudenPassport.AppendLine("ORDER BY F.fileid")
-            sb_SxStudenPassport.AppendLine("GO")
-            Dim mdfStudenPassportSize As Integer = Convert.ToInt32(DataAccess.SqlHelper.ExecuteScalar(sb_SxStudenPassport.ToString(), CONFIG.SystemConnectionString))
+            Dim mdfStudenPassportSize As Integer = Convert.ToInt32(DataAccess.SqlHelper.ExecuteScalar(sb_SxStudenPassport.ToString(), CONFIG.WelraviaConnectionString))
 
             Return mdfSize + mdfPasaporteSize + mdfStudenPassportSize
         Catch ex As Exception
@@ -266,9 +263,9 @@ Partial Public Class CLS_ProductsProcess
                 ' below.
                 Dim bytes As Byte() = System.Convert.FromBase64String(str)
 
-                Using ms As New System.IO.MemoryStream(bytes, 0, bytes.Length)
-                    Return System.Drawing.Image.FromStream(ms, True)
-                End Using
+                ' The stream stays open for the lifetime of the image, as GDI+ requires.
+                Dim ms As New System.IO.MemoryStream(bytes, 0, bytes.Length)
+                Return System.Drawing.Image.FromStream(ms, True)
             End If
         Catch ex As Exception
             Throw New Exception(String.Format("Error al obtnener los iconos. Error:{0}", ex.Message))
@@ -509,14 +506,14 @@ Partial Public Class CLS_ProductsProcess
             ' then returns False, so no file is removed.
             Dim currentGlobalVersion As String = FileVersionInfo.GetVersionInfo(IO.Path.Combine(Application.StartupPath, "chk_netcore")).FileVersion
 
-            Dim currentGlobalInstalacion As CLS_InstalacionInfo = GetURLBySatelliteVersion("CHK_NET", currentGlobalVersion)
+            Dim currentGlobalInstalacion As CLS_InstalacionInfo = GetInstalacionStrict("CHK_NET", currentGlobalVersion)
 
             Dim currentGlobalArchivos As CLS_ArchivoInfo() = If(currentGlobalInstalacion Is Nothing OrElse currentGlobalInstalacion.Archivos Is Nothing OrElse currentGlobalInstalacion.Archivos.Count <= 0, Nothing, currentGlobalInstalacion.Archivos)
 
             Dim newArchivos As CLS_ArchivoInfo() = Nothing
 
             If Not String.IsNullOrWhiteSpace(newVersion) Then
-                Dim newInstalacion As CLS_InstalacionInfo = GetURLBySatelliteVersion(programCode, newVersion)
+                Dim newInstalacion As CLS_InstalacionInfo = GetInstalacionStrict(programCode, newVersion)
 
                 newArchivos = If(newInstalacion Is Nothing OrElse newInstalacion.Archivos Is Nothing OrElse newInstalacion.Archivos.Count <= 0, Nothing, newInstalacion.Archivos)
             End If
@@ -543,7 +540,7 @@ Partial Public Class CLS_ProductsProcess
                 Dim currentFileExe As String = IO.Path.Combine(Application.StartupPath, String.Format("{0}.exe", program.ProgramCode))
                 ' Products with no exe in the startup folder add nothing to the keep list.
                 Dim currentVersion As String = If(IO.File.Exists(currentFileExe), FileVersionInfo.GetVersionInfo(currentFileExe).FileVersion, Nothing)
-                Dim currentInstall As CLS_InstalacionInfo = If(currentVersion Is Nothing, Nothing, GetURLBySatelliteVersion(program.ProgramCode, currentVersion))
+                Dim currentInstall As CLS_InstalacionInfo = If(currentVersion Is Nothing, Nothing, GetInstalacionStrict(program.ProgramCode, currentVersion))
                 Dim currentArchs As CLS_ArchivoInfo() = If(currentInstall IsNot Nothing AndAlso currentInstall.Archivos IsNot Nothing AndAlso currentInstall.Archivos.Count > 0, currentInstall.Archivos, Nothing)
 
                 If currentArchs IsNot Nothing Then
@@ -582,6 +579,15 @@ Partial Public Class CLS_ProductsProcess
         Catch
             Return False
         End Try
+    End Function
+
+    Private Shared Function GetInstalacionStrict(Satellite As String, Version As String) As CLS_InstalacionInfo
+        Using ws As New Service()
+            ws.AuthSoapHdValue = New AuthSoapHd
+            ws.AuthSoapHdValue.UserName = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt(UserName)
+            ws.AuthSoapHdValue.Password = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt(Pass)
+            Return ws.GetInstalacion(Satellite, Version)
+        End Using
     End Function
 
     Private Shared Function IsInsideFolder(baseFolder As String, filePath As String) As Boolean
