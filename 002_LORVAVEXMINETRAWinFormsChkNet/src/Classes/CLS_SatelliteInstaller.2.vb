@@ -57,8 +57,6 @@ Partial Public Class CLS_SatelliteInstaller
 
             If Not Me.doBackup Then
                 runBackup = False
-            Else
-                runBackup = True
             End If
 
             ' BackupDB is called even when runBackup is False, and a False result stops the
@@ -133,8 +131,6 @@ Partial Public Class CLS_SatelliteInstaller
 
             If Not Me.doBackup Then
                 runBackup = False
-            Else
-                runBackup = True
             End If
 
             OK = installerProc.BackupDB(runBackup)
