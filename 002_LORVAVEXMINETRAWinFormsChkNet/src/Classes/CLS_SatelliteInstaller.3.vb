@@ -95,6 +95,7 @@ Namespace Classes
                             CallBack = New CLS_BackgroundCallBack()
                             CallBack.RunMethod(New Threading.Thread(Sub()
                                                                     End Sub))
+                            Return DownloadSatellites
 
                         End If
                     End If
@@ -129,7 +130,7 @@ Namespace Classes
                     Else
                         If Not String.IsNullOrEmpty(InstalacionInfo.Boletin) Then
                             CallBack.FireEvent(New CLS_BackgroundResponseInfo With {.StepCustom = "MostrarBoletin", .StrValue = SatelliteName,
-                                                                                    .MssgGral = String.Format("El satélite {0} {1} tiene informacion relacionada a la versión. Oprima Detalles para conocerla.", labelMessages.SolicitarSoporte, InstalacionInfo.Boletin),
+                                                                                    .MssgGral = String.Format("El satélite {0} {1} tiene informacion relacionada a la versión. Oprima Detalles para conocerla.", SatelliteName, InstalacionInfo.Boletin),
                                                                                     .BoolValue = Not String.IsNullOrEmpty(InstalacionInfo.URLBoletin)})
                         End If
                         objStatusStep.Status = CLS_Process.StatusStepType._Completed
@@ -170,13 +171,16 @@ Namespace Classes
                         If File.Exists(objPathFiles.DownloadFullFileName) Then
                             File.Delete(objPathFiles.DownloadFullFileName)
                         End If
-                        Dim MyWebClient As New WebClient()
+                        Using MyWebClient As New WebClient()
                         AddHandler MyWebClient.DownloadProgressChanged, AddressOf MainWebCliente_DownloadProgressChanged
                         AddHandler MyWebClient.DownloadFileCompleted, AddressOf MainWebCliente_DownloadFileCompleted
                         Dim myCredential As New NetworkCredential("DOWNLOAD_USER", "DOWNLOAD_PASSWORD")
                         MyWebClient.Credentials = myCredential
                         MyWebClient.DownloadFileAsync(New Uri(Me.InstalacionInfo.URLDescarga), objPathFiles.DownloadFullFileName)
                         threadEvent.Wait()
+                        RemoveHandler MyWebClient.DownloadProgressChanged, AddressOf MainWebCliente_DownloadProgressChanged
+                        RemoveHandler MyWebClient.DownloadFileCompleted, AddressOf MainWebCliente_DownloadFileCompleted
+                        End Using
 
                     End If
                     Try
