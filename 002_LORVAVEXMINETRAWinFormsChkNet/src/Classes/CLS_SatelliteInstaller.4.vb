@@ -159,8 +159,8 @@ Namespace Classes
                         Dim connections As CLS_Config99 = project.GetConnectionStringsObject(ProyectInfo)
                         Dim canBackup As Boolean = project.BackupCanBeDone(ProyectInfo.PasswordServer, ProyectInfo.PasswordUser, ProyectInfo.PasswordPassword, ProyectInfo.EbookDatabase, ProyectInfo.PasswordDatabase, ProyectInfo.WelraviaDatabase)
 
-                        ' When BackupCanBeDone returns False, no backup is made, but the step
-                        ' still completes with the success message.
+                        ' When BackupCanBeDone returns False, no backup is made and the step
+                        ' completes with the no-backup notice below.
                         If canBackup Then
 
                             CurrentStep.ProgressAmount = 20
@@ -168,6 +168,8 @@ Namespace Classes
                             SetProgressStatus(CurrentStep, Nothing)
 
                             project.BackupProject(connections)
+                        Else
+                            DoBackup = False
                         End If
 
                     End If
