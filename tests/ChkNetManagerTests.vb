@@ -122,6 +122,7 @@ Public Class ChkNetManagerTests
             _web.Store("PLANTA", "1.0.0.0", "execlooks -f")
             _web.Store("PLANTA", "1.1.0.0", "execlooks -f")
             _web.Store("PLANTA", "1.2.0.0")
+            _web.Store("PLANTA", "1.3.0.0", "ChkNetCommand.exe -v")
             ' The steps of CLS_SatelliteInstaller's install and update, behind FindSatellite's internet check.
             Dim steps = Function(oldVersion As String, newVersion As String, install As Boolean)
                             Dim run As New CLS_SatelliteInstaller.CLS_Processes With {.SatelliteName = "PLANTA", .OldVersion = oldVersion, .NewVersion = newVersion,
@@ -152,6 +153,11 @@ Public Class ChkNetManagerTests
                                                            Assert.True(beforeSetup(failed))
                                                            Assert.False(failed.ExecuteCHK())
                                                            Assert.Equal({"1.1.0.0", "1.1.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+
+                                                           ' 1.3.0.0's setup rule is the project command tool, which verifies the project's databases.
+                                                           Dim verified = steps("1.1.0.0", "1.3.0.0", False)
+                                                           Assert.True(beforeSetup(verified) AndAlso verified.ExecuteCHK())
+                                                           Assert.Equal({"1.3.0.0", "1.3.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
                                                        Catch ex As Exception
                                                            failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
                                                        End Try

@@ -89,11 +89,11 @@ Partial Public Class CLS_SatelliteInstaller
                 'Busqueda de los parámetros del ejecutable
                 For Each oRegla As ProductsService.CLS_ReglaInfo In InstalacionInfo.Reglas
                     If oRegla.Accion = 2 Then
-                        ' Keeps the text up to "exe" plus one more character: "Tool.exe -u x"
-                        ' gives IndexOf 5, +4 = 9, so "Tool.exe " with its trailing space.
-                        ' Parametros needs at least one character after "exe" or Substring throws
-                        ' and the step fails.
-                        strCommand = oRegla.Parametros.Substring(0, oRegla.Parametros.IndexOf("exe") + 4)
+                        ' Keeps the text up to and including "exe": "Tool.exe -u x"
+                        ' gives IndexOf 5, +3 = 8, so "Tool.exe".
+                        ' Parametros without "exe" gives its first two characters, so the
+                        ' tool is not found and the step fails.
+                        strCommand = oRegla.Parametros.Substring(0, oRegla.Parametros.IndexOf("exe") + 3)
 
                         'Execlooks
                         If oRegla.Parametros.Trim.Equals("execlooks -f") Then
@@ -170,6 +170,7 @@ Partial Public Class CLS_SatelliteInstaller
                                             _task = Task.Factory.StartNew(Sub()
                                                                               While Not _cancelTokenSource.Token.IsCancellationRequested
                                                                                   Try
+                                                                                      If ProcessExec.HasExited Then ConnectProgressPipe()
                                                                                   Catch
                                                                                   End Try
                                                                               End While
