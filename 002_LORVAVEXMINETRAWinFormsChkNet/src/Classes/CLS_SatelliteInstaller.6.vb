@@ -37,8 +37,8 @@ Namespace Classes
                     For Each item In lastFilesModules
                         If item.Name.Contains("lorvavex") Then
                             Dim sName As String = item.Name.Substring(0, item.Name.IndexOf("lorvavex"))
-                            If mLast.Count > 0 AndAlso mLast.Any(Function(c) c.Contains(sName)) Then
-                                Dim sLastFileName As String = mLast.First(Function(x) x.Contains(sName))
+                            If mLast.Count > 0 AndAlso mLast.Any(Function(c) c.StartsWith(sName & "lorvavex")) Then
+                                Dim sLastFileName As String = mLast.First(Function(x) x.StartsWith(sName & "lorvavex"))
                                 ' Version compares numerically, so 1.10 beats 1.2. A name whose
                                 ' remainder is not a valid version throws, which is reported
                                 ' below.
@@ -238,7 +238,7 @@ Namespace Classes
                     ' GetFiles does not recurse, so only top-level files go back. Delete(True)
                     ' below removes anything left, including subfolders.
                     Dim files = backupPath.GetFiles
-                    Dim fileProcessAmount = files.Count / 100
+                    Dim fileProcessAmount = 100 / files.Count
 
                     Dim progressAmount As Double = 0
 
@@ -344,6 +344,7 @@ Namespace Classes
                 Private _SatelliteName As String
                 Private _oldVersion As String
                 Private _newVersion As String
+                Private ReadOnly _logStamp As String = Now.ToString("_MMddyyyy_HHmmss")
 
                 ''' <summary>
                 ''' Initializes a new instance of the CLS_PathFiles class.
@@ -359,10 +360,10 @@ Namespace Classes
 
                 Public ReadOnly Property LogFullFileName As String
                     Get
-                        ' Recomputed on every read from the current time, so calls in different
-                        ' seconds get different file names. The date part begins with "_", giving
+                        ' The time part is fixed when this instance is created, so every read
+                        ' gets the same file name. The date part begins with "_", giving
                         ' a double underscore after the version.
-                        Return Path.Combine(Me.MainPath, FolderName.Downloads, String.Format("{0}_{1}_{2}_{3}.txt", "lorvavex_log", Me._SatelliteName, Me._newVersion, Now.ToString("_MMddyyyy_HHmmss")))
+                        Return Path.Combine(Me.MainPath, FolderName.Downloads, String.Format("{0}_{1}_{2}_{3}.txt", "lorvavex_log", Me._SatelliteName, Me._newVersion, Me._logStamp))
                     End Get
                 End Property
 
