@@ -57,14 +57,14 @@ Namespace Classes
                 Process.CallBack = CallBack
                 If Not Process.CheckConnection Then Exit Sub
                 If Not Process.DiskPermission Then Exit Sub
-                ' Exceptions from any check are swallowed, and the remaining checks are skipped.
+                ' An exception from any check is passed to the caller.
                 If Not (If(ListProjectInfo Is Nothing, Process.DiskSpace(Nothing), Process.DiskSpace(ListProjectInfo))) Then Exit Sub
 
                 If Not Process.BackupPermission(ListProjectInfo) Then Exit Sub
 
             Catch ex As Exception
                 'wrapper Exception
-                Return
+                Throw
             End Try
         End Sub
 
@@ -104,9 +104,10 @@ Namespace Classes
                 If Not Process.MoveFiles() Then Exit Sub
                 If Not KeepDownloadedFile Then Process.DeleteZip()
             Catch ex As Exception
-                ' Failures are only written to the console. No error is posted through the
-                ' callback, so DownloadSatellites still reports completion.
+                ' Failures are written to the console and posted through the callback as an
+                ' error before DownloadSatellites reports completion.
                 Console.WriteLine(String.Format("Error {0} al descargar satelite", ex.Message))
+                If CallBack IsNot Nothing Then PostCallbackString(CallBack, CLS_ProductIDs.ProgressERROR, ex.Message)
             End Try
         End Sub
 
@@ -191,6 +192,7 @@ Namespace Classes
                 Next
             Catch ex As Exception
                 Console.WriteLine(String.Format("Error {0} al actualizar satelites", ex.Message))
+                If CallBack IsNot Nothing Then PostCallbackString(CallBack, CLS_ProductIDs.ProgressERROR, ex.Message)
             End Try
         End Sub
 
@@ -255,6 +257,7 @@ Namespace Classes
 
 
         Public Sub VerifyRequirementInstall(Optional ByVal ListProjectInfo As List(Of CLS_ProjectInfo) = Nothing)
+            Me.VerifyComplete = False
             Try
                 Dim Process As CLS_Processes
                 Process = New CLS_Processes
@@ -281,8 +284,8 @@ Namespace Classes
                         ' SatelliteName and SatelliteVersion must be set before this call.
                         Value = Process.CheckRulesDependencia(SatelliteName, SatelliteVersion)
                         If Not Value Then Exit Sub
-                        ' This is only ever set to True here, so a True from an earlier run stays
-                        ' after a later run fails.
+                        ' It is cleared at the start of each run, so it is True only when this
+                        ' run passes.
                         Me.VerifyComplete = Value
                     End If
                 End If
