@@ -78,8 +78,8 @@ Public Class Funciones
         Dim items As ImageComboBoxItem() = Nothing
 
         Try
-            ' Each item's value equals its image index, from 0 to 3.
-            items = New ImageComboBoxItem() {New ImageComboBoxItem("Operación Exitosa", 0, 0), New ImageComboBoxItem("Descargando...", 1, 1), New ImageComboBoxItem("Se produjo un error", 2, 2), New ImageComboBoxItem("En Proceso...", 3, 3)}
+            ' Each item's value is its StatusProcess number; image indexes run from 0 to 3.
+            items = New ImageComboBoxItem() {New ImageComboBoxItem("Operación Exitosa", CInt(StatusProcess.Success), 0), New ImageComboBoxItem("Descargando...", CInt(StatusProcess.Downloading), 1), New ImageComboBoxItem("Se produjo un error", CInt(StatusProcess.Fail), 2), New ImageComboBoxItem("En Proceso...", CInt(StatusProcess.Processing), 3)}
         Catch ex As Exception
             ' On failure a warning is shown and Nothing is returned instead of an exception.
             MessageBox.Show(String.Format("Error al obtener la lista del estado de los procesos. {0}", ex.Message), "Ups!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
