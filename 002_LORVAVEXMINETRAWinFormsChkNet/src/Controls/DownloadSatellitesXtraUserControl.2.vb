@@ -136,7 +136,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
                     strRevPdf = CStr(lvwListaSatelites.GetFocusedRowCellValue(layFieldPdfRev))
 
                     ''// Compara otras versiones del satélite
-                    enmResult = String.Equals(strRevAssembly, objSatelliteInfo.Version)
+                    enmResult = objSatelliteInfo IsNot Nothing AndAlso String.Equals(strRevAssembly, objSatelliteInfo.Version)
 
                     ' OnlyUpdateDlls is True only when the grid revision string equals the web
                     ' service version exactly, so "2.0" against "2.0.0" still triggers a full
