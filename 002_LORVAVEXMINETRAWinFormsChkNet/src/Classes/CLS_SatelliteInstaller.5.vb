@@ -154,6 +154,7 @@ Partial Public Class CLS_SatelliteInstaller
                                     ProcessExec.StartInfo.UseShellExecute = False
                                     ProcessExec.StartInfo.RedirectStandardOutput = True
                                     ProcessExec.Start()
+                                    ProcessExec.BeginOutputReadLine()
                                     Dim _cancelTokenSource As CancellationTokenSource = New CancellationTokenSource
                                     Dim _task As Task
                                     Dim _lastMessage As String

@@ -98,7 +98,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
             vnet = _verifyDotNET(tmpdir, _componentDownloader)
             version_app = CLS_ProductsProcess.GetAssemblyVersion("MINETRA.CHK.EXE")
 
-            If New Version(CStr(IIf(String.IsNullOrEmpty(version_app), "5.0.0.0", version_app.Trim))) < vnet Then
+            If New Version(If(String.IsNullOrEmpty(version_app), "5.0.0.0", version_app.Trim)) < vnet Then
                 _componentDownloader.FireEvent(
                     New CLS_BackgroundResponseInfo With {.StepCustom = "PROGRESS",
                                             .MssgGral = "Actualizando la version de .net instalada",
@@ -121,11 +121,12 @@ Partial Public Class DownloadSatellitesXtraUserControl
                         End If
 
                         'esto descarga el archivo dedde el web
-                        Dim wcDownloader As New WebClient()
+                        Using wcDownloader As New WebClient()
 
                         'Con credenciales, para restringir el acceso a este archivo
                         wcDownloader.Credentials = New NetworkCredential("<updater-user>", "<updater-password>")
                         wcDownloader.DownloadFile(New Uri(urldotnet), filename)
+                        End Using
                         descargado = True
 
                     Catch
@@ -227,11 +228,12 @@ Partial Public Class DownloadSatellitesXtraUserControl
                     End If
 
                     'esto descarga el archivo dedde el web
-                    Dim wcDownloader As New WebClient()
+                    Using wcDownloader As New WebClient()
 
                     'Con credenciales, para restringir el acceso a este archivo
                     wcDownloader.Credentials = New NetworkCredential("<updater-user>", "<updater-password>")
                     wcDownloader.DownloadFile(New Uri(nfoversion), filename)
+                    End Using
 
                     done_the_job = True
 
@@ -245,7 +247,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
             Return New Version(version)
 
         Catch ex As Exception
-            Throw New Exception(String.Format("Error al intentarcorregir la version de .net a instalar.{0}{0}", ex.Message))
+            Throw New Exception(String.Format("Error al intentarcorregir la version de .net a instalar.{0}{0}{1}", Environment.NewLine, ex.Message))
         End Try
     End Function
     Private Sub _showDetail()
@@ -260,7 +262,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
 
             p.StartInfo = pdi
             p.StartInfo.UseShellExecute = False
-            p.StartInfo.RedirectStandardOutput = True
+            p.StartInfo.RedirectStandardOutput = False
             p.Start()
         End Using
     End Sub
