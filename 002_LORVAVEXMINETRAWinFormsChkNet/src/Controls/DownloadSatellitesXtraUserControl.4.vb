@@ -129,7 +129,7 @@ Namespace Controls
                 End If
                 '</Portable>
             Catch ex As Exception
-                MessageBox.Show(String.Format(String.Format("TRACKNET ha tenido el singuiente error: {0}", ex.Message)))
+                MessageBox.Show(String.Format("TRACKNET ha tenido el singuiente error: {0}", ex.Message))
             End Try
         End Sub
 
@@ -189,16 +189,15 @@ Namespace Controls
                                                     LayoutView1.SetRowCellValue(i, clnExpirationDate, String.Format("Vencimiento: {0}", localSatelliteObject.ExpirationDate.ToShortDateString))
 
                                                 End If
-                                                ' When both strings match, parsing is skipped. The
-                                                ' Version constructor throws on an empty or
-                                                ' non-numeric string, and that ends the whole pass
-                                                ' in the catch below.
+                                                ' When both strings match, parsing is skipped. An
+                                                ' empty or non-numeric version string is not
+                                                ' compared, and the row keeps its flag.
                                                 If String.Compare(LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString.Trim, LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName).ToString.Trim, True) <> 0 Then
-                                                    Dim localVersion As New Version(LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName).ToString().Trim)
-                                                    Dim lastVersion As New Version(LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString().Trim)
+                                                    Dim localVersion As Version = Nothing
+                                                    Dim lastVersion As Version = Nothing
                                                     ' Versions compare by number, not as text. Installed
                                                     ' "1.9" is older than latest "1.10".
-                                                    If localVersion < lastVersion Then
+                                                    If Version.TryParse(LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName).ToString().Trim, localVersion) AndAlso Version.TryParse(LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString().Trim, lastVersion) AndAlso localVersion < lastVersion Then
                                                         LayoutView1.SetRowCellValue(i, clnCalendar, True)
                                                     End If
                                                 End If
@@ -228,9 +227,9 @@ Namespace Controls
                             ' Parsing is skipped when the two versions match as text or when
                             ' either one is empty.
                             If Not (String.Compare(LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString.Trim, LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName).ToString.Trim, True) = 0 OrElse LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString = String.Empty OrElse Not LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName) <> String.Empty) Then
-                                Dim localVersion As New Version(LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName).ToString.Trim)
-                                Dim lastVersion As New Version(LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString.Trim)
-                                If localVersion < lastVersion Then
+                                Dim localVersion As Version = Nothing
+                                Dim lastVersion As Version = Nothing
+                                If Version.TryParse(LayoutView1.GetDataRow(i).Item(clnInstalledVersion.FieldName).ToString.Trim, localVersion) AndAlso Version.TryParse(LayoutView1.GetDataRow(i).Item(clnLastestVersion.FieldName).ToString.Trim, lastVersion) AndAlso localVersion < lastVersion Then
                                     LayoutView1.SetRowCellValue(i, clnCalendar, True)
                                 End If
                             End If
