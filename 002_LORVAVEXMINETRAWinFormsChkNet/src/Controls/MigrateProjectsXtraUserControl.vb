@@ -443,7 +443,7 @@ Public Class MigrateProjectsXtraUserControl
                 dtImportProjects = dtProjects.Clone
             End If
 
-            Me.fileProcessCount = Me.dtProjects.Select("IMPORT_STATUS=1").Length
+            Me.fileProcessCount = Me.dtProjects.Select(String.Format("IMPORT_STATUS={0}", True)).Length
 
             If Me.dtProjects IsNot Nothing AndAlso Me.dtProjects.Rows.Count > 0 Then
                 Dim server As String
@@ -522,7 +522,6 @@ Public Class MigrateProjectsXtraUserControl
                                     If proyexist.Length > 0 Then
                                         proyexist(0)("STATUSPROJECT") = STATUS_PROJECT_EXIST
                                     End If
-                                    cont2 += 1
 
                                 Else
 
@@ -606,7 +605,7 @@ Public Class MigrateProjectsXtraUserControl
                         Catch ex As Exception
                             With stat
                                 .Status = Funciones.StatusProcess.Fail
-                                .Index = i
+                                .Index = cont2
                                 ' Rounds the partial progress up to a whole unit, e.g. 1.4 becomes
                                 ' 2.
                                 .Progress = Math.Ceiling(.Progress)
@@ -641,6 +640,7 @@ Public Class MigrateProjectsXtraUserControl
                     .ProjectId = CInt(Me.projectId)
                     .MessageError = String.Format("Nombre del Proyecto: {0}", ex.Message)
                 End With
+                sender.FireEvent(New CLS_BackgroundResponseInfo With {.StepCustom = STEP_ERROR_GET_PROJECTS, .StrValue = stat.MessageError})
             End If
 
 
@@ -711,6 +711,9 @@ Public Class MigrateProjectsXtraUserControl
 
                 Case STEP_CLEAR_PROJECTS
 
+                    ctrlSplashDownload.Hide()
+                    EnableControls(True)
+
                 Case STEP_FIN
 
                     ctrlSplashDownload.Hide()
@@ -773,7 +776,7 @@ Public Class MigrateProjectsXtraUserControl
                 ' Groups match on both IDGROUP and GROUPNAME. The central groups are searched
                 ' first, and groups queued from earlier projects in this run only when the central
                 ' table has no match.
-                filter = String.Format("IDGROUP={0} AND GROUPNAME='{1}'", row("IDGROUP"), row("GROUPNAME"))
+                filter = String.Format("IDGROUP={0} AND GROUPNAME='{1}'", row("IDGROUP"), row("GROUPNAME").ToString().Replace("'", "''"))
 
                 Dim rows As DataRow() = Me.dtGroups.Select(filter)
                 If rows.Length = 0 Then rows = Me.dtImportGroups.Select(filter)
@@ -928,7 +931,7 @@ Public Class MigrateProjectsXtraUserControl
                     ' The incoming USERNAME is lowercased before it is compared and before it is
                     ' queued. The central value is compared as stored.
                     row("USERNAME") = row("USERNAME").ToString().ToLower()
-                    filter = String.Format("LOGIN='{0}'", row("LOGIN"))
+                    filter = String.Format("LOGIN='{0}'", row("LOGIN").ToString().Replace("'", "''"))
 
                     rows = Me.dtUsers.Select(filter)
                     If rows.Length = 0 Then rows = Me.dtImportUsers.Select(filter)
@@ -1318,7 +1321,7 @@ Public Class MigrateProjectsXtraUserControl
                                     Else
                                         Dim asso1 As DataRow() = dtImportGroups.Select(dtAssociat)
                                         If asso1.Length > 0 Then
-                                            If asso1(0)("DbMinetra_CLASS") > 0 Then
+                                            If asso1(0)("DbMinetra_CLASS") IsNot DBNull.Value AndAlso asso1(0)("DbMinetra_CLASS") > 0 Then
 
                                                 task.GroupId = CInt(asso1(0)("DbMinetra_CLASS"))
                                             End If
@@ -1340,7 +1343,7 @@ Public Class MigrateProjectsXtraUserControl
                                     Else
                                         Dim asso1 As DataRow() = dtImportPuestos.Select(dtAssociats)
                                         If asso1.Length > 0 Then
-                                            If asso1(0)("DbMinetra_CLASS") > 0 Then
+                                            If asso1(0)("DbMinetra_CLASS") IsNot DBNull.Value AndAlso asso1(0)("DbMinetra_CLASS") > 0 Then
                                                 task.Puesto = CInt(asso1(0)("DbMinetra_CLASS"))
                                             End If
                                         Else
