@@ -400,7 +400,7 @@ Namespace Forms
                                           "INSTALAR MICROSOFT SQL SERVER COMPACT EDITION {3}"
                     End If
 
-                    LabelControl3.Text = String.Format(strMsgVerificar, SatelliteName)
+                    LabelControl3.Text = String.Format(strMsgVerificar, SatelliteName, String.Empty, String.Empty, String.Empty)
                 End If
 
                 ' LocalLogPath is only set once DownLoadFiles runs; until then File.Exists returns
@@ -567,7 +567,7 @@ Namespace Forms
 
                         If Not response.Response.StrValue.Contains("Proceso cancelado") AndAlso Not CancelProcess Then
 
-                            MessageBox.Show(response.Response.MssgGral, gGral_Titulo, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            MessageBox.Show(If(String.IsNullOrEmpty(response.Response.MssgGral), response.Response.StrValue, response.Response.MssgGral), gGral_Titulo, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                             CType(WizardPage1, BaseWizardPage).AllowCancel = False
 
