@@ -43,7 +43,7 @@ Public Class xCNC290010
             ' are not tags, so they are still there for the replacements below.
             oValue = Regex.Replace(oValue, "<[^>]*>", String.Empty)
             Dim Comment As String
-            Comment = oValue.ToString.Replace("<p align=""justify"">", "").Replace("</p>", vbCrLf).Replace("&nbsp;", Chr(145))
+            Comment = oValue.ToString.Replace("<p align=""justify"">", "").Replace("</p>", vbCrLf).Replace("&nbsp;", " ")
             Comment = Comment.Replace("<b>", "").Replace("</b>", "")
             Comment = Comment.Replace("<ul>", "").Replace("</ul>", vbCrLf)
             Comment = Comment.Replace("<li>", "").Replace("</li>", vbCrLf)
