@@ -453,10 +453,12 @@ Public Partial Class xCNC300010
             If adminUser.ID > 0 Then
                 Me.XtraCreateSuperUserUserControl.License = Me.LicenseInfo.SerialKey
                 Me.XtraCreateSuperUserUserControl.CreateUser()
+                ' Finish is raised only when SaveRootUser returned a positive ID, so the wizard
+                ' moves on only in that case.
+                backgroundCallBack.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = BackgroundDoWorkFinish})
+            Else
+                backgroundCallBack.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = BackgroundDoWorkError, .StrValue = String.Format(My.Resources.strWinFormsSetUpAssistantFormCrearSuperUsuarioMensajeError, adminUser.ID)})
             End If
-            ' Finish is raised whether or not SaveRootUser returned a positive ID, so the wizard
-            ' moves on in both cases.
-            backgroundCallBack.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = BackgroundDoWorkFinish})
         Catch ex As Exception
             If Not backgroundCallBack.CancellationPending Then
                 backgroundCallBack.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = BackgroundDoWorkError, .StrValue = String.Format(My.Resources.strWinFormsSetUpAssistantFormMensajeFormatoErrorServidorBasesDeDatos, ex.Message)})
