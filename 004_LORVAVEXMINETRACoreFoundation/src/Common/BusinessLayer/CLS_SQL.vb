@@ -14,14 +14,18 @@ Public Class CLS_SQL
     End Function
 
     ''' <summary>
-    ''' Compares only the first Environment.MachineName.Length characters of the server name,
-    ''' ignoring case. Machine "PC01" and server "pc01\SQLEXPRESS" give "pc01", so the result is
+    ''' Compares the first Environment.MachineName.Length characters of the server name, ignoring
+    ''' case, when the server name ends there or continues with "\" and an instance name.
+    ''' Machine "PC01" and server "pc01\SQLEXPRESS" give "pc01", so the result is
     ''' True.
     ''' </summary>
     Public Shared Function MachineIsDatabaseServer(ByVal Server As String, ByVal UserName As String, ByVal Password As String, ByVal Database As String) As Boolean
         Dim machine As String = Environment.MachineName
         Dim dbserver As String = PROCNASA.DataAccess.SQL.SQLFunctions.GetSQLServerName(Server, UserName, Password, Database)
         If dbserver.Length >= machine.Length Then
+            If dbserver.Length > machine.Length AndAlso dbserver.Chars(machine.Length) <> "\"c Then
+                Return False
+            End If
             dbserver = dbserver.Substring(0, machine.Length)
         Else
             ' A server name shorter than the machine name can never match, so it returns False
