@@ -114,6 +114,7 @@ Namespace DORVOVIK.BusinessLayer
                         ' raised.
                         If CLS_Email.IsValidEmailAddress(.Email) AndAlso .UseMail Then
                             CLS_Email.SendNotificationEmail(WelraviaConfigurationInfo.SmtpServer, WelraviaConfigurationInfo.SmtpPort, WelraviaConfigurationInfo.SmtpLogin, WelraviaConfigurationInfo.SmtpPass, WelraviaConfigurationInfo.SmtpSSL, WelraviaConfigurationInfo.SmtpLogin, .Email, FlagInfo.ScheduleCode, FlagInfo.Asunto, FlagInfo.Message, FlagInfo.InitialDate, FlagInfo.FinalDate, FlagInfo.Ubicacion)
+                            Return True
                         End If
                     End If
                 End With
@@ -230,6 +231,7 @@ Namespace DORVOVIK.BusinessLayer
 
             Try
                 CLS_Email.SendEmailMessage(SmtpServer, CInt(SmtpPort), SmtpLogin, SmtpPass, StrFrom, DisplayNameFrom, StrTo, StrSubject, StrMessage, HighPriority, UseHTML, AttachFileList, EnableSSL)
+                Return True
             Catch ex As Exception
                 Throw New Exception(ex.Message)
             End Try
