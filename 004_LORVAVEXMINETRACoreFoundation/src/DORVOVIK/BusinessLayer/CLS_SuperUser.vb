@@ -106,7 +106,7 @@ Public Class CLS_SuperUser
 
             'Create a new user.
             UserInfo = New CLS_SuperUserInfo
-            UserInfo.Id = 1
+            UserInfo.Id = 0
             UserInfo.ChiefId = 1
             UserInfo.Code = String.Empty
             UserInfo.Days = "1111111"
