@@ -29,6 +29,8 @@ Namespace DORVOVIK.EntityObjects
                         Return "Correo electrónico"
                     Case 1
                         Return "Aviso en horario"
+                    Case 2
+                        Return "Mensaje"
                     Case Else
                         Return "Desconocido"
                 End Select
