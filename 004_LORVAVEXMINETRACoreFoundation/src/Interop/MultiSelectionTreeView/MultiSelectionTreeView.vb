@@ -34,11 +34,16 @@ Namespace Global.Interop.MultiSelectionTreeView
     As Int32
     End Function
 
+    <DllImport("user32.dll")> _
+    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) _
+    As Int32
+    End Function
+
     ''' <summary>
     ''' Extended styles belong to the native window, so they can only be sent once a handle exists.
     ''' </summary>
     Private Sub Tree_HandleCreated(ByVal sender As Object, ByVal e As EventArgs)
-      SendMessage(Me.Handle, CODE.TVM_SETEXTENDEDSTYLE, New IntPtr(CODE.TVS_EX_DOUBLEBUFFER), [String].Empty)
+      SendMessage(Me.Handle, CODE.TVM_SETEXTENDEDSTYLE, New IntPtr(CODE.TVS_EX_DOUBLEBUFFER), New IntPtr(CODE.TVS_EX_DOUBLEBUFFER))
     End Sub
 
     #End Region
