@@ -46,9 +46,9 @@ Namespace MinetraUpdaterCore.Classes
             Dim modulesInFolder = New DirectoryInfo(installationPath) _
                 .GetFiles(searchPattern:="*.dll")
             Dim modulesJson = New CheckUpdateProductsFile().GetModulesList()
-            ' If no product matches moduleName, m is Nothing and reading m.Name on the next line
-            ' throws.
+            ' If no product matches moduleName, m is Nothing and the function returns Nothing.
             Dim m = modulesJson.Find(Function(x) String.Equals(x.Name, moduleName, StringComparison.OrdinalIgnoreCase))
+            If m Is Nothing Then Return Nothing
             ' The DLL's existence is not checked; GetVersionInfo throws FileNotFoundException if
             ' it is missing.
             Dim fileInfo = FileVersionInfo.GetVersionInfo(New FileInfo(Path.Combine(installationPath, $"{m.Name}.dll")).FullName)
