@@ -7,11 +7,12 @@ Namespace MinetraUpdaterCore.Classes.Logs
                 ' Any exception from registering the source or writing the entry goes to the file
                 ' log instead, so callers never see it.
                 If Not EventLog.SourceExists(SrcEvent) Then
-                    EventLog.CreateEventSource(SrcEvent, SrcEvent)
+                    EventLog.CreateEventSource(SrcEvent, "Application")
                 End If
 
-                Dim ev As New EventLog("Application") With {.Source = "MinetraServicesCore", .Log = "Application"}
-                ev.WriteEntry(msg, EntryType)
+                Using ev As New EventLog("Application") With {.Source = "MinetraServicesCore", .Log = "Application"}
+                    ev.WriteEntry(msg, EntryType)
+                End Using
             Catch ex As Exception
                 FileLog.Save($"Error guardando el Evento: {ex.Message}. EntryType: {EntryType}")
             End Try
