@@ -27,7 +27,7 @@ Namespace MinetraUpdaterCore.Classes.Logs
             Trace.WriteLine($"[{DateTime.Now}] - {message}")
         End Sub
         Private Shared Sub WriteFile(message As String, fileName As String)
-            Dim fileDt = $"{DateTime.Now.ToString}"
+            Dim fileDt = $"{DateTime.Now.ToString("yyyy-MM-dd")}"
             Dim folderName = $"{fileDt}"
             Dim logFolderPath = Path.Combine(GlobalProperties.LogsPathRoot, $"{folderName}")
             If Not Directory.Exists(logFolderPath) Then Directory.CreateDirectory(logFolderPath)
