@@ -36,9 +36,11 @@ Public Class CLS_StatisticalService
                 Return client.SaveStatistics(stads_info)
             Finally
                 ' Close runs only when the client reached the Opened state. In any other state
-                ' this block does nothing.
+                ' the channel is aborted.
                 If client.State = ServiceModel.CommunicationState.Opened Then
                     client.Close()
+                Else
+                    client.Abort()
                 End If
             End Try
         Catch ex As Exception
@@ -72,6 +74,8 @@ Public Class CLS_StatisticalService
             Finally
                 If client.State = ServiceModel.CommunicationState.Opened Then
                     client.Close()
+                Else
+                    client.Abort()
                 End If
             End Try
         Catch ex As Exception
@@ -95,6 +99,8 @@ Public Class CLS_StatisticalService
             Finally
                 If client.State = ServiceModel.CommunicationState.Opened Then
                     client.Close()
+                Else
+                    client.Abort()
                 End If
             End Try
         Catch ex As Exception

@@ -220,9 +220,8 @@ Namespace Welravia.BusinessLayer
                             End While
 
                         Finally
-                            ' The client is closed only when Opened; in any other state it is left
-                            ' as it is.
-                            If client.State = ServiceModel.CommunicationState.Opened Then client.Close()
+                            ' The client is closed when Opened; in any other state it is aborted.
+                            If client.State = ServiceModel.CommunicationState.Opened Then client.Close() Else client.Abort()
                         End Try
                     End With
                 End With
