@@ -9,6 +9,7 @@ Public Class CLS_MENU_FILE
     End Sub
     Public Sub New(ByVal ConnectionString As String)
         dataLayer = New CLS_FILE01(ConnectionString)
+        _connString = ConnectionString
     End Sub
     Public Property ConnectionString() As String
         Get

@@ -8,12 +8,9 @@ Public Class CLS_OptionType
     Public Sub New()
         dataLayer = New CLS_EXEC02()
     End Sub
-    ''' <summary>
-    ''' _connString is left unset here, so the getter returns Nothing until the property is
-    ''' assigned.
-    ''' </summary>
     Public Sub New(ByVal ConnectionString As String)
         dataLayer = New CLS_EXEC02(ConnectionString)
+        _connString = ConnectionString
     End Sub
 
     Public Property ConnectionString() As String
