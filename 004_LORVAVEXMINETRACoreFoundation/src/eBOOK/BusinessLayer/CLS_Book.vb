@@ -462,7 +462,7 @@ Public Class CLS_Book
                     ' Any error from this save is ignored, so the existing book is still verified
                     ' and its Id returned.
                     Try
-                        Dim tmp As New CLS_Book
+                        Dim tmp As New CLS_Book With {.ConnectionString = ConnectionString}
                         tmp.Save(_TmpBook) 'Updating Configuraction from Old Version
                     Catch ex As Exception
                     End Try
