@@ -233,7 +233,7 @@ Public Class CLS_FileAttach
 
             Dim fFileInfo As New IO.FileInfo(FileFullName)
             If fFileInfo.Exists Then
-                Dim stFileStream As New IO.FileStream(fFileInfo.FullName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using stFileStream As New IO.FileStream(fFileInfo.FullName, IO.FileMode.Open, IO.FileAccess.Read)
                 ' The whole file is read into memory before its size is checked. CInt limits the
                 ' length to Integer.MaxValue, and a larger file throws an overflow error.
                 Dim yBuffer As Byte() = New Byte(CInt(stFileStream.Length) - 1) {}
@@ -263,6 +263,7 @@ Public Class CLS_FileAttach
                     Return Save(FileAttachInfo)
 
                 End If
+                End Using
             Else
                 ' A path that is not an existing file throws instead of returning zero.
                 Throw New Exception("The file Path is invalid. The file not exist.")
