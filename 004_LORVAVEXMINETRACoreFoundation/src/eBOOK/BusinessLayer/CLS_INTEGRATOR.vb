@@ -23,7 +23,7 @@ Namespace eBOOK.BusinessLayer
 
                 Callback.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = Nothing})
             Catch ex As Exception
-                Callback.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = Nothing, .MssgError = String.Format(Nothing, ex.Message)})
+                Callback.FireEvent(New PROCNASA.BackgroundTask.CLS_BackgroundResponseInfo With {.StepCustom = Nothing, .MssgError = ex.Message})
             Finally
                 ' Raised on both success and failure, so a listener always gets a closing event,
                 ' after the error event when an exception occurs.
