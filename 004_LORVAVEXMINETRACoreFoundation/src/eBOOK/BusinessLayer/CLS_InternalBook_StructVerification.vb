@@ -162,9 +162,9 @@ Public Class CLS_InternalBook_StructVerification
                     BookPlantilla.TemplateType = CLS_TemplateInfo.eType.Book
                     BookPlantilla.Fields = Fields
 
-                    ' String.Compare is case-insensitive and not numeric: "1.10" sorts below
-                    ' "1.9", so that version does not save. An empty version always saves.
-                    If String.IsNullOrEmpty(BookVersion) OrElse (NOT String.IsNullOrEmpty(BookVersion) AndAlso String.Compare(BookVersion, BookPlantilla.Version, True) > 0) Then
+                    ' Versions that both parse as numeric versions compare part by part, so "1.10"
+                    ' sorts above "1.9"; others compare as case-insensitive text. An empty version always saves.
+                    If String.IsNullOrEmpty(BookVersion) OrElse (NOT String.IsNullOrEmpty(BookVersion) AndAlso CompareBookVersion(BookVersion, BookPlantilla.Version) > 0) Then
                         BookPlantilla.Version = BookVersion
                         BookPlantilla.Save()
                     End If
@@ -209,6 +209,13 @@ Public Class CLS_InternalBook_StructVerification
             End If
         End If
         Return 0
+    End Function
+
+    Private Shared Function CompareBookVersion(ByVal a As String, ByVal b As String) As Integer
+        Dim va As System.Version = Nothing
+        Dim vb As System.Version = Nothing
+        If System.Version.TryParse(a, va) AndAlso System.Version.TryParse(b, vb) Then Return va.CompareTo(vb)
+        Return String.Compare(a, b, True)
     End Function
 End Class
 End Namespace
