@@ -121,7 +121,7 @@ Public Class CLS_ContactDirectoryConfigBAL
             ' A book Id of zero or less means the default book is missing, so its structure is
             ' built and passed to VerifyBookStruct to obtain an Id.
             Case Is <= 0
-                Dim l_ApiBook As New BusinessLayer.CLS_Book
+                Dim l_ApiBook As New BusinessLayer.CLS_Book With {.ConnectionString = Me.ConnectionString}
                 Dim l_endUser As New BusinessLayer.DefaultBooks.EndUser
                 Dim l_BookStruct As CLS_BookStructure = l_endUser.GetEndUserBookStructure("iDirectorioSistema")
                 l_BookId = l_ApiBook.VerifyBookStruct(l_BookStruct, False)
@@ -135,7 +135,7 @@ Public Class CLS_ContactDirectoryConfigBAL
             l_default.Code = "iDirectorioSistema"
             l_default.Description = "Libro de direcciones del sistema"
             l_default.Name = "iDirectorioSistema"
-            Me.DAL.Insert(l_default)
+            Return Me.DAL.Insert(l_default)
         Else
             Throw New Exception("No se ha podido crear el libro de configuracion de contactos.")
         End If
