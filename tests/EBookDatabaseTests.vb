@@ -28,8 +28,10 @@ Public Class EBookDatabaseTests
     Public Sub AnInternalBookIsRegisteredWithItsTableAndDefaultRows()
         Dim ConnectionString As String = CreateBookDatabase("eBook")
         Dim Previous As CLS_Config99 = [GLOBAL].CONFIG
+        Dim PreviousUser As LORVAVEX.EVRERA.Classes.CLS_USUARIO = [GLOBAL].gUsuario
         Try
             [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = ConnectionString}
+            [GLOBAL].gUsuario = New LORVAVEX.EVRERA.Classes.CLS_USUARIO With {.Login = "ana"}
             Dim Months As New CLS_MesesBAL()
             Dim Structure_ As CLS_BookStructure = Months.GetBookStructure("Pruebas")
             Structure_.Book.TemplateId = Structure_.Template.Save()
@@ -54,12 +56,22 @@ Public Class EBookDatabaseTests
             Template.Save()
             Assert.True(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable("SELECT * FROM [Meses]", ConnectionString).Columns.Contains("Abreviatura"))
 
+            ' A system book's fields are saved again when its version rises, from 1.9 to 1.10.
+            Dim Fields As New CLS_Template_Field_Collection
+            Fields.Add(New CLS_Template_Fields With {.FieldName = "Clave", .FieldType = TemplateFieldType.VarChar, .Length = 10, .SectionType = "E"c})
+            Dim Created As Boolean
+            CLS_InternalBook_StructVerification.VerifyBookStruct("Prueba", "Prueba", Fields, "1.9", True, Created)
+            Fields.Add(New CLS_Template_Fields With {.FieldName = "Nota", .FieldType = TemplateFieldType.VarChar, .Length = 10, .SectionType = "E"c})
+            CLS_InternalBook_StructVerification.VerifyBookStruct("Prueba", "Prueba", Fields, "1.10", True, Created)
+            Assert.True(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable("SELECT * FROM [Prueba]", ConnectionString).Columns.Contains("Nota"))
+
             ' The help over the months book is created once and then updated in place.
             Dim HelpId As Integer = Months.CreateOrUpdateHelperMonths()
             Assert.Equal(HelpId, Months.CreateOrUpdateHelperMonths())
             Assert.Equal("Meses", New CLS_HELP().FindBy(New CLS_TabEstInfo With {.Id = HelpId})(0).TableName)
         Finally
             [GLOBAL].CONFIG = Previous
+            [GLOBAL].gUsuario = PreviousUser
         End Try
     End Sub
 
@@ -79,6 +91,9 @@ Public Class EBookDatabaseTests
             Assert.Equal("<default/>", Layouts.GetLayoutXml("Clientes", "Grid", ""))
             Layouts.SaveUserLayout("ana", New LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info With {.FormName = "Clientes", .LayoutName = "Grid", .ExtraKey = "", .LayoutXml = "<ana/>"})
             Layouts.SaveUserLayout("ana", New LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info With {.FormName = "Clientes", .LayoutName = "Grid", .ExtraKey = "", .LayoutXml = "<ana2/>"})
+            Assert.Equal("<ana2/>", Layouts.GetLayoutXml("Clientes", "Grid", ""))
+            ' A layout under another extra key is a layout of its own.
+            Layouts.SaveUserLayout("ana", New LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info With {.FormName = "Clientes", .LayoutName = "Grid", .ExtraKey = "B", .LayoutXml = "<b/>"})
             Assert.Equal("<ana2/>", Layouts.GetLayoutXml("Clientes", "Grid", ""))
             Assert.True(Layouts.ExistsDefaultLayout("Clientes", "Grid", ""))
             Assert.NotEqual(Layouts.GetDefaultLayoutId("Clientes", "Grid", ""), Layouts.GetUserLayoutId("ana", "Clientes", "Grid", ""))

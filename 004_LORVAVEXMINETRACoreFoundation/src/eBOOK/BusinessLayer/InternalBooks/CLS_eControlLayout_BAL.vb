@@ -182,7 +182,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             Try
                 Dim oEO As eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info = EntityObject
                 'Primero verificamos si existe o no la Key
-                Dim oLayout As eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info = GetUserLayout(UserName, oEO.FormName, oEO.LayoutName, String.Empty)
+                Dim oLayout As eBOOK.EntityObjects.InternalBooks.CLS_eControlLayout_Info = GetUserLayout(UserName, oEO.FormName, oEO.LayoutName, oEO.ExtraKey)
                 ' If no record is found, a new one is built with Id 0, so Save inserts it;
                 ' otherwise the existing Id is kept and Save updates that row.
                 If oLayout Is Nothing Then
