@@ -518,9 +518,11 @@ Public Class CLS_Config99
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub Save()
-        ' SaveNode only updates nodes that already exist, so Read or LoadXMLSchema must have
-        ' filled XmlClaves first. Otherwise no value is written, and the file receives the
-        ' encrypted text of an empty document.
+        ' SaveNode only updates nodes that already exist, so when Read has not filled XmlClaves,
+        ' LoadXMLSchema builds it from the current fields first.
+        If XmlClaves.DocumentElement Is Nothing Then
+            LoadXMLSchema()
+        End If
         SaveXml()
         Dim XmlText = XmlClaves.InnerXml
         ' This is the second layer: values were already encrypted one by one with Encriptar, and
