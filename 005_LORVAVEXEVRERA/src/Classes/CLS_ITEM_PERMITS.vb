@@ -57,7 +57,7 @@ Public Class CLS_ITEM_PERMITS
         Return SavePermissions(GroupCode, [GLOBAL].CONFIG.PassConnectionString)
     End Function
     ''' <summary>
-    ''' Replaces the group's whole permit set in one batch: the delete always runs, and the insert
+    ''' Replaces the group's whole permit set in one transaction: the delete always runs, and the insert
     ''' follows only when something is permitted. With no permitted items, the group ends up with no
     ''' rows. A blank GroupCode runs nothing and returns -1.
     ''' </summary>
@@ -66,6 +66,8 @@ Public Class CLS_ITEM_PERMITS
         Try
             If Not String.IsNullOrWhiteSpace(GroupCode) Then
                 Dim Query = New Text.StringBuilder()
+                Query.AppendLine("SET XACT_ABORT ON;")
+                Query.AppendLine("BEGIN TRANSACTION;")
                 Query.AppendLine(String.Format("DELETE FROM tbAccessGroupKeysPermits WHERE GroupCode = '{0}';", SqlText(GroupCode.Trim)))
                 If Items IsNot Nothing Then
                     If Items.Count > 0 Then
@@ -88,6 +90,7 @@ Public Class CLS_ITEM_PERMITS
                         End If
                     End If
                 End If
+                Query.AppendLine("COMMIT TRANSACTION;")
                 Result = DataAccess.SqlHelper.ExecuteNonQuery(Query.ToString, PassConnectionString)
             End If
         Catch ex As Exception

@@ -151,6 +151,8 @@ Public Class CLS_PERMISOS
                 Return 0
             End If
             Dim sb As New StringBuilder
+            sb.AppendLine("SET XACT_ABORT ON;")
+            sb.AppendLine("BEGIN TRANSACTION;")
             sb.AppendFormat("DELETE FROM PERMISOS_GRUPOS_MENU_OPCIONES WHERE GROUP_CODE = '{0}' AND OPTION_KEY = '{1}'{2}", SqlValue(GroupCode), SqlValue(OptionKey), Environment.NewLine)
             sb.AppendFormat("DELETE FROM PERMISOS_MENU_OPCIONES_USUARIO WHERE CLAVE_SISTEMA = '{1}' AND OPTION_KEY = '{3}' AND USER_CODE NOT IN (SELECT PERMISOS_GRUPOS.GROUP_CODE FROM SISTEMA INNER JOIN PERMISOS_GRUPOS ON SISTEMA.ID_SIST = PERMISOS_GRUPOS.ID_SIST INNER JOIN GRUPO ON PERMISOS_GRUPOS.ID_GRUP = GRUPO.ID_GRUP WHERE CLAVE_SISTEMA = '{1}' AND GRUPO.GROUP_CODE = '{0}'){2}", SqlValue(GroupCode), SqlValue(SistemaClave), Environment.NewLine, SqlValue(OptionKey))
             sb.AppendFormat("INSERT INTO PERMISOS_GRUPOS_MENU_OPCIONES (GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM){2}", SqlValue(OptionKey), SqlValue(GroupCode), Environment.NewLine)
@@ -167,6 +169,7 @@ Public Class CLS_PERMISOS
                 sb.AppendLine("VALUES")
                 sb.Append(sbValues.ToString())
             End If
+            sb.AppendFormat(";{0}COMMIT TRANSACTION;", Environment.NewLine)
             Return SqlHelper.ExecuteNonQuery(sb.ToString(), [GLOBAL].CONFIG.CONN_STRING_PASS)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al guardar los permisos: {0}", ex.Message))
