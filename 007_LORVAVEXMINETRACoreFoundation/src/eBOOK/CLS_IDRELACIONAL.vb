@@ -28,9 +28,10 @@ Public Class CLS_IDRELACIONAL
             CMD.Parameters.AddWithValue("@NUM_DOC", NUM_DOC)
             CMD.ExecuteNonQuery()
         Catch ex As Exception
-            ' Failures are shown to the user and not rethrown, so the caller cannot tell whether
-            ' the row was saved.
+            ' Failures are shown to the user and then rethrown, so the caller can tell that
+            ' the row was not saved.
             MessageBox.Show("Ocurrió un error al insertar el registro." & ex.Message)
+            Throw
         Finally
             ' CMD is still Nothing when opening the connection fails, hence the separate Nothing
             ' checks.
@@ -63,6 +64,7 @@ Public Class CLS_IDRELACIONAL
             CMD.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Ocurrió un error al actualizar el registro." & ex.Message)
+            Throw
         Finally
             If CN IsNot Nothing Then CN.Close()
             If CMD IsNot Nothing Then CMD.Dispose()
