@@ -80,7 +80,7 @@ Public NotInheritable Class CLS_POSITION
                 dtTemp.DataAdapter.Fill(dtHeaderTab)
                 updateTabPuessBook(dtHeaderTab, dt.HeaderTableName, dt.Id)
             End If
-            m_PERMISOS.SetPermisosPuesto_(result)
+            m_PERMISOS.SetPermisosPuesto_(Me.ID)
             Return result
         Catch ex As Exception
             MessageBox.Show(s(3557) & ex.Message)
