@@ -56,6 +56,10 @@ Public Class CoreFoundationDatabaseTests
                           Read.Name = "Cierre mensual"
                           Assert.Equal(Id, Notifications.Save(Read, DbMinetra))
                           Assert.Equal("Cierre mensual", Notifications.GetEntityObject(Id, DbMinetra).Name)
+                          ' With no sending method, it reads back so.
+                          Read.SendingMethod = CLS_Notificacion_Info.eSendingMethod.NoAplica
+                          Notifications.Save(Read, DbMinetra)
+                          Assert.Equal(CLS_Notificacion_Info.eSendingMethod.NoAplica, Notifications.GetEntityObject(Id, DbMinetra).SendingMethod)
 
                           ' Until the DbMinetra connection is checked nothing is read from it.
                           [GLOBAL].ConnectionExistsDbMinetra = CLS_ENUMERATORS.eBoolean.NO

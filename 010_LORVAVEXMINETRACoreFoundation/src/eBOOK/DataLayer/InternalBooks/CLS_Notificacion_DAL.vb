@@ -189,15 +189,15 @@ Namespace eBOOK.DataLayer.InternalBooks
                 If Not IsDBNull(Row("Notificaciones_Nombre")) Then obj.Name = Row("Notificaciones_Nombre")
                 If Not IsDBNull(Row("Notificaciones_Descripcion")) Then obj.Description = Row("Notificaciones_Descripcion")
                 If Not IsDBNull(Row("Notificaciones_MetodoEnvio")) Then
-                    ' Only the stored texts Outlook, Smtp and Ninguno map to a named method, and
-                    ' Ninguno maps to NoAplica. Any other text, including an empty string, becomes
-                    ' NoDefinido.
+                    ' Only the stored texts Outlook, Smtp, NoAplica and Ninguno map to a named
+                    ' method, and NoAplica and Ninguno map to NoAplica. Any other text, including
+                    ' an empty string, becomes NoDefinido.
                     Select Case CStr(Row("Notificaciones_MetodoEnvio"))
                         Case "Outlook"
                             obj.SendingMethod = CLS_Notificacion_Info.eSendingMethod.Outlook
                         Case "Smtp"
                             obj.SendingMethod = CLS_Notificacion_Info.eSendingMethod.Smtp
-                        Case "Ninguno"
+                        Case "Ninguno", "NoAplica"
                             obj.SendingMethod = CLS_Notificacion_Info.eSendingMethod.NoAplica
                         Case Else
                             obj.SendingMethod = CLS_Notificacion_Info.eSendingMethod.NoDefinido
@@ -461,9 +461,8 @@ Namespace eBOOK.DataLayer.InternalBooks
         End Function
 
         ''' <summary>
-        ''' AttachResult (Notificaciones_AdjuntarResultado) and TableFields
-        ''' (Notificaciones_CampoTablaBd) are not in this list, so the Insert and Update overloads
-        ''' that go through the book routines never write them; only the direct SQL overloads do.
+        ''' AttachResult (Notificaciones_AdjuntarResultado) is written as 1 or 0, and TableFields
+        ''' (Notificaciones_CampoTablaBd) as text, the same way the direct SQL overloads write them.
         ''' </summary>
         Private Function EntityToListFields(EntityObject As CLS_Notificacion_Info) As List(Of CLS_FieldValues)
             Try
@@ -482,6 +481,8 @@ Namespace eBOOK.DataLayer.InternalBooks
                 List.Add(New CLS_FieldValues("Notificaciones_RemitenteEmail", obj.Sender, FieldType.Texto))
                 List.Add(New CLS_FieldValues("Notificaciones_ReglaEnvio", obj.SendingRule, FieldType.Texto))
                 List.Add(New CLS_FieldValues("Notificaciones_VariableId", obj.VariableId, FieldType.Numero))
+                List.Add(New CLS_FieldValues("Notificaciones_AdjuntarResultado", If(obj.AttachResult, 1, 0), FieldType.Numero))
+                List.Add(New CLS_FieldValues("Notificaciones_CampoTablaBd", obj.TableFields, FieldType.Texto))
                 List.Add(New CLS_FieldValues("Notificaciones_NumeroCamposMostrar", obj.NumberFieldsToDisplay, FieldType.Numero))
                 List.Add(New CLS_FieldValues("Notificaciones_CampoTablaBdDetalle", obj.TableFieldsdetails, FieldType.Texto))
                 List.Add(New CLS_FieldValues("Notificaciones_CampoGrupoDetalle", obj.GroupFieldDetails, FieldType.Texto))
@@ -514,17 +515,17 @@ Namespace eBOOK.DataLayer.InternalBooks
 
         ''' <summary>
         ''' Unlike Delete, both statements are limited to rows whose company code equals the user's
-        ''' Iniciales exactly, with no PARSENAME. If the connection flag is off or the code is
+        ''' Iniciales as is or the PARSENAME part that the direct Insert stores. If the connection flag is off or the code is
         ''' blank, nothing runs and the function returns False.
         ''' </summary>
         Public Function DeleteDbMinetra(NotificationCode As String, Transact As SqlTransaction) As Boolean
             Try
                 If PROCNASA.GLOBAL.ConnectionExistsDbMinetra = CLS_ENUMERATORS.eBoolean.True AndAlso Not String.IsNullOrWhiteSpace(NotificationCode) Then
                     Dim sql As New Text.StringBuilder
-                    ' Iniciales is compared as stored, so a company code saved through PARSENAME
-                    ' in the direct Insert matches only if the two forms are equal.
-                    sql.AppendFormat("DELETE FROM ciNotificaciones WHERE Notificaciones_CodigoEmpresa ='{0}' AND Notificaciones_Codigo ='{1}' ", SqlText(PROCNASA.GLOBAL.gUsuario.Iniciales), SqlText(NotificationCode))
-                    sql.AppendFormat("DELETE FROM ciNotificaciones_log WHERE Notificaciones_CodigoEmpresa ='{0}' AND Notificaciones_Codigo ='{1}' ", SqlText(PROCNASA.GLOBAL.gUsuario.Iniciales), SqlText(NotificationCode))
+                    ' Iniciales is compared both as is and in the PARSENAME form that the direct
+                    ' Insert stores, including the NULL it stores for fewer than three parts.
+                    sql.AppendFormat("DELETE FROM ciNotificaciones WHERE (Notificaciones_CodigoEmpresa ='{0}' OR Notificaciones_CodigoEmpresa = PARSENAME('{0}', 3) OR (Notificaciones_CodigoEmpresa IS NULL AND PARSENAME('{0}', 3) IS NULL)) AND Notificaciones_Codigo ='{1}' ", SqlText(PROCNASA.GLOBAL.gUsuario.Iniciales), SqlText(NotificationCode))
+                    sql.AppendFormat("DELETE FROM ciNotificaciones_log WHERE (Notificaciones_CodigoEmpresa ='{0}' OR Notificaciones_CodigoEmpresa = PARSENAME('{0}', 3) OR (Notificaciones_CodigoEmpresa IS NULL AND PARSENAME('{0}', 3) IS NULL)) AND Notificaciones_Codigo ='{1}' ", SqlText(PROCNASA.GLOBAL.gUsuario.Iniciales), SqlText(NotificationCode))
                     SqlHelper.ExecuteNonQuery(sql.ToString, Transact.Connection, Transact, 0)
                     Return True
                 End If
