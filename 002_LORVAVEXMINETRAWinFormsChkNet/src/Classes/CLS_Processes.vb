@@ -18,7 +18,7 @@ Partial Public Class CLS_SatelliteInstaller
         Private fileNamesToUnzip As New List(Of String)
         Private KillProcState As Boolean = False
         Private _wasingUnZip As Boolean = False
-        Private _unzipResetEvent As New ManualResetEventSlim(False)
+        Private _downloadCompletedEvent As New ManualResetEventSlim(False)
 
 
 #Region "New 3.1"

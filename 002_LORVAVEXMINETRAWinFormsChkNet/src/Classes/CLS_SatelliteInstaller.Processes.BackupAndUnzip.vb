@@ -32,13 +32,13 @@ Namespace Classes
 
                     ' Cancellation is checked only here. Once compression starts, it runs to the
                     ' end.
-                    If Me.dt Then
+                    If Me._CancelProcess Then
 
                         Throw New Exception("Proceso cancelado por el usuario")
 
                     End If
 
-                    Dim backupFileName As String = Path.Combine(dv.BackupFullFolderName, "Backup_" & Path.GetFileName(dv.BackupFullFileName))
+                    Dim backupFileName As String = Path.Combine(PathFile.BackupFullFolderName, "Backup_" & Path.GetFileName(PathFile.BackupFullFileName))
 
                     ' If the plain backup name is taken, a date suffix is added: "x.zip" becomes
                     ' "x_yyyyMMdd.zip" with today's date.
@@ -55,7 +55,7 @@ Namespace Classes
                         Using zip As New ZipFile()
 
                             AddHandler zip.SaveProgress, AddressOf CompressingFilesDirectory
-                            zip.AddDirectory(dv.BackupSatelliteFullFolderName)
+                            zip.AddDirectory(PathFile.BackupSatelliteFullFolderName)
                             zip.Save(backupFileName)
 
                         End Using
@@ -63,7 +63,7 @@ Namespace Classes
                         ' A failed folder delete is only written to the console. The step still
                         ' succeeds and the folder stays on disk.
                         Try
-                            Dim backupFolder As New IO.DirectoryInfo(dv.BackupSatelliteFullFolderName)
+                            Dim backupFolder As New IO.DirectoryInfo(PathFile.BackupSatelliteFullFolderName)
                             backupFolder.Delete(True)
                         Catch ex As Exception
                             Console.WriteLine(ex.Message)
@@ -127,7 +127,7 @@ Namespace Classes
                     SetProgressStatus(CurrentStep,
                                     $"Iniciando la creación de los respaldos de base de datos para el proyecto: {String.Empty}")
 
-                    If dt Then
+                    If _CancelProcess Then
 
                         Throw New Exception("Proceso cancelado por el usuario")
 
@@ -215,20 +215,20 @@ Namespace Classes
 
                     SetProgressStatus(CurrentStep, "Iniciando la descompresión del archivo")
 
-                    If dt Then
+                    If _CancelProcess Then
                         Throw New Exception("Proceso cancelado por el usuario")
                     End If
 
-                    If Not File.Exists(dv.DownloadFullFileName) Then
+                    If Not File.Exists(PathFile.DownloadFullFileName) Then
 
                         Throw New Exception("No se encontró el archivo de instalación")
 
                     End If
 
-                    Using zip As ZipFile = ZipFile.Read(dv.DownloadFullFileName)
+                    Using zip As ZipFile = ZipFile.Read(PathFile.DownloadFullFileName)
 
                         AddHandler zip.ExtractProgress, AddressOf DeCompressingFilesDirectory
-                        zip.ExtractAll(dv.UncompressedFullFolderName, ExtractExistingFileAction.OverwriteSilently)
+                        zip.ExtractAll(PathFile.UncompressedFullFolderName, ExtractExistingFileAction.OverwriteSilently)
                         zip.Dispose()
 
                     End Using
@@ -282,7 +282,7 @@ Namespace Classes
 
             ''' <summary>
             ''' Moves the top-level extracted files and then the folders into the main path. Each
-            ''' moved name is recorded in dp.
+            ''' moved name is recorded in fileNames.
             ''' </summary>
             Public Function MoveFiles() As Boolean
 
@@ -297,11 +297,11 @@ Namespace Classes
 
                     SetProgressStatus(CurrentStep, "Moviendo Archivos")
 
-                    If dt Then
+                    If _CancelProcess Then
                         Throw New Exception("Proceso cancelado por el usuario")
                     End If
 
-                    Dim sourceFolder As New DirectoryInfo(dv.UncompressedFullFolderName)
+                    Dim sourceFolder As New DirectoryInfo(PathFile.UncompressedFullFolderName)
                     Dim files As FileInfo() = sourceFolder.GetFiles()
 
                     ' Math.Max keeps the divisor at least 1. With 3 files each step is 33.33,
@@ -322,9 +322,9 @@ Namespace Classes
                             Dim isDeployment As Boolean = (currentFile.Extension = ".dll") OrElse IsInDeployList(currentFile.Name)
 
                             ' A name is recorded only when MoveTo returns True.
-                            If MoveTo(currentFile.FullName, dv.MainPath, True, isDeployment) Then
+                            If MoveTo(currentFile.FullName, PathFile.MainPath, True, isDeployment) Then
 
-                                dp.Add(currentFile.Name)
+                                fileNames.Add(currentFile.Name)
 
                             End If
 
@@ -348,14 +348,14 @@ Namespace Classes
 
                     For Each folder As DirectoryInfo In folders
 
-                        Dim targetPath As String = $"{dv.MainPath}\{folder.Name}"
+                        Dim targetPath As String = $"{PathFile.MainPath}\{folder.Name}"
 
                         ' A folder that already exists in the main path is skipped entirely. Its
                         ' contents are not merged and its name is not recorded.
                         If Not Directory.Exists(targetPath) Then
 
                             FileIO.FileSystem.MoveDirectory(folder.FullName, targetPath)
-                            dp.Add(folder.Name)
+                            fileNames.Add(folder.Name)
 
                         End If
 

@@ -158,33 +158,33 @@ Namespace Classes
                         .ProgressAmount = 0,
                         .Message = String.Empty
                     }
-                    objStatusStep.Message = If(gi_NumTries = 1, "Realizando el primer intento de descargar la nueva versión del satélite...",
-                                               $"Realizando el {gi_NumTries} intento de descargar la nueva versión del satélite...")
+                    objStatusStep.Message = If(retryCount = 1, "Realizando el primer intento de descargar la nueva versión del satélite...",
+                                               $"Realizando el {retryCount} intento de descargar la nueva versión del satélite...")
                     SetProgressStatus(objStatusStep, "Verificando existencia de directorios satélites (descargas y anteriores)...")
-                    If Not Directory.Exists(objPathFiles.DownloadFullFolderName) Then
-                        Directory.CreateDirectory(objPathFiles.DownloadFullFolderName)
+                    If Not Directory.Exists(PathFile.DownloadFullFolderName) Then
+                        Directory.CreateDirectory(PathFile.DownloadFullFolderName)
                     End If
                     Dim sw As Boolean = False
-                    If File.Exists(objPathFiles.DownloadFullFileName) AndAlso New FileInfo(objPathFiles.DownloadFullFileName).Length > 0 Then
+                    If File.Exists(PathFile.DownloadFullFileName) AndAlso New FileInfo(PathFile.DownloadFullFileName).Length > 0 Then
                         sw = True
                     Else
-                        If File.Exists(objPathFiles.DownloadFullFileName) Then
-                            File.Delete(objPathFiles.DownloadFullFileName)
+                        If File.Exists(PathFile.DownloadFullFileName) Then
+                            File.Delete(PathFile.DownloadFullFileName)
                         End If
                         Using MyWebClient As New WebClient()
                         AddHandler MyWebClient.DownloadProgressChanged, AddressOf MainWebCliente_DownloadProgressChanged
                         AddHandler MyWebClient.DownloadFileCompleted, AddressOf MainWebCliente_DownloadFileCompleted
                         Dim myCredential As New NetworkCredential("DOWNLOAD_USER", "DOWNLOAD_PASSWORD")
                         MyWebClient.Credentials = myCredential
-                        MyWebClient.DownloadFileAsync(New Uri(Me.InstalacionInfo.URLDescarga), objPathFiles.DownloadFullFileName)
-                        threadEvent.Wait()
+                        MyWebClient.DownloadFileAsync(New Uri(Me.InstalacionInfo.URLDescarga), PathFile.DownloadFullFileName)
+                        _downloadCompletedEvent.Wait()
                         RemoveHandler MyWebClient.DownloadProgressChanged, AddressOf MainWebCliente_DownloadProgressChanged
                         RemoveHandler MyWebClient.DownloadFileCompleted, AddressOf MainWebCliente_DownloadFileCompleted
                         End Using
 
                     End If
                     Try
-                        Using zip1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(objPathFiles.DownloadFullFileName)
+                        Using zip1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(PathFile.DownloadFullFileName)
 
                         End Using
                         sw = True
@@ -206,7 +206,7 @@ Namespace Classes
             End Function
 
             Private Sub MainWebCliente_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
-                threadEvent.Set()
+                _downloadCompletedEvent.Set()
             End Sub
 
             Private Sub MainWebCliente_DownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs)
@@ -234,7 +234,7 @@ Namespace Classes
                 Try
                     SetProgressStatus(objStatusStep, "Verificando si espera confirmación de cerrar proceso o si acaba de confirmar. Este proceso es necesario para realizar la actualización...")
 
-                    If WaitingKillProcess Then
+                    If KillProcState Then
                         Throw New Exception("GISOil está esperando que se confirme cerrar el proceso del satélite GISOil.")
                     End If
                     Dim listProcessStar As List(Of Process) = GetProcess()
@@ -271,7 +271,7 @@ Namespace Classes
                     Dim processLauncher As Process() = Process.GetProcessesByName(SatelliteName, Environment.MachineName)
                     If Not processLauncher Is Nothing AndAlso processLauncher.Length > 0 Then
                         Dim expectedLauncherPath As String = IO.Path.GetFullPath(
-                            IO.Path.Combine(objPathFiles.MainPath, $"{SatelliteName}.exe"))
+                            IO.Path.Combine(PathFile.MainPath, $"{SatelliteName}.exe"))
                         For Each p As Process In processLauncher
                             Dim processLauncherId As String
                             Try
@@ -300,14 +300,14 @@ Namespace Classes
                 Try
                     SetProgressStatus(objStatusStep, "Realizando copia de seguridad de la versión actual del satélite...")
 
-                    If WaitingKillProcess Then
+                    If KillProcState Then
                         Throw New Exception("GISOil está esperando que se confirme cerrar el proceso del satélite GISOil.")
                     End If
 
-                    If Not Directory.Exists(objPathFiles.BackupSatelliteFullFolderName) Then
-                        Directory.CreateDirectory(objPathFiles.BackupSatelliteFullFolderName)
+                    If Not Directory.Exists(PathFile.BackupSatelliteFullFolderName) Then
+                        Directory.CreateDirectory(PathFile.BackupSatelliteFullFolderName)
                     End If
-                    Dim folderActiveVersion As New DirectoryInfo(objPathFiles.MainPath)
+                    Dim folderActiveVersion As New DirectoryInfo(PathFile.MainPath)
                     Dim filesActiveVersion As FileInfo() = folderActiveVersion.GetFiles()
                     Dim instalacionInfoSt As ProductsService.CLS_InstalacionInfo = CLS_ProductsProcess.GetURLBySatelliteVersion(SatelliteName, OldVersion)
                     Dim listBackFiles As New List(Of FileInfo)()
@@ -325,7 +325,7 @@ Namespace Classes
                     Dim porcentaje As Double = 100.0 / Math.Max(1, listBackFiles.Count)
                     Dim totalPorcentage = 0
                     For Each fileInfoToBack As FileInfo In listBackFiles
-                        CopyFiles(fileInfoToBack.FullName, objPathFiles.BackupSatelliteFullFolderName)
+                        CopyFiles(fileInfoToBack.FullName, PathFile.BackupSatelliteFullFolderName)
                         totalPorcentage += porcentaje
                         With objStatusStep
                             .Status = CLS_Process.StatusStepType._Processing

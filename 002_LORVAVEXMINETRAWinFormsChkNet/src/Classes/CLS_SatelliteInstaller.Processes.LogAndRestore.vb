@@ -132,9 +132,9 @@ Namespace Classes
                 executedProcess = False
                 Select Case current
                     Case CLS_Process.StepTypeUpdate.CHK, CLS_Process.StepTypeUpdate.MoveFiles
-                        ' arrValidFiles must already be set here; a Nothing list makes the loop in
+                        ' fileNames must already be set here; a Nothing list makes the loop in
                         ' MoveFiles throw.
-                        MoveFiles(Me.arrValidFiles)
+                        MoveFiles(Me.fileNames)
                         SetSuccess(CLS_Process.StepTypeUpdate.MoveFiles)
                         ' Each case undoes its own step and then recurses into the step before it,
                         ' so entering at a later step rolls back every earlier one too. Files
@@ -170,7 +170,7 @@ Namespace Classes
                     ' Unlike CleanProcess, this path never restores a backup; it only moves files
                     ' out and removes the download. Other step values do nothing.
                     Case CLS_Process.StepTypeUpdate.MoveFiles, CLS_Process.StepTypeUpdate.CHK
-                        MoveFiles(Me.arrValidFiles)
+                        MoveFiles(Me.fileNames)
                         SetSuccess(CLS_Process.StepTypeUpdate.BackupFiles)
                         CleanProcessNew(CLS_Process.StepTypeUpdate.UnzipSatellite)
                 End Select

@@ -120,7 +120,7 @@ Partial Public Class CLS_SatelliteInstaller
 
                                     If _DatabasesVerified Then Exit Do
 
-                                Loop While MessageBox.Show($"{_Path.ChkNetCommandDAFile} no existe por favor solicite la instalación del satélite AINS previamente." & Environment.NewLine & Environment.NewLine & Message, "CHK", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
+                                Loop While MessageBox.Show($"{PathFile.ChkNetCommandDAFile} no existe por favor solicite la instalación del satélite AINS previamente." & Environment.NewLine & Environment.NewLine & Message, "CHK", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
 
 
                             Else
@@ -145,9 +145,9 @@ Partial Public Class CLS_SatelliteInstaller
                                 'Nueva Version de ProcessStartInfo
                                 Dim ProcessExec As New Process()
                                 Using ProcessExec
-                                    ' The executable is resolved under _Path.MainPath, not the
+                                    ' The executable is resolved under PathFile.MainPath, not the
                                     ' current directory.
-                                    _ProcessStartInfo = New ProcessStartInfo(New FileInfo($"{_Path.MainPath}\{strCommand}").ToString, strArgumentos)
+                                    _ProcessStartInfo = New ProcessStartInfo(New FileInfo($"{PathFile.MainPath}\{strCommand}").ToString, strArgumentos)
                                     ProcessExec.StartInfo = _ProcessStartInfo
                                     ' Shell execute must be off for standard output to be
                                     ' redirected.
@@ -381,8 +381,8 @@ Partial Public Class CLS_SatelliteInstaller
             Try
                 'Eliminando Archivo zip en Cache
                 SetProgressStatus(ProgressStatus, "Eliminando cache")
-                If Directory.Exists(_Path.DownloadFullFolderName) Then
-                    Dim DocumentDirectory As New DirectoryInfo(_Path.DownloadFullFolderName)
+                If Directory.Exists(PathFile.DownloadFullFolderName) Then
+                    Dim DocumentDirectory As New DirectoryInfo(PathFile.DownloadFullFolderName)
                     Dim MyFiles As FileInfo() = DocumentDirectory.GetFiles()
                     Dim MyDirectory As DirectoryInfo() = DocumentDirectory.GetDirectories()
                     FilterFiles(MyFiles)

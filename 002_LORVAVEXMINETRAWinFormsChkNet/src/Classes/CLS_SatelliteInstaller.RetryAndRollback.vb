@@ -5,9 +5,8 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Namespace Classes
 
     ''' <summary>
-    ''' CLS_SatelliteInstaller is written in several files, and each of them names the installer's
-    ''' state in its own way. The names below are the ones the files use, joined to the one member
-    ''' that holds the value.
+    ''' The installer's lists as the lookups read them, and the steps of CLS_Processes that retry a
+    ''' download and undo an update or a first installation.
     ''' </summary>
     Partial Public Class CLS_SatelliteInstaller
 
@@ -50,69 +49,6 @@ Namespace Classes
             ''' </summary>
             Private Const MaxDownloadTries As Integer = 3
 
-#Region "Joined names"
-
-            ' The paths of the satellite: only Initialize sets them, in PathFile.
-            Private ReadOnly Property objPathFiles As CLS_PathFiles
-                Get
-                    Return Me.PathFile
-                End Get
-            End Property
-
-            Private ReadOnly Property dv As CLS_PathFiles
-                Get
-                    Return Me.PathFile
-                End Get
-            End Property
-
-            Private ReadOnly Property _Path As CLS_PathFiles
-                Get
-                    Return Me.PathFile
-                End Get
-            End Property
-
-            ' Cancellation by the user.
-            Private ReadOnly Property dt As Boolean
-                Get
-                    Return Me._CancelProcess
-                End Get
-            End Property
-
-            ' The names MoveFiles moved into the program folder, which CleanProcess moves back.
-            Private ReadOnly Property dp As List(Of String)
-                Get
-                    Return Me.fileNames
-                End Get
-            End Property
-
-            Private ReadOnly Property arrValidFiles As List(Of String)
-                Get
-                    Return Me.fileNames
-                End Get
-            End Property
-
-            ' The number of the download try, from 1.
-            Private ReadOnly Property gi_NumTries As Integer
-                Get
-                    Return Me.retryCount
-                End Get
-            End Property
-
-            Private ReadOnly Property WaitingKillProcess As Boolean
-                Get
-                    Return Me.KillProcState
-                End Get
-            End Property
-
-            ' Set when the asynchronous download of DownloadVersion ends.
-            Private ReadOnly Property threadEvent As ManualResetEventSlim
-                Get
-                    Return Me._unzipResetEvent
-                End Get
-            End Property
-
-#End Region
-
 #Region "Steps"
 
             ''' <summary>
@@ -151,7 +87,7 @@ Namespace Classes
                 Catch
                     ' A file still in use is overwritten by the next download.
                 End Try
-                Me.threadEvent.Reset()
+                Me._downloadCompletedEvent.Reset()
                 Return Me.DownloadVersion()
             End Function
 
