@@ -163,15 +163,15 @@ Public Class EBookLabStartTests
         Dim previous As CLS_Config99 = [GLOBAL].CONFIG
         Try
             [GLOBAL].CONFIG = New CLS_Config99 With {.SystemConnectionString = _sql.CreateProjectDatabase("LabLookup", "eBook")}
-            ' Template: the detail's Importe = Q*P, written with variables before and after its tenth
-            ' character, the header's Cantidad takes the detail's total (a detail cell of that name)
-            ' and the header's Doble = T*2.
+            ' Template: the detail's Importe = Q*P and its Total the same, written with variables
+            ' before and after its tenth character, the header's Cantidad takes the detail's total (a
+            ' detail cell of that name) and the header's Doble = T*2.
             LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
                 "INSERT INTO PLANTILLA (DESC_DOC) VALUES ('Pedidos'); INSERT INTO CONF_BLOQ (NOMBRE, CVE_DOC, TAB_ENC, TAB_DET, ESTATUS) VALUES ('Pedidos', 1, 'Pedidos', 'PedidosDet', 0); " &
                 "INSERT INTO PLANTILLA_CAMPOS (CVE_DOC, NOMBRE_CAMPO, SECCION, LETRA, VALOR_DEFAULT) VALUES (1, 'Cliente', 'E', NULL, NULL), (1, 'Cantidad', 'E', 'T', NULL), " &
-                "(1, 'Doble', 'E', 'W', 'T*2'), (1, 'Cantidad', 'D', 'Q', NULL), (1, 'Precio', 'D', 'P', NULL), (1, 'Importe', 'D', 'I', 'Q*P+0*Q+0*P'); " &
+                "(1, 'Doble', 'E', 'W', 'T*2'), (1, 'Cantidad', 'D', 'Q', NULL), (1, 'Precio', 'D', 'P', NULL), (1, 'Importe', 'D', 'I', 'Q*P'), (1, 'Total', 'D', 'X', 'Q*P+0*Q+0*P'); " &
                 "CREATE TABLE Pedidos (Id INT IDENTITY(1,1) PRIMARY KEY, Cliente NVARCHAR(50), Cantidad DECIMAL(18, 4), Doble DECIMAL(18, 4)); " &
-                "CREATE TABLE PedidosDet (Id INT IDENTITY(1,1) PRIMARY KEY, PedidosId INT NOT NULL, Cantidad DECIMAL(18, 4), Precio DECIMAL(18, 4), Importe DECIMAL(18, 4)); " &
+                "CREATE TABLE PedidosDet (Id INT IDENTITY(1,1) PRIMARY KEY, PedidosId INT NOT NULL, Cantidad DECIMAL(18, 4), Precio DECIMAL(18, 4), Importe DECIMAL(18, 4), Total DECIMAL(18, 4)); " &
                 "INSERT INTO Pedidos (Cliente) VALUES ('Ana'); INSERT INTO PedidosDet (PedidosId, Cantidad, Precio) VALUES (1, 2, 5), (1, 3, 10)", [GLOBAL].CONFIG.SystemConnectionString)
             Using boxes As New MessageBoxes(), lookup As New BookLookupForm()
                 lookup.Show()
@@ -190,6 +190,7 @@ Public Class EBookLabStartTests
             Dim value = Function(Sql As String) CDec(LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteScalar(Sql, [GLOBAL].CONFIG.SystemConnectionString))
             Assert.Equal(10D, value("SELECT Importe FROM PedidosDet WHERE Id = 1"))
             Assert.Equal(30D, value("SELECT Importe FROM PedidosDet WHERE Id = 2"))
+            Assert.Equal(30D, value("SELECT Total FROM PedidosDet WHERE Id = 2"))
             Assert.Equal(5D, value("SELECT Cantidad FROM Pedidos"))
             Assert.Equal(10D, value("SELECT Doble FROM Pedidos"))
         Finally
