@@ -446,14 +446,7 @@ Partial Public Class CLS_ProductsProcess
         Dim lstFinal As CLS_InstalacionInfo = Nothing
 
         Try
-            Dim Instalacion As CLS_InstalacionInfo
-
-            Using ws As New Service()
-                ws.AuthSoapHdValue = New AuthSoapHd
-                ws.AuthSoapHdValue.UserName = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt(UserName)
-                ws.AuthSoapHdValue.Password = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt(Pass)
-                Instalacion = ws.GetInstalacion(Satellite, Version)
-            End Using
+            Dim Instalacion As CLS_InstalacionInfo = GetInstalacionStrict(Satellite, Version)
 
             If Instalacion IsNot Nothing Then
                 lstFinal = Instalacion
@@ -581,6 +574,9 @@ Partial Public Class CLS_ProductsProcess
         End Try
     End Function
 
+    ''' <summary>
+    ''' The service's installation record, or Nothing when it has none; a service failure throws.
+    ''' </summary>
     Private Shared Function GetInstalacionStrict(Satellite As String, Version As String) As CLS_InstalacionInfo
         Using ws As New Service()
             ws.AuthSoapHdValue = New AuthSoapHd
