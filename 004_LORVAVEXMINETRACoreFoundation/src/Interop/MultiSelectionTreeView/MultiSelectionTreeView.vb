@@ -30,11 +30,6 @@ Namespace Global.Interop.MultiSelectionTreeView
     End Class
 
     <DllImport("user32.dll")> _
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As [String]) _
-    As Int32
-    End Function
-
-    <DllImport("user32.dll")> _
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) _
     As Int32
     End Function
