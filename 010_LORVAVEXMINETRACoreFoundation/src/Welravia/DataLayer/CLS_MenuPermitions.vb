@@ -73,31 +73,32 @@ Public Class CLS_MenuPermitions
         qry = New StringBuilder("BEGIN")
         qry.AppendLine()
         qry.AppendLine("UPDATE EST_MENUS")
-        qry.AppendLine("   SET USR_ = CASE ITEM_ID")
+        Dim column As String = QuoteColumnName(fld & Initials)
+        qry.AppendLine(String.Format("   SET {0} = CASE ITEM_ID", column))
         Dim Permition As Integer
 
         For Each dmnu As DataRow In Data.Rows
-            qry.AppendLine("         WHEN ")
+            qry.Append(String.Format("         WHEN {0}", Convert.ToInt32(dmnu("ITEM_ID"))))
             Permition = 0
             If Convert.ToBoolean(dmnu("TIENE_PERMISOS")) Then
                 Permition = 1
             End If
-            qry.AppendLine(String.Format("         THEN {0} -- {1}", Convert.ToInt32(dmnu("ITEM_ID")), Initials, Permition))
+            qry.AppendLine(String.Format(" THEN {0}", Permition))
         Next
         qry.AppendLine()
         qry.AppendLine(String.Format("         ELSE {0}
                    END
-     WHERE ITEM_ID IN (SELECT EM.SCR_ID FROM EST_PERMISOS_. EP, EST_MENUS EM WHERE EM.SCR_ID = EP.SCR_ID and {1} = '{2}');", fld, fld, fldWhere))
+     WHERE ITEM_ID IN (SELECT EM.SCR_ID FROM EST_PERMISOS_{1} EP, EST_MENUS EM WHERE EM.SCR_ID = EP.SCR_ID and {2} = @Initials);", column, fld, fldWhere))
         qry.AppendLine()
         qry.AppendLine(String.Format("MERGE INTO EST_PERMISOS_{0} EP
 USING (SELECT SCR_ID FROM EST_MENUS) EM
    ON (EP.SCR_ID = EM.SCR_ID
-  AND {1} = '{2}')
+  AND {1} = @Initials)
  WHEN MATCHED THEN UPDATE
        SET {0} = EM.{0}
  WHEN NOT MATCHED THEN 
 INSERT ({1}, SCR_ID, {0})
-VALUES('{2}', EM.SCR_ID, 0);", fld, Initials, fld, fldWhere))
+VALUES(@Initials, EM.SCR_ID, 0);", fld, fldWhere))
         qry.AppendLine("
 COMMIT;
 EXCEPTION
@@ -105,7 +106,7 @@ EXCEPTION
     ROLLBACK;
 END;")
 
-        SqlHelper.ExecuteNonQuery(qry.ToString(), ConnectionString)
+        SqlHelper.ExecuteNonQuery(qry.ToString(), ConnectionString, New SqlClient.SqlParameter("@Initials", Initials))
 
         Return True
 
