@@ -106,9 +106,10 @@ Public Class CoreFoundationDatabaseTests
                           Dim Other As New CLS_ResultadoProceso_Info("INV01") With {.ExecutionKey = "INV01|2024-03", .ProjectId = 41}
                           Other.FieldsRelations.Add(New CLS_ResultadoProceso_Info.CLS_FieldRelation_Info With {.DetExecutionKey = "INV01|2024-03", .DetData0 = "Tornillos"})
                           Results.Save(Other, DbMinetra)
-                          Results.Save(Payroll, DbMinetra)
+                          Dim PayrollId As Integer = Results.Save(Payroll, DbMinetra)
 
                           Dim Read = Assert.Single(Results.GetProcessResultAndDetails("NOM01|2024-03", DbMinetra))
+                          Assert.Equal(PayrollId, Read.Id)
                           Assert.Equal("Nómina de marzo", Read.Caption)
                           Assert.True(Read.SuccessExecution)
                           Assert.Equal({"Ana", "Luis"}, Read.FieldsRelations.Select(Function(d) d.DetData0).ToArray())

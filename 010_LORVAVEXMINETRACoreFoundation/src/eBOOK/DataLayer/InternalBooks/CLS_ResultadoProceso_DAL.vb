@@ -34,6 +34,15 @@ Namespace eBOOK.DataLayer.InternalBooks
             Return value.Replace("'", "''")
         End Function
 
+        ''' <summary>
+        ''' A date as a quoted yyyy-MM-dd literal, or NULL for a date before 1900-01-01 (such as
+        ''' the Date default of a process still running), as LlenarColumnas leaves those out.
+        ''' </summary>
+        Private Shared Function SqlDate(ByVal value As Date) As String
+            If value < New Date(1900, 1, 1) Then Return "NULL"
+            Return String.Format("'{0}'", Format(value, "yyyy-MM-dd"))
+        End Function
+
 
 #Region "Consultar"
 
@@ -392,7 +401,7 @@ Namespace eBOOK.DataLayer.InternalBooks
                     ' Nothing is written as '' rather than NULL. SuccessExecution becomes an
                     ' unquoted 1 or 0, and ProjectId goes in unquoted as a number. The order of
                     ' the arguments must match {0}..{19} and the column list above exactly.
-                    query.AppendFormat("VALUES (getdate(),'{0}','{1}','{2}','{3}','{4}','{5}','{6}','{7}','{8}','{9}','{10}','{11}','{12}','{13}','{14}','{15}','{16}','{17}',{18},{19})", SqlText([GLOBAL].gUsuario.Iniciales), SqlText(EntityObject.ExecutionKey), SqlText(EntityObject.ProcessCode), SqlText(EntityObject.Caption), SqlText(EntityObject.Description), SqlText(EntityObject.AttachedFiles), SqlText(EntityObject.Data0), SqlText(EntityObject.Data1), SqlText(EntityObject.Data2), SqlText(EntityObject.Data3), SqlText(EntityObject.Data4), SqlText(EntityObject.Data5), SqlText(EntityObject.Data6), SqlText(EntityObject.Data7), SqlText(EntityObject.Data8), SqlText(EntityObject.Data9), Format(EntityObject.StartDate, "yyy-MM-dd"), Format(EntityObject.EndDate, "yyy-MM-dd"), If(EntityObject.SuccessExecution, 1, 0), EntityObject.ProjectId)
+                    query.AppendFormat("VALUES (getdate(),'{0}','{1}','{2}','{3}','{4}','{5}','{6}','{7}','{8}','{9}','{10}','{11}','{12}','{13}','{14}','{15}',{16},{17},{18},{19})", SqlText([GLOBAL].gUsuario.Iniciales), SqlText(EntityObject.ExecutionKey), SqlText(EntityObject.ProcessCode), SqlText(EntityObject.Caption), SqlText(EntityObject.Description), SqlText(EntityObject.AttachedFiles), SqlText(EntityObject.Data0), SqlText(EntityObject.Data1), SqlText(EntityObject.Data2), SqlText(EntityObject.Data3), SqlText(EntityObject.Data4), SqlText(EntityObject.Data5), SqlText(EntityObject.Data6), SqlText(EntityObject.Data7), SqlText(EntityObject.Data8), SqlText(EntityObject.Data9), SqlDate(EntityObject.StartDate), SqlDate(EntityObject.EndDate), If(EntityObject.SuccessExecution, 1, 0), EntityObject.ProjectId)
                     query.AppendLine()
 
 
@@ -436,11 +445,11 @@ Namespace eBOOK.DataLayer.InternalBooks
                         query.AppendLine(queryDet.ToString())
                     End If
 
-                    query.AppendLine()
+                    query.AppendLine("SELECT @ResultadoProcesoId;")
 
 
-                    ' The value returned is whatever ExecuteNonQuery yields for the whole batch.
-                    Dim id = SqlHelper.ExecuteNonQuery(query.ToString(), ConnectionString)
+                    ' The value returned is the new header's Id, selected at the end of the batch.
+                    Dim id = CInt(SqlHelper.ExecuteScalar(query.ToString(), ConnectionString))
 
                     Return id
 
@@ -641,7 +650,7 @@ Namespace eBOOK.DataLayer.InternalBooks
                     ' Every listed column is overwritten, including ones whose properties are
                     ' Nothing, which are written as ''. The insert audit columns are left alone;
                     ' usuario_actualizacion and fecha_actualizacion are set on each call.
-                    query.AppendFormat("[ExecutionKey] = '{0}',[ProcessCode] = '{1}',[Caption] = '{2}',[Description] = '{3}',[AttachedFiles] = '{4}',[Data0] = '{5}',[Data1] = '{6}',[Data2] = '{7}',[Data3] = '{8}',[Data4] = '{9}',[Data5] = '{10}',[Data6] = '{11}',[Data7] = '{12}',[Data8] = '{13}',[Data9] = '{14}',[StartDate] = '{15}',[EndDate] = '{16}',[SuccessExecution] = {17},[ProjectId] = {18},[usuario_actualizacion] = '{19}',[fecha_actualizacion] = getdate()", SqlText(EntityObject.ExecutionKey), SqlText(EntityObject.ProcessCode), SqlText(EntityObject.Caption), SqlText(EntityObject.Description), SqlText(EntityObject.AttachedFiles), SqlText(EntityObject.Data0), SqlText(EntityObject.Data1), SqlText(EntityObject.Data2), SqlText(EntityObject.Data3), SqlText(EntityObject.Data4), SqlText(EntityObject.Data5), SqlText(EntityObject.Data6), SqlText(EntityObject.Data7), SqlText(EntityObject.Data8), SqlText(EntityObject.Data9), Format(EntityObject.StartDate, "yyy-MM-dd"), Format(EntityObject.EndDate, "yyy-MM-dd"), If(EntityObject.SuccessExecution, 1, 0), EntityObject.ProjectId, SqlText([GLOBAL].gUsuario.Iniciales))
+                    query.AppendFormat("[ExecutionKey] = '{0}',[ProcessCode] = '{1}',[Caption] = '{2}',[Description] = '{3}',[AttachedFiles] = '{4}',[Data0] = '{5}',[Data1] = '{6}',[Data2] = '{7}',[Data3] = '{8}',[Data4] = '{9}',[Data5] = '{10}',[Data6] = '{11}',[Data7] = '{12}',[Data8] = '{13}',[Data9] = '{14}',[StartDate] = {15},[EndDate] = {16},[SuccessExecution] = {17},[ProjectId] = {18},[usuario_actualizacion] = '{19}',[fecha_actualizacion] = getdate()", SqlText(EntityObject.ExecutionKey), SqlText(EntityObject.ProcessCode), SqlText(EntityObject.Caption), SqlText(EntityObject.Description), SqlText(EntityObject.AttachedFiles), SqlText(EntityObject.Data0), SqlText(EntityObject.Data1), SqlText(EntityObject.Data2), SqlText(EntityObject.Data3), SqlText(EntityObject.Data4), SqlText(EntityObject.Data5), SqlText(EntityObject.Data6), SqlText(EntityObject.Data7), SqlText(EntityObject.Data8), SqlText(EntityObject.Data9), SqlDate(EntityObject.StartDate), SqlDate(EntityObject.EndDate), If(EntityObject.SuccessExecution, 1, 0), EntityObject.ProjectId, SqlText([GLOBAL].gUsuario.Iniciales))
                     ' Only the row with this Id is targeted. The detail table is not touched by
                     ' this overload.
                     query.AppendFormat(" WHERE [Id] = {0}", EntityObject.Id)
