@@ -196,6 +196,8 @@ Public Class ChkNetManagerTests
                     New LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks.CLS_ProductoSatelliteInfo With {.Name = name, .Description = name & " suite", .Version = version, .ExpirationDate = Date.Now.AddDays(days)}, projectId)
                 install(7, "GISOIL", "2.0.0.0", 120)
                 install(7, "AINS", "1.0.0.0", -1)
+                ' A product that the store no longer lists is marked to add, and the pass goes on.
+                install(7, "TOPO", "1.0.0.0", 120)
                 install(8, "GISOIL", "2.0.0.0", 30)
                 install(8, "GISOIL", "2.1.0.0", 30)
 
@@ -210,7 +212,7 @@ Public Class ChkNetManagerTests
                 Assert.Empty(boxes.Texts)
                 Dim shown = Function(projectId As Integer) CType(grid.DataSource, DataTable).Select("ProjectId = " & projectId).Single()
                 Dim rows = Function(projectId As Integer) shown(projectId).GetChildRows("RelacionProyecto_Satelite").Select(Function(r) String.Join(" ", r("NombreCorto"), r("ProductName"), r("StatusLicense"), r("CurrentVersion")))
-                Assert.Equal({"AINS AINS suite 3 2", "GISOIL GISOIL suite 1 4"}, rows(7))
+                Assert.Equal({"AINS AINS suite 3 2", "GISOIL GISOIL suite 1 4", "TOPO TOPO suite 1 4"}, rows(7))
                 Assert.Equal({"GISOIL GISOIL suite 2 2"}, rows(8))
                 Assert.Equal({3, 4}, {shown(7)("StatusProduct"), shown(7)("CurrentVersionProduct")})
                 Assert.Equal({0, 2}, {shown(8)("StatusProduct"), shown(8)("CurrentVersionProduct")})

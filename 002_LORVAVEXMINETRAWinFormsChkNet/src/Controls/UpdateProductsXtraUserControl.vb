@@ -197,8 +197,8 @@ Public Class UpdateProductsXtraUserControl
 
     ''' <summary>
     ''' Marks each satellite row Updated when the installed version equals Modulo and Add otherwise.
-    ''' A project is Add if any of its satellites is Add. An exception ends the whole pass, so later
-    ''' rows stay unmarked.
+    ''' A satellite that the project's installed products don't list is Add. A project is Add if any
+    ''' of its satellites is Add. An exception ends the whole pass, so later rows stay unmarked.
     ''' </summary>
     Private Sub ValidarProdutosProyecto()
         Dim BusinessProyecto As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project()
@@ -214,7 +214,7 @@ Public Class UpdateProductsXtraUserControl
                             For Each RowSat As DataRow In RowsSats
                                 ' Names are matched without regard to case.
                                 Dim Satelite = Productos.Find(Function(x) x.Name.Equals(RowSat(GridColumn_Satelites.FieldName).ToString(), StringComparison.OrdinalIgnoreCase))
-                                If Satelite.Version = RowSat(GridColumn_Modulo.FieldName) Then
+                                If Satelite IsNot Nothing AndAlso Satelite.Version = RowSat(GridColumn_Modulo.FieldName) Then
                                     RowSat(GridColumn_Version.FieldName) = CInt(Funciones.StatusProduct.Updated)
                                 Else
                                     RowSat(GridColumn_Version.FieldName) = CInt(Funciones.StatusProduct.Add)
