@@ -75,6 +75,20 @@ Public Class PermisosDatabaseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OnAMenuOptionThatHisGroupConfiguresAUserHasOnlyThePermissionsGivenHimThere()
+        Dim pass As String = _sql.CreateProjectDatabase("PermisosOpcionUsuario", "Pass")
+        SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, LOGIN) VALUES ('AR', 'ana'); INSERT INTO GRUPO (GROUP_CODE, LOGIC) VALUES ('CAJA', 'LOGIC_CAJA'); " &
+                                  "INSERT INTO GruposUsuarios (IdGrupo, IdUsuario) VALUES (1, 1); INSERT INTO SISTEMA (CLAVE_SISTEMA) VALUES ('VTA'); " &
+                                  "INSERT INTO PERMISOS (SISTEMA_ID, ID_PERM) VALUES (1, 3), (1, 9); INSERT INTO PERMISOS_USUARIO (ID_USUA, NM_SIST, ID_PERM) VALUES (1, 1, 3); " &
+                                  "INSERT INTO PERMISOS_GRUPOS_MENU_OPCIONES (GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM) VALUES ('CAJA', 1, 'VTA_CLIENTES', 9); " &
+                                  "INSERT INTO PERMISOS_MENU_OPCIONES_USUARIO (CLAVE_SISTEMA, OPTION_KEY, USER_CODE, ID_PERM) VALUES ('VTA', 'VTA_CLIENTES', 'ana', 9)", pass)
+
+        Dim permissions = CLS_PERMISOS.GetGlobalPermissions("ana", "VTA", "VTA_CLIENTES", pass)
+        Assert.True(permissions(9))
+        Assert.False(permissions(3))
+    End Sub
+
     Private Shared Function Rows(ByVal Sql As String, ByVal ConnectionString As String) As String()
         Return SqlHelper.ExecuteDatatable(Sql, ConnectionString).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray()
     End Function
