@@ -227,7 +227,7 @@ Public Class Funciones
             ' Image indexes here are the literals 2 and 4, not taken from StatusProduct, so they
             ' do not follow a renumbered enum.
             items = New ImageComboBoxItem() {
-                                                New ImageComboBoxItem(If(Plural, "Actualización disponible", "Actualizado"), StatusProduct.Updated, 2),
+                                                New ImageComboBoxItem(If(Plural, "Actualizados", "Actualizado"), StatusProduct.Updated, 2),
                                                 New ImageComboBoxItem(If(Plural, "Productos disponibles", "Actualización disponible"), StatusProduct.UpdateAvailable, 4)
                                             }
         Catch ex As Exception
