@@ -157,7 +157,7 @@ Public NotInheritable Class MainForm
                 End If
                 Dim startTime = System.DateTime.Now
                 m_LastVerify = startTime.AddMinutes(20)
-                m_WorkerThread = New System.Threading.Thread(AddressOf LoadVerifyProductsVersion)
+                m_WorkerThread = New System.Threading.Thread(AddressOf LoadVerifyProductsVersion) With {.IsBackground = True}
                 m_WorkerThread.Start()
 
                 If IO.File.Exists("upgradelicencia3.pnsa") Then
@@ -1391,6 +1391,7 @@ Public NotInheritable Class MainForm
                     For Each item As LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_SatelliteInfo In currentSatellites
 
                         Dim satellite As LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks.CLS_ProductoSatelliteInfo = currentLocalDBSatellites.Find(Function(p) p.Name = item.ProgramCode)
+                        If satellite Is Nothing Then Continue For
 
                         Dim currentProductExeFile As String = String.Empty
 
