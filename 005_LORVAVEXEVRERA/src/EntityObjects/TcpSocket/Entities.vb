@@ -67,7 +67,7 @@ Namespace EntityObjects.TcpSocket
         ''' </summary>
         Public Sub New()
             Id = Guid.NewGuid.ToString()
-            _RequestDate = Date.SpecifyKind(Now, DateTimeKind.Utc)
+            _RequestDate = Date.UtcNow
         End Sub
         Public Function GetJsonString() As String
             Dim _json = CLS_Json.SerializeObject(Me)
