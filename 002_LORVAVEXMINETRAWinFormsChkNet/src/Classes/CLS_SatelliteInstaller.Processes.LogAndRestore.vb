@@ -146,8 +146,7 @@ Namespace Classes
                         SetSuccess(CLS_Process.StepTypeUpdate.UnzipSatellite)
                         CleanProcess(CLS_Process.StepTypeUpdate.CompressFiles)
                     Case CLS_Process.StepTypeUpdate.CompressFiles, CLS_Process.StepTypeUpdate.BackupDB
-                        RestoreBackup()
-                        SetSuccess(CLS_Process.StepTypeUpdate.CompressFiles)
+                        If RestoreBackup() Then SetSuccess(CLS_Process.StepTypeUpdate.CompressFiles)
                         CleanProcess(CLS_Process.StepTypeUpdate.BackupFiles)
                     Case CLS_Process.StepTypeUpdate.BackupFiles
                         RestoreFiles()
@@ -279,7 +278,7 @@ Namespace Classes
                 SetProgressStatus(stateProcess)
             End Sub
 
-            Private Sub RestoreBackup()
+            Private Function RestoreBackup() As Boolean
                 Try
                     Dim obj As New CLS_ComprimirBackup
                     Dim backupFolderName As String = Me.PathFile.BackupFullFolderName
@@ -292,9 +291,8 @@ Namespace Classes
                     ' path built from the old version only feeds ReadInfo; for satellite "Alpha"
                     ' and old version "2.1", ReadInfo is "Alpha_2.1".
                     Dim BackupSelected As FileInfo() = BackupFolder.GetFiles("Backup_*.zip", SearchOption.TopDirectoryOnly).Where(AddressOf obj.IsValidFileInfo).OrderByDescending(Function(f) f.LastWriteTime).ToArray
-                    ' This is caught below and only written to the console. The cascade then goes
-                    ' on to RestoreFiles with no extracted backup, and no completion status is
-                    ' sent for this step.
+                    ' This is caught below and reported as this step's error. The cascade then goes
+                    ' on to RestoreFiles with no extracted backup.
                     If BackupSelected Is Nothing OrElse BackupSelected.Length <= 0 Then Throw New Exception("The backup file was not found.")
                     backupFullFileName = BackupSelected(0).FullName
                     If Directory.Exists(backupFolderName) AndAlso File.Exists(backupFullFileName) Then
@@ -308,10 +306,13 @@ Namespace Classes
                     End If
                     Dim cuStatus As New StatusStep() With {.CurrentStep = CLS_Process.StepTypeUpdate.CompressFiles, .Status = CLS_Process.StatusStepType._Completed, .ProgressAmount = 0, .Message = "0"}
                     SetProgressStatus(cuStatus)
+                    Return True
                 Catch ex As Exception
-                    Console.WriteLine(String.Format("RestoreBackup: {0}", ex.Message))
+                    Dim failed As New StatusStep() With {.CurrentStep = CLS_Process.StepTypeUpdate.CompressFiles, .Status = CLS_Process.StatusStepType._Error, .ProgressAmount = 0, .Message = String.Format("RestoreBackup: {0}", ex.Message)}
+                    SetProgressStatus(failed, failed.Message)
+                    Return False
                 End Try
-            End Sub
+            End Function
 
             Private Sub ZipFile_ExtractProgress(sender As Object, e As Ionic.Zip.ExtractProgressEventArgs)
                 If e.EventType = Ionic.Zip.ZipProgressEventType.Extracting_AfterExtractEntry Then
