@@ -174,7 +174,7 @@ Namespace Classes
                         Using MyWebClient As New WebClient()
                         AddHandler MyWebClient.DownloadProgressChanged, AddressOf MainWebCliente_DownloadProgressChanged
                         AddHandler MyWebClient.DownloadFileCompleted, AddressOf MainWebCliente_DownloadFileCompleted
-                        Dim myCredential As New NetworkCredential("DOWNLOAD_USER", "DOWNLOAD_PASSWORD")
+                        Dim myCredential As New NetworkCredential(My.Settings.SatelliteDownloadUser, My.Settings.SatelliteDownloadPassword)
                         MyWebClient.Credentials = myCredential
                         MyWebClient.DownloadFileAsync(New Uri(Me.InstalacionInfo.URLDescarga), PathFile.DownloadFullFileName)
                         _downloadCompletedEvent.Wait()

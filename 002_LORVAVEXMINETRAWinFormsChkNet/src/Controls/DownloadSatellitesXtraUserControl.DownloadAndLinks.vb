@@ -124,7 +124,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
                         Using wcDownloader As New WebClient()
 
                         'Con credenciales, para restringir el acceso a este archivo
-                        wcDownloader.Credentials = New NetworkCredential("<updater-user>", "<updater-password>")
+                        wcDownloader.Credentials = New NetworkCredential(My.Settings.UpdaterUser, My.Settings.UpdaterPassword)
                         wcDownloader.DownloadFile(New Uri(urldotnet), filename)
                         End Using
                         descargado = True
@@ -231,7 +231,7 @@ Partial Public Class DownloadSatellitesXtraUserControl
                     Using wcDownloader As New WebClient()
 
                     'Con credenciales, para restringir el acceso a este archivo
-                    wcDownloader.Credentials = New NetworkCredential("<updater-user>", "<updater-password>")
+                    wcDownloader.Credentials = New NetworkCredential(My.Settings.UpdaterUser, My.Settings.UpdaterPassword)
                     wcDownloader.DownloadFile(New Uri(nfoversion), filename)
                     End Using
 

@@ -83,6 +83,42 @@ Namespace My
                 Return CType(Me("CHK_NETWinForms_GuardataService_Service"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("DOWNLOAD_USER")>  _
+        Public ReadOnly Property SatelliteDownloadUser() As String
+            Get
+                Return CType(Me("SatelliteDownloadUser"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("DOWNLOAD_PASSWORD")>  _
+        Public ReadOnly Property SatelliteDownloadPassword() As String
+            Get
+                Return CType(Me("SatelliteDownloadPassword"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("<updater-user>")>  _
+        Public ReadOnly Property UpdaterUser() As String
+            Get
+                Return CType(Me("UpdaterUser"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("<updater-password>")>  _
+        Public ReadOnly Property UpdaterPassword() As String
+            Get
+                Return CType(Me("UpdaterPassword"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
