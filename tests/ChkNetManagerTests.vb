@@ -158,6 +158,15 @@ Public Class ChkNetManagerTests
                                                            Dim verified = steps("1.1.0.0", "1.3.0.0", False)
                                                            Assert.True(beforeSetup(verified) AndAlso verified.ExecuteCHK())
                                                            Assert.Equal({"1.3.0.0", "1.3.0.0"}, {File.ReadAllText(program), File.ReadAllText(library)})
+
+                                                           ' An undo that finds no backup of the running version says so in the update's log.
+                                                           Dim noBackup = steps("1.3.0.0", "1.2.0.0", False)
+                                                           Assert.True(beforeSetup(noBackup))
+                                                           For Each zip In Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads", "Backup"), "Backup_PLANTA_*")
+                                                               File.Delete(zip)
+                                                           Next
+                                                           Assert.False(noBackup.ExecuteCHK())
+                                                           Assert.Contains("RestoreBackup: The backup file was not found.", File.ReadAllText(Member(Of Object)(noBackup, "PathFile").LogFullFileName))
                                                        Catch ex As Exception
                                                            failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
                                                        End Try
