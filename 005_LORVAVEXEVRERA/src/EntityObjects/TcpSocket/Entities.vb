@@ -100,7 +100,7 @@ Namespace EntityObjects.TcpSocket
 
         Public Sub New()
             Id = Guid.NewGuid.ToString()
-            _ResponseDate = Date.SpecifyKind(Now, DateTimeKind.Utc)
+            _ResponseDate = Date.UtcNow
         End Sub
 
         ''' <summary>
@@ -108,7 +108,7 @@ Namespace EntityObjects.TcpSocket
         ''' </summary>
         Public Sub New(RequestId As String)
             Id = Guid.NewGuid.ToString()
-            _ResponseDate = Date.SpecifyKind(Now, DateTimeKind.Utc)
+            _ResponseDate = Date.UtcNow
             Me.RequestId = RequestId
         End Sub
         Public Function GetJsonString() As String
