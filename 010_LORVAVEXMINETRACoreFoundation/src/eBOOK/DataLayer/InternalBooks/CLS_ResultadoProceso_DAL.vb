@@ -25,6 +25,11 @@ Namespace eBOOK.DataLayer.InternalBooks
         Public Property ConnectionString As String
 
         ''' <summary>
+        ''' The earliest date written; an earlier one (such as the Date default) stands for no date.
+        ''' </summary>
+        Private Shared ReadOnly MinimumDate As Date = New Date(1900, 1, 1)
+
+        ''' <summary>
         ''' Doubles each single quote so a value stays inside a single-quoted SQL literal. For
         ''' example, it's becomes it''s. Nothing comes back as Nothing, and String.Format renders
         ''' that as an empty string between the quotes.
@@ -39,7 +44,7 @@ Namespace eBOOK.DataLayer.InternalBooks
         ''' the Date default of a process still running), as LlenarColumnas leaves those out.
         ''' </summary>
         Private Shared Function SqlDate(ByVal value As Date) As String
-            If value < New Date(1900, 1, 1) Then Return "NULL"
+            If value < MinimumDate Then Return "NULL"
             Return String.Format("'{0}'", Format(value, "yyyy-MM-dd"))
         End Function
 
@@ -473,7 +478,6 @@ Namespace eBOOK.DataLayer.InternalBooks
                 ' Dates earlier than 1900-01-01, such as the Date default 0001-01-01, are left out
                 ' of the field list. InsertinBook and UpdateinBook then receive no StartDate or
                 ' EndDate field.
-                Dim MinimumDate As Date = New Date(1900, 1, 1)
                 With EntityObject
                     ' ExecutionKey and ProcessCode are flagged Clave. Every other field is Texto,
                     ' except SuccessExecution (SiNo) and ProjectId (Numero).
