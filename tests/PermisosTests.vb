@@ -44,11 +44,12 @@ Public Class PermisosDatabaseTests
     <Fact>
     Public Sub AUsersSystemPermissionsAreReadGrantedOrNot()
         Dim pass As String = _sql.CreateProjectDatabase("PermisosUsuario", "Pass")
-        SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, LOGIN) VALUES ('AR', 'ana'); INSERT INTO SISTEMA (CLAVE_SISTEMA) VALUES ('VTA'); " &
-                                  "INSERT INTO PERMISOS (SISTEMA_ID, ID_PERM) VALUES (1, 3), (1, 5); INSERT INTO PERMISOS_USUARIO (ID_USUA, NM_SIST, ID_PERM) VALUES (1, 1, 5)", pass)
+        SqlHelper.ExecuteNonQuery("INSERT INTO USUARIO (CVEUSU, LOGIN) VALUES ('AR', 'ana'); INSERT INTO SISTEMA (CLAVE_SISTEMA) VALUES ('VTA'), ('CMP'); " &
+                                  "INSERT INTO PERMISOS (SISTEMA_ID, ID_PERM) VALUES (1, 3), (1, 5), (2, 3); INSERT INTO PERMISOS_USUARIO (ID_USUA, NM_SIST, ID_PERM) VALUES (1, 1, 5), (1, 2, 3)", pass)
 
         Dim permissions = CLS_PERMISOS.GetPermissions("ana", "VTA", pass)
         Assert.True(permissions(5))
+        ' Permission 3 is granted to her in the other system only.
         Assert.False(permissions(3))
     End Sub
 

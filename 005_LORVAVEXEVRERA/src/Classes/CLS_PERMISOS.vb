@@ -345,6 +345,7 @@ Public Class CLS_PERMISOS
         sb.AppendLine("	from")
         sb.AppendLine("	(	")
         sb.AppendLine("		select PERMISOS.SISTEMA_ID, PERMISOS.ID_PERM PERMISO_ID, PERMISOS.NM_PERM PERMISO_NOMBRE from PERMISOS")
+        sb.AppendLine("		INNER JOIN SISTEMA ON PERMISOS.SISTEMA_ID = SISTEMA.ID_SIST WHERE SISTEMA.CLAVE_SISTEMA = @SISTEMA_CLAVE")
         sb.AppendLine("	) sisPermisos")
         sb.AppendLine("	left join permisos_usuario on sisPermisos.SISTEMA_ID = PERMISOS_USUARIO.ID_SIST AND sisPermisos.PERMISO_ID = PERMISOS_USUARIO.ID_PERM AND PERMISOS_USUARIO.ID_USUA = dbo.FN_GET_ID_USUA(@USUARIO_LOGIN)")
         sb.AppendLine(") user_perms")
