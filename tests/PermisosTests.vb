@@ -71,6 +71,8 @@ Public Class PermisosDatabaseTests
             Assert.Equal({"CAJA 1 VTA_CLIENTES 2", "CAJA 1 VTA_CLIENTES 7", "CAJA 1 VTA_PRECIOS 4"},
                          Rows("SELECT GROUP_CODE, NM_SIST, OPTION_KEY, ID_PERM FROM PERMISOS_GRUPOS_MENU_OPCIONES ORDER BY OPTION_KEY, ID_PERM", pass))
             Assert.Equal({"VTA VTA_PRECIOS ana 4"}, Rows("SELECT * FROM PERMISOS_MENU_OPCIONES_USUARIO", pass))
+            Dim saved = CLS_PERMISOS.GetMenuOptionGroupPermissions("CAJA", "VTA", pass)
+            Assert.True(saved(2) AndAlso saved(7) AndAlso saved(4))
         Finally
             [GLOBAL].CONFIG = previous
         End Try

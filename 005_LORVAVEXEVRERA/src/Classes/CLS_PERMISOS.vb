@@ -454,7 +454,7 @@ Public Class CLS_PERMISOS
             End If
             Permissions._SISTEMA = Permissions._IDSIST
             Dim sb As New StringBuilder
-            sb.AppendFormat("SELECT ID_PERM FROM PERMISOS_GRUPOS_MENU_OPCIONES WHERE GROUP_CODE = '{0}' AND NM_SIST = '{1}'", SqlValue(GroupCode), SqlValue(SystemCode))
+            sb.AppendFormat("SELECT ID_PERM FROM PERMISOS_GRUPOS_MENU_OPCIONES WHERE GROUP_CODE = '{0}' AND NM_SIST = {1}", SqlValue(GroupCode), Permissions._IDSIST)
             Dim dt As DataTable = SqlHelper.ExecuteDatatable(sb.ToString(), PassConnectionString)
 
             If Not dt Is Nothing Then
