@@ -81,6 +81,18 @@ Public Class MenuDatabaseTests
             ' Without initials the group given is asked for instead.
             Permits = New CLS_MenuPermitions().GetAllUserPermitionsV2(String.Empty, "CAJ", "CMP")
             Assert.Equal({12, 14}, Permits.Select("TIENE_PERMISOS > 0", "ITEM_ID").Select(Function(r) CInt(r("ITEM_ID"))).ToArray())
+
+            ' The first variant grants a group's menus by the menu's column of the group (GRP_<group>)
+            ' for the groups he belongs to in USUARIO's database: VTA's 16, not CMP's 17.
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
+                "ALTER TABLE EST_MENUS ADD GRP_VTA INT NULL; ALTER TABLE EST_MENUS ADD GRP_ADM INT NULL; ALTER TABLE EST_MENUS ADD GRP_CMP INT NULL; " &
+                "INSERT INTO EST_MENUS (SCR_ID, ITEM_ID, GRP_VTA, GRP_CMP) VALUES (16, 16, 1, 0), (17, 17, 0, 1); " &
+                "INSERT INTO EST_CMD_SISTEMA (CMD_ID, SCR_ID) VALUES (1, 16), (2, 17); INSERT INTO EST_CMDS_ASIGNACION (CMD_ID) VALUES (1), (2)", Welravia)
+            LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteNonQuery(
+                "INSERT INTO USUARIO (CVEUSU, LOGIN) VALUES ('AR', 'ana'); INSERT INTO GRUPO (GROUP_CODE, LOGIC) VALUES ('VTA', 'L1'), ('ADM', 'L2'); " &
+                "INSERT INTO GruposUsuarios (IdGrupo, IdUsuario) VALUES (1, 1), (2, 1)", Pass)
+            Permits = New CLS_MenuPermitions().GetAllUserPermitions("AR", "CAJ", String.Empty)
+            Assert.Equal({11, 12, 16}, Permits.Select("TIENE_PERMISOS > 0", "ITEM_ID").Select(Function(r) CInt(r("ITEM_ID"))).ToArray())
         Finally
             [GLOBAL].CONFIG = Previous
         End Try

@@ -229,15 +229,15 @@ END;")
             QueryString = String.Format("SELECT ITEM_ID, TIENE_PERMISOS FROM EST_MENUS A, EST_MENUS_VISTA_HIJOS H WHERE A.SCR_ID = H.SCR_ID AND H.SCRCON_PADRE = '{0}'", Replace(GroupCode, "'", "''"))
         Else
             Dim User As CLS_USUARIO = CLS_USUARIO.GetUsuaurioByIniciales_(Initials)
-            Dim StrGroups As String = "("
+            Dim StrGroups As String = "(1 = 0"
 
             For Each gr As CLS_GROUP In User.GroupsInfo
-                StrGroups &= String.Format("'{0}',", gr.Clave)
+                StrGroups &= String.Format(" OR {0} = 1", QuoteColumnName("GRP_" & gr.Clave))
             Next
             StrGroups = StrGroups.TrimEnd(","c)
             StrGroups &= ")"
 
-            QueryString = String.Format("SELECT SCR_ID as ITEM_ID, 1 as TIENE_PERMISOS FROM EST_MENUS WHERE GRP_{0} = 1 AND (SELECT count(*) TOT FROM EST_CMD_SISTEMA EM, EST_CMDS_ASIGNACION EMA WHERE EM.CMD_ID = EMA.CMD_ID AND EM.SCR_ID = EST_MENUS.SCR_ID) > 0", StrGroups)
+            QueryString = String.Format("SELECT SCR_ID as ITEM_ID, 1 as TIENE_PERMISOS FROM EST_MENUS WHERE {0} AND (SELECT count(*) TOT FROM EST_CMD_SISTEMA EM, EST_CMDS_ASIGNACION EMA WHERE EM.CMD_ID = EMA.CMD_ID AND EM.SCR_ID = EST_MENUS.SCR_ID) > 0", StrGroups)
         End If
 
         ItemIdByGroup = SqlHelper.ExecuteDatatable(QueryString, ConnectionString)
