@@ -285,7 +285,7 @@ END;")
 
     Public Function GetAllUserPermitionsMenu(Initials As String, PositionCode As String, GroupCode As String) As DataTable
         Dim qry As New StringBuilder("SELECT EM.ITEM_ID,
-       EM.TIENE_PERMISOS
+       MAX(EM.TIENE_PERMISOS) TIENE_PERMISOS
   FROM EST_MENUS_VISTA_HIJOS EM,
        EST_CMD_SISTEMA ES,
        EST_CMDS_ASIGNACION EA
@@ -299,16 +299,16 @@ END;")
         Dim strGroups As String
         'Valida si se busca por grupo o por usuario.
         If String.IsNullOrWhiteSpace(Initials) Then
-            qry.AppendLine(String.Format(", '{0}'", Replace(GroupCode, "'", "''")))
+            qry.AppendLine(String.Format(", '{0}')", Replace(GroupCode, "'", "''")))
         Else
             tblGrupos = GetGroupUser(Initials)
-            strGroups = "("
+            strGroups = String.Empty
             For Each dr As DataRow In tblGrupos.Rows
-                strGroups &= String.Format("'{0}',", dr("GRP_CVE"))
+                strGroups &= String.Format(", '{0}'", dr("GRP_CVE"))
             Next
             strGroups = strGroups.TrimEnd(","c)
             strGroups &= ")"
-            qry.AppendLine(String.Format(", '{0}')", strGroups))
+            qry.AppendLine(strGroups)
 
         End If
         qry.AppendLine(" GROUP BY ITEM_ID, PADRE_ID")
