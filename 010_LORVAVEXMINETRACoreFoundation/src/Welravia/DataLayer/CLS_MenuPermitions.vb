@@ -131,7 +131,7 @@ END;")
                                  END;", ColumnName, dr("ITEM_ID"), 1))
             Next
 
-            SqlHelper.ExecuteNonQuery(sb.ToString, ConnectionString)
+            SqlHelper.ExecuteNonQuery("BEGIN" & Environment.NewLine & sb.ToString & "END;", ConnectionString)
             Return True
         End If
     End Function
