@@ -1482,7 +1482,8 @@ Public NotInheritable Class MainForm
             While True
                 Dim elapsedTime As TimeSpan = DateTime.Now - m_LastVerify
                 If elapsedTime.TotalMinutes >= 20 Then
-                    Me.VerifyProductsVersion(False)
+                    Me.Invoke(New MethodInvoker(Sub() Me.VerifyProductsVersion(False)))
+                    m_LastVerify = DateTime.Now
                 End If
                 Dim reverifyEachSecond As Integer = 5 * 60 * 1000
                 System.Threading.Thread.Sleep(reverifyEachSecond)
