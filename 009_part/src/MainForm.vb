@@ -693,6 +693,7 @@ Public NotInheritable Class MainForm
                     Dim Buff As Byte() = CType(rowsImages(0).Item("IMAGEN"), Byte())
                     Dim IBuff As New IO.MemoryStream(Buff, 0, Buff.Length)
                     IBuff.Write(Buff, 0, Buff.Length)
+                    IBuff.Position = 0
                     returnValue = Image.FromStream(IBuff)
                 End If
             End If
