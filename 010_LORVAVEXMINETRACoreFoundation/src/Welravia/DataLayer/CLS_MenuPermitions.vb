@@ -234,7 +234,6 @@ END;")
             For Each gr As CLS_GROUP In User.GroupsInfo
                 StrGroups &= String.Format(" OR {0} = 1", QuoteColumnName("GRP_" & gr.Clave))
             Next
-            StrGroups = StrGroups.TrimEnd(","c)
             StrGroups &= ")"
 
             QueryString = String.Format("SELECT SCR_ID as ITEM_ID, 1 as TIENE_PERMISOS FROM EST_MENUS WHERE {0} AND (SELECT count(*) TOT FROM EST_CMD_SISTEMA EM, EST_CMDS_ASIGNACION EMA WHERE EM.CMD_ID = EMA.CMD_ID AND EM.SCR_ID = EST_MENUS.SCR_ID) > 0", StrGroups)
@@ -306,7 +305,6 @@ END;")
             For Each dr As DataRow In tblGrupos.Rows
                 strGroups &= String.Format(", '{0}'", dr("GRP_CVE"))
             Next
-            strGroups = strGroups.TrimEnd(","c)
             strGroups &= ")"
             qry.AppendLine(strGroups)
 
